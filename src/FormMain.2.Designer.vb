@@ -1,0 +1,62 @@
+Partial Class FormMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripProgressBar1 As System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents pnlImmediate As System.Windows.Forms.Panel
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DriveToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UsersManualToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents pnlProgram As System.Windows.Forms.Panel
+    Friend WithEvents gbMotion As System.Windows.Forms.GroupBox
+    Friend WithEvents btnMoveTo As System.Windows.Forms.Button
+    Friend WithEvents btnEStop As System.Windows.Forms.Button
+    Friend WithEvents btnExtend As System.Windows.Forms.Button
+    Friend WithEvents btnStop As System.Windows.Forms.Button
+    Friend WithEvents btnRetract As System.Windows.Forms.Button
+    Friend WithEvents btnGoAtSpeed As System.Windows.Forms.Button
+    Friend WithEvents gbProgramFlow As System.Windows.Forms.GroupBox
+    Friend WithEvents btnGoToSub As System.Windows.Forms.Button
+    Friend WithEvents btnWait As System.Windows.Forms.Button
+    Friend WithEvents btnJumpNTimes As System.Windows.Forms.Button
+    Friend WithEvents btnGoTo As System.Windows.Forms.Button
+    Friend WithEvents btnGoToIf As System.Windows.Forms.Button
+    Friend WithEvents gbOther As System.Windows.Forms.GroupBox
+    Friend WithEvents btnReset As System.Windows.Forms.Button
+    Friend WithEvents btnSetPosition As System.Windows.Forms.Button
+    Friend WithEvents btnSetOutputs As System.Windows.Forms.Button
+    Friend WithEvents btnAbort As System.Windows.Forms.Button
+    Friend WithEvents lblInputs As System.Windows.Forms.Label
+    Friend WithEvents lblLength As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents lblCounter As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents lblIO4 As System.Windows.Forms.Label
+    Friend WithEvents lblIO3 As System.Windows.Forms.Label
+    Friend WithEvents lblIO2 As System.Windows.Forms.Label
+    Friend WithEvents lblIO1 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents cmbProgramToRun As System.Windows.Forms.ComboBox
+    Friend WithEvents btnStopProgram As System.Windows.Forms.Button
+    Friend WithEvents btnStartProgram As System.Windows.Forms.Button
+    Friend WithEvents gbRun As System.Windows.Forms.GroupBox
+    Friend WithEvents btnDownload As System.Windows.Forms.Button
+    Friend WithEvents btnPlot As System.Windows.Forms.Button
+    Friend WithEvents btnRemove As System.Windows.Forms.Button
+    Friend WithEvents btnNew As System.Windows.Forms.Button
+    Friend WithEvents btnViewEdit As System.Windows.Forms.Button
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents tbStartLocation As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+
+End Class

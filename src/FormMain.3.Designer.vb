@@ -1,0 +1,49 @@
+Partial Class FormMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tbProgramName As System.Windows.Forms.TextBox
+    Friend WithEvents gbIO As System.Windows.Forms.GroupBox
+    Friend WithEvents ShapeContainer1 As Microsoft.VisualBasic.PowerPacks.ShapeContainer
+    Friend WithEvents inpOval4 As Microsoft.VisualBasic.PowerPacks.OvalShape
+    Friend WithEvents inpOval3 As Microsoft.VisualBasic.PowerPacks.OvalShape
+    Friend WithEvents inpOval1 As Microsoft.VisualBasic.PowerPacks.OvalShape
+    Friend WithEvents inpOval2 As Microsoft.VisualBasic.PowerPacks.OvalShape
+    Friend WithEvents outOval4 As Microsoft.VisualBasic.PowerPacks.OvalShape
+    Friend WithEvents outOval3 As Microsoft.VisualBasic.PowerPacks.OvalShape
+    Friend WithEvents outOval2 As Microsoft.VisualBasic.PowerPacks.OvalShape
+    Friend WithEvents outOval1 As Microsoft.VisualBasic.PowerPacks.OvalShape
+    Friend WithEvents btnIntOnPos As System.Windows.Forms.Button
+    Friend WithEvents btnFinish As System.Windows.Forms.Button
+    Friend WithEvents btnReturnTo As System.Windows.Forms.Button
+    Friend WithEvents btnReturn As System.Windows.Forms.Button
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DisplayTableOfContentsToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SetStartupProgramToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RemoveProgramFromDriveToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents autoSaveTimer As System.Windows.Forms.Timer
+    Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnMoveToImm As System.Windows.Forms.Button
+    Friend WithEvents btnGoAtSpeedImm As System.Windows.Forms.Button
+    Friend WithEvents btnRetractImm As System.Windows.Forms.Button
+    Friend WithEvents btnExtendImm As System.Windows.Forms.Button
+    Friend WithEvents btnEStopImm As System.Windows.Forms.Button
+    Friend WithEvents btnStopImm As System.Windows.Forms.Button
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnResetImm As System.Windows.Forms.Button
+    Friend WithEvents btnSetPositionImm As System.Windows.Forms.Button
+    Friend WithEvents btnSetOutputsImm As System.Windows.Forms.Button
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FirmwareVersionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tbDebug As System.Windows.Forms.TextBox
+    Friend WithEvents btnRunToLabel As System.Windows.Forms.Button
+    Friend WithEvents btnStartDebug As System.Windows.Forms.Button
+    Friend WithEvents btnSingleStep As System.Windows.Forms.Button
+    Friend WithEvents pnlProgram2 As System.Windows.Forms.Panel
+    Friend WithEvents gbDebug As System.Windows.Forms.GroupBox
+    Friend WithEvents btnClearDebug As System.Windows.Forms.Button
+    Friend WithEvents tbRunLabel As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents runTimer As System.Windows.Forms.Timer
+End Class
