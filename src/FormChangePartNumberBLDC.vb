@@ -378,9 +378,9 @@ Public Class FormChangePartNumberBLDC
             'Setup the tooltips
             Select Case ScrewUnits.SelectedIndex
                 Case 0
-                    ToolTip1.SetToolTip(cbPartLead, validator.EnglishLead())
+                    ToolTip1.SetToolTip(cbPartLead, validator.LeadRange(UNITS.ENGLISH))
                 Case 1
-                    ToolTip1.SetToolTip(cbPartLead, validator.MetricLead())
+                    ToolTip1.SetToolTip(cbPartLead, validator.LeadRange(UNITS.METRIC))
             End Select
 
 

@@ -28,7 +28,6 @@ Partial Public Class FormMain
         Dim counterNonBLDC As Integer
         Dim counterBLDC As Integer
         Dim TFBN As Integer
-        Dim Response As String
         Dim enter_prg_sert As FormPartNumber
         Dim WriteForm As FormConfigGUIbldc
         Dim driveType As String

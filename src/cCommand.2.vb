@@ -24,7 +24,7 @@ Partial Public Class cCommand
                         ' that is wrapped below.
                         args = CDbl(mSpeed) * gResolution * cUtilities.ConvertStepModeIndexToDouble(mStepModeIndex) & " " & gUnitsText & "/sec"
                     Else
-                        If gUnitsFlag = UNITS.RPM Then
+                        If gUnitsFlag = IDEA_GUI.UNITS.RPM Then
                             ' The stored speed is per second, so ×60 gives the per-minute figure.
                             ' For example, 5 with gResolution 1 shows as 300.
                             args = (CDbl(mSpeed) * gResolution) * 60 & " " & gUnitsText & "/min"
