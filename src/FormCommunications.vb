@@ -147,13 +147,14 @@ Public Class FormCommunications
                     arySecDrives(i, 1) = aryFoundDrives(CInt(alSecDrives(i)), 1)
                 Next
 
-                ' Only when both kinds are found does the user pick; DriveSelected becomes the
-                ' BLDC flag.
+                ' Only when both kinds are found does the user pick; DriveSelected sets the
+                ' BLDC and brush flags as FormMain reads it.
                 If arySecDrives.Length > 0 And aryPrimDrives.Length > 0 Then
                     '-- give the user the choice
                     Dim frmDriveType As New FormDriveTypeSelect
                     frmDriveType.ShowDialog(Me)
-                    Globals.BLDCmode = CBool(frmDriveType.DriveSelected)
+                    Globals.BLDCmode = frmDriveType.DriveSelected = "BLDC" Or frmDriveType.DriveSelected = "BRUSH"
+                    Globals.BLDCmodeBRUSH = frmDriveType.DriveSelected = "BRUSH"
                 ElseIf arySecDrives.Length > 0 Then
                     Globals.BLDCmode = False
                 ElseIf aryPrimDrives.Length > 0 Then

@@ -156,4 +156,124 @@ Partial Public Class FormMain
 
     End Sub
 
+    ''' <summary>
+    ''' The realtime view, with a drive attached: the immediate and debug panels, the I/O and run groups and
+    ''' the drive menus. The Program menu item switches to the program editor.
+    ''' </summary>
+    Public Sub EnableRealtime()
+        pnlImmediate.Visible = True
+        pnlDebug.Visible = True
+        pnlProgram.Visible = False
+        pnlProgram2.Visible = False
+        ProgramToolStripMenuItem.Visible = True
+        RealtimeToolStripMenuItem.Visible = False
+        gbIO.Enabled = True
+        gbRun.Enabled = True
+        DriveToolStripMenuItem.Enabled = True
+        ProgramsToolStripMenuItem.Enabled = True
+        btnDownload.Enabled = True
+        btScopeIt.Visible = BLDCmode
+    End Sub
+
+    ''' <summary>
+    ''' The program editor with no drive: nothing that talks to the drive is enabled, and the view switch is
+    ''' hidden.
+    ''' </summary>
+    Public Sub DisableRealtime()
+        runTimer.Enabled = False
+        gDriveAttached = False
+        pnlImmediate.Visible = False
+        pnlDebug.Visible = False
+        pnlProgram.Visible = True
+        pnlProgram2.Visible = True
+        ProgramToolStripMenuItem.Visible = False
+        RealtimeToolStripMenuItem.Visible = False
+        gbIO.Enabled = False
+        gbRun.Enabled = False
+        DriveToolStripMenuItem.Enabled = False
+        ProgramsToolStripMenuItem.Enabled = False
+        btnDownload.Enabled = False
+        btScopeIt.Visible = False
+        FileToolStripMenuItem.Enabled = True
+        NewToolStripMenuItem.Enabled = True
+        OpenToolStripMenuItem.Enabled = True
+        SaveToolStripMenuItem.Enabled = True
+        AddFileToolStripMenuItem.Enabled = True
+        RecoverAutosaveToolStripMenuItem.Enabled = True
+        EditToolStripMenuItem.Enabled = True
+    End Sub
+
+    Public Sub Enable_Updates()
+        runTimer.Enabled = True
+    End Sub
+
+    Public Sub Disable_Updates()
+        runTimer.Enabled = False
+    End Sub
+
+    'switches from the realtime view to the program editor; the drive stays attached
+    Private Sub ProgramToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProgramToolStripMenuItem.Click
+        pnlImmediate.Visible = False
+        pnlDebug.Visible = False
+        pnlProgram.Visible = True
+        pnlProgram2.Visible = True
+        ProgramToolStripMenuItem.Visible = False
+        RealtimeToolStripMenuItem.Visible = True
+        NewToolStripMenuItem.Enabled = True
+        OpenToolStripMenuItem.Enabled = True
+        SaveToolStripMenuItem.Enabled = True
+        AddFileToolStripMenuItem.Enabled = True
+        RecoverAutosaveToolStripMenuItem.Enabled = True
+        EditToolStripMenuItem.Enabled = True
+    End Sub
+
+    'switches back from the program editor to the realtime view, where the program cannot be changed
+    Private Sub RealtimeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RealtimeToolStripMenuItem.Click
+        EnableRealtime()
+        NewToolStripMenuItem.Enabled = False
+        OpenToolStripMenuItem.Enabled = False
+        SaveToolStripMenuItem.Enabled = False
+        AddFileToolStripMenuItem.Enabled = False
+        RecoverAutosaveToolStripMenuItem.Enabled = False
+        EditToolStripMenuItem.Enabled = False
+    End Sub
+
+    ''' <summary>
+    ''' The live status: inputs and outputs (white = inactive), the position and, for BLDC, the position and
+    ''' speed errors; a running program that has ended gives the start button back.
+    ''' </summary>
+    Private Sub runTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles runTimer.Tick
+        If gClosing Or Not gDriveAttached Then Exit Sub
+        Dim command As New cCommand
+        Try
+            command.CreateReadIOStatus()
+            gCommManager.SendCommand(command.GetCommand())
+            Dim io() As String = gCommManager.ReadResponse(RESPONSE.READ_IO, "#" & vbCr, 500).Split(","c)
+            Dim inputs() As Microsoft.VisualBasic.PowerPacks.OvalShape = {inpOval1, inpOval2, inpOval3, inpOval4}
+            Dim outputs() As Microsoft.VisualBasic.PowerPacks.OvalShape = {outOval1, outOval2, outOval3, outOval4}
+            For n As Integer = 0 To 3
+                inputs(n).FillColor = If(ExamineBit(CInt(io(0)), n), Color.Lime, Color.White)
+                outputs(n).FillColor = If(ExamineBit(CInt(io(1)), n), Color.Lime, Color.White)
+            Next
+
+            command.CreateGetPosition()
+            gCommManager.SendCommand(command.GetCommand())
+            Dim pos() As String = gCommManager.ReadResponse(RESPONSE.GET_POS, "#" & vbCr, 500).Split(","c)
+            lblCounter.Text = Math.Round(Convert64thStepsToDistance(pos(0)), 4).ToString & " " & gUnitsText
+            If BLDCmode Then
+                lblCounterError.Text = Math.Round(Convert64thStepsToDistance(pos(1)), 4).ToString
+                lblSpeed.Text = Math.Round(ConvertStepRatePerSecondToSpeed(pos(2), 1), 2).ToString
+                lblSpeedError.Text = Math.Round(ConvertStepRatePerSecondToSpeed(pos(3), 1), 2).ToString
+            End If
+
+            If gMode = MODE.RUN_MODE AndAlso Not gCommManager.DriveExecuting() Then
+                gMode = MODE.STOP_MODE
+                btnStartProgram.Enabled = True
+                ToolStripStatusLabel1.Text = "Ready..."
+            End If
+        Catch ex As Exception
+            gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString(), EventLogEntryType.Warning)
+        End Try
+    End Sub
+
 End Class

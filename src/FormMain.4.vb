@@ -28,7 +28,7 @@ Partial Public Class FormMain
         Dim counterNonBLDC As Integer
         Dim counterBLDC As Integer
         Dim TFBN As Integer
-        Dim enter_prg_sert As FormPartNumber
+        Dim enter_prg_sert As FormChangePartNumber
         Dim WriteForm As FormConfigGUIbldc
         Dim driveType As String
         Dim FormSelectType As FormDriveTypeSelect
@@ -113,9 +113,8 @@ Partial Public Class FormMain
                         BLDCmode = False
 
                     Case "EXIT"
-                        ' Close does not leave this handler. The steps after End Select still run
-                        ' once it returns.
                         Me.Close()
+                        Exit Sub
                 End Select
 
 
@@ -127,7 +126,7 @@ Partial Public Class FormMain
                 If BLDCmode = False Then
                     'if the drive is not bldc, ask for a part number
                     'if the drive is bldc, don't bother asking, make them choose the drive
-                    enter_prg_sert = New FormPartNumber
+                    enter_prg_sert = New FormChangePartNumber
                     enter_prg_sert.rgsSize = gbEdit.Height
                     enter_prg_sert.ShowDialog(Me)
 
@@ -171,6 +170,7 @@ Partial Public Class FormMain
                             BLDCmode = False
                         Case "EXIT"
                             Me.Close()
+                            Exit Sub
                     End Select
                 ElseIf aryBrushedDrives.Length > 0 Then
                     ' Only non-'*' drives were found, so stepper handling is chosen without asking
@@ -197,6 +197,7 @@ Partial Public Class FormMain
 
                         Case "EXIT"
                             Me.Close()
+                            Exit Sub
                     End Select
                 End If
 

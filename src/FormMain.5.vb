@@ -467,7 +467,7 @@ Partial Public Class FormMain
     Private Sub DriveSettingsToolStripMenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DriveSettingsToolStripMenuItem4.Click
 
         Try
-            Dim mtrForm As New FormMotorCharacteristics
+            Dim mtrForm As New FormChangePartNumberBLDC
             mtrForm.ShowDialog()
         Catch ex As Exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString(), EventLogEntryType.Warning)
@@ -534,7 +534,7 @@ Partial Public Class FormMain
             ' The timer is stopped while the gain dialog is open and restarted on both the normal
             ' and the error path.
             runTimer.Stop()
-            Dim gForm As New FormAdjustControlLoopGain
+            Dim gForm As New FormAdvancedGainSettings
             gForm.ShowDialog()
             runTimer.Start()
 

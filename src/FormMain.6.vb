@@ -209,6 +209,25 @@ Partial Public Class FormMain
 #End Region
 
 #Region "Reading, Modifying, and  Downloading the Program"
+    'the program name goes to the drive padded to 10 characters, so it must be 1 to 10 characters long
+    Private Function validateForm() As Boolean
+        If tbProgramName.Text.Trim = "" Or tbProgramName.Text.Length > 10 Then
+            tbProgramName.BackColor = errColor
+            MessageBox.Show("Enter a program name of 1 to 10 characters.", "Program Name", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Return False
+        End If
+        tbProgramName.BackColor = origColor
+        Return True
+    End Function
+
+    'runs the program chosen from the Programs menu, as the start button runs the one chosen in the combobox
+    Private Sub prog1Menu_Click(ByVal sender As Object, ByVal e As EventArgs)
+        downloading = True
+        cmbProgramToRun.Text = CType(sender, ToolStripMenuItem).Text
+        downloading = False
+        btnStartProgram_Click(sender, e)
+    End Sub
+
     Private Sub btnDownload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDownload.Click
 
         Dim numPages As Integer
@@ -519,6 +538,7 @@ Partial Public Class FormMain
                     MessageBox.Show("Incorrect Password", "Incorrect Passswordd", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
                 End If
+                gPassword = answerString
             End If
 
             gCommManager.RetrieveProgram(cmbProgramToRun.Text, gPassword)

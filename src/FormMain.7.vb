@@ -297,6 +297,38 @@ Partial Public Class FormMain
         EnableCommandStringsToolStripMenuItem.Visible = True
     End Sub
 
+    ''' <summary>
+    ''' Asks for the stepper part number (or the BLDC motor parameters) and carries the program and the last
+    ''' values over to the new resolution.
+    ''' </summary>
+    Private Sub UpdatePartNumber()
+        Try
+            If BLDCmode Then
+                Dim motorForm As New FormChangePartNumberBLDC
+                motorForm.ShowDialog(Me)
+            Else
+                Dim partNumberForm As New FormChangePartNumber
+                partNumberForm.rgsSize = gbEdit.Height
+                partNumberForm.ShowDialog(Me)
+                For i As Integer = 0 To gProgram.GetListSize() - 1
+                    gProgram.GetCommandAtIndex(i).Convert(partNumberForm.Conversion)
+                Next
+                For Each lastValues As cCommand In New cCommand() {gExtendLV, gRetractLV, gMoveToLV, gContinuousMoveLV, gSetPositionLV, gProgrammableStopLV, gImmediateStopLV, gIntOnPosLV, gEncoderConfigLV}
+                    lastValues.Convert(partNumberForm.Conversion)
+                Next
+            End If
+            gProgram.PartNumberCommand.CreatePartNumber(gPartNumber, gUnitsText)
+            btnExtend.Text = gExtendText
+            btnRetract.Text = gRetractText
+            btnExtendImm.Text = gExtendText
+            btnRetractImm.Text = gRetractText
+            UpdateListView()
+        Catch ex As Exception
+            gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString(), EventLogEntryType.Warning)
+            MessageBox.Show("An error occurred when changing the part number.", "Part Number Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
     Private Sub SetPartNumberToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetPartNumberToolStripMenuItem.Click
         UpdatePartNumber()
     End Sub
@@ -366,7 +398,7 @@ Partial Public Class FormMain
             ' An empty result means no drive was found. The editor then runs offline: it asks for
             ' a part number and realtime is disabled.
             If allDrives.Length = 0 Then
-                Dim FormPartNumber As New FormPartNumber
+                Dim FormPartNumber As New FormChangePartNumber
                 FormPartNumber.rgsSize = gbEdit.Height
                 FormPartNumber.ShowDialog(Me)
 
