@@ -269,6 +269,7 @@ Public Module Globals
     Public gCPR As Double = 1
 
     ' Drive and communications
+    Public gCommManager As cCommManager
     Public gCommMode As Integer = 0
     Public gDriveName As String = ""
     Public gDriveAttached As Boolean = False

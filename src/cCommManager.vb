@@ -132,7 +132,7 @@ Public Class cCommManager
                 Return payload
             End If
             If DateTime.Now > deadline Then
-                Throw New IDEA_Exception("No reply from the drive", "Exception in cCommManager::" & System.Reflection.MethodBase.GetCurrentMethod.Name & "(): ", New TimeoutException())
+                Throw New IDEA_Exception("No reply from the drive", New TimeoutException(), "Exception in cCommManager::ReadReply(): ")
             End If
             Try
                 Dim n As Integer = mPort.Read(buf, 0, buf.Length)
@@ -477,6 +477,7 @@ Public Class cCommManager
                     Return False
                 End If
                 gProgram.ProgramCommand.CreateProgramCommand(name, start, numPages)
+                gProgram.ResolveAddresses()
 
                 Try
                     Transact(gProgram.ProgramCommand.GetCommand(), DOWNLOAD_TIMEOUT)
@@ -533,6 +534,7 @@ Public Class cCommManager
             gProgram.ClearProgram()
 
             Dim stepRecords As New List(Of String)
+            Dim steps As New List(Of cCommand)
             For r As Integer = 2 To records.Length - 1
                 stepRecords.Add(records(r))
                 Dim row As Integer = RowOfLine(records(r))
@@ -565,11 +567,21 @@ Public Class cCommManager
                     Case Else
                         Throw New IDEA_Exception("Unknown record in the program: " & records(r), "Exception in cCommManager::RetrieveProgram(): ")
                 End Select
-                ' labels and comments come back padded to 10 characters
-                stepCmd.Label = stepCmd.Label.TrimEnd()
-                stepCmd.Comment = stepCmd.Comment.TrimEnd()
+                steps.Add(stepCmd)
                 gProgram.InsertActionAfter(-1, stepCmd)
             Next
+            ' Inserting re-resolves jumps from labels, which the drive does not keep: put the
+            ' addresses back, then name the labels they point at.
+            For i As Integer = 0 To steps.Count - 1
+                With gProgram.GetCommandAtIndex(i)
+                    .DestinationAddress = steps(i).DestinationAddress
+                    .Input1Address = steps(i).Input1Address
+                    .Input2Address = steps(i).Input2Address
+                    .Input3Address = steps(i).Input3Address
+                    .Input4Address = steps(i).Input4Address
+                End With
+            Next
+            gProgram.ResolveLabels()
             gProgramDownloaded = True
         End SyncLock
     End Sub

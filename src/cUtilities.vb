@@ -126,4 +126,18 @@ Public Module cUtilities
         Return value.ToString
     End Function
 
+    ' True when the drive has a startup program; False also when the drive cannot be asked.
+    Public Function StartupProgramExists() As Boolean
+        Try
+            Return gCommManager.GetCurrentStartupProgram() <> ""
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    ' True when the drive has a password, that is when it refuses the blank one.
+    Public Function PasswordIsSet() As Boolean
+        Return gCommManager.CheckPassword(Space(10)) = "NO"
+    End Function
+
 End Module

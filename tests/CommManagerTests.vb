@@ -28,7 +28,7 @@ Public Class CommManagerTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         mComm.CloseCommunications()
-        mDrive.Kill()
+        If Not mDrive.HasExited Then mDrive.Kill()
         mDrive.WaitForExit()
         File.Delete(mLink)
     End Sub
@@ -45,6 +45,14 @@ Public Class CommManagerTests
         Next
         gProgram.ProgramCommand.CreateProgramCommand(name, 0, CInt(Math.Ceiling(gProgram.ProgramSizeInBytes / 1024)))
         Assert.True(mComm.SendProgram())
+    End Sub
+
+    <Fact>
+    Public Sub DriveUsesTheGUICommandTable()
+        For row As Integer = 0 To gCmdInfo.GetUpperBound(0)
+            Assert.Equal(gCmdInfo(row, 1), StandInDrive.Protocol.Mnemonics(row))
+            Assert.Equal(gCmdInfo(row, 2), StandInDrive.Protocol.Sizes(row).ToString())
+        Next
     End Sub
 
     <Fact>

@@ -349,9 +349,9 @@ Public Class Drive
         If mStartup <> "" Then StartProgram(mStartup)
     End Sub
 
-    ' Record index of a byte address counted from the first step (sizes from the shared table).
+    ' Record index of a byte address (sizes from the shared table; the header takes the PROGRAM row's).
     Private Function IndexOfAddress(address As Integer) As Integer
-        Dim offset As Integer = 0
+        Dim offset As Integer = Sizes(32)
         For i As Integer = 0 To mRecs.Count - 1
             If offset >= address Then Return i
             Dim mn As String = ""

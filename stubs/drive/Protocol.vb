@@ -1,6 +1,7 @@
 ' Stand-in drive (not part of the product): the drive side's copy of the command table.
 ' Row = COMMAND_TYPE value; mnemonic = what the GUI's gCmdInfo(row, 1) holds; size = gCmdInfo(row, 2),
-' the bytes a stored step takes (used here only to turn jump addresses into steps).
+' the bytes a stored step takes (used here only to turn jump addresses into steps; the first step
+' stands after the header, at the PROGRAM row's size).
 ' A test checks that these agree with the GUI's table.
 Public Module Protocol
 
@@ -17,8 +18,8 @@ Public Module Protocol
         0, 0, 0, 0, 0, 0, 0, 0, 17, 11,
         11, 36, 36, 36, 32, 5, 18, 7, 3, 5,
         1, 3, 3, 5, 1, 1, 36, 1, 5, 8,
-        2, 0, 8, 0, 0, 0, 0, 0, 0, 0,
-        8, 0, 13, 0, 0, 0, 1, 0, 0, 0,
+        2, 0, 16, 0, 0, 0, 0, 0, 0, 0,
+        0, 0, 13, 0, 0, 0, 1, 0, 0, 0,
         0, 0, 0, 0, 0, 0, 0, 0, 0, 0,
         0, 0, 0, 0}
 
