@@ -53,9 +53,9 @@ Public Class cCommManager
             Dim extra As String = Environment.GetEnvironmentVariable("IDEA_GUI_PORTS")
             If extra <> "" Then names.AddRange(extra.Split(";"c))
             Try
-                Dim system() As String = SerialPort.GetPortNames()
-                Array.Sort(system)
-                names.AddRange(system)
+                Dim listed() As String = SerialPort.GetPortNames()
+                Array.Sort(listed)
+                names.AddRange(listed)
             Catch ex As Exception
                 gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
             End Try
@@ -491,7 +491,7 @@ Public Class cCommManager
                     gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
                     Dim code As String = "unknown"
                     Try
-                        Transact("", LINE_TIMEOUT)   ' the drive drops an unfinished download
+                        ' a query line also makes the drive drop the unfinished download
                         Dim errorCmd As New cCommand
                         errorCmd.CreateReadError()
                         code = Query(errorCmd)
@@ -504,7 +504,7 @@ Public Class cCommManager
                 Return True
             Catch ex As Exception
                 gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
-                MessageBox.Show("Unable to read the drive's table of contents.", "Drive Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("An error occurred when attempting to send the program to the drive.", "Drive Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Return False
             End Try
         End SyncLock
