@@ -29,7 +29,7 @@ Public Class FormComment
         Catch ex As Exception
             Me.Close()
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
-            MessageBox.Show("Unable to configure the form.", "Error in FormComment", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Unable to configure the form.", "Error in FormComment", MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
     End Sub
 
@@ -59,8 +59,8 @@ Public Class FormComment
     End Function
 
     ''' <summary>
-    ''' Insert adds the step after the selected one (-1 appends); Update changes the selected step
-    ''' in place. Both take the undo copy first. An invalid field keeps the dialog open.
+    ''' Insert adds the step after the selected one (-1 appends); Update replaces the selected step
+    ''' where it stands. Both take the undo copy first. An invalid field keeps the dialog open.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim cmd As cCommand
@@ -70,12 +70,12 @@ Public Class FormComment
 
             gProgram.CopyProgram(gUndoProgram)
             gUndoState = UNDO_STATE.UNDO
+            cmd = New cCommand
+            cmd.CreateNoOpCommandFromForm(tbLabel.Text, tbComment.Text)
             If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                cmd = gProgram.GetCommandAtIndex(gSelectedListViewIndex)
-                cmd.CreateNoOpCommandFromForm(tbLabel.Text, tbComment.Text)
+                gProgram.RemoveAction(gSelectedListViewIndex)
+                gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
             Else
-                cmd = New cCommand
-                cmd.CreateNoOpCommandFromForm(tbLabel.Text, tbComment.Text)
                 gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
             End If
             Me.Close()

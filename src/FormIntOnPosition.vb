@@ -37,7 +37,7 @@ Public Class FormIntOnPosition
         Catch ex As Exception
             Me.Close()
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
-            MessageBox.Show("Unable to configure the form.", "Error in FormIntOnPosition", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Unable to configure the form.", "Error in FormIntOnPosition", MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
     End Sub
 
@@ -96,8 +96,8 @@ Public Class FormIntOnPosition
     End Sub
 
     ''' <summary>
-    ''' Insert adds the step after the selected one (-1 appends); Update changes the selected step
-    ''' in place. Both take the undo copy first. An invalid field keeps the dialog open.
+    ''' Insert adds the step after the selected one (-1 appends); Update replaces the selected step
+    ''' where it stands. Both take the undo copy first. An invalid field keeps the dialog open.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim cmd As cCommand
@@ -107,11 +107,12 @@ Public Class FormIntOnPosition
 
             gProgram.CopyProgram(gUndoProgram)
             gUndoState = UNDO_STATE.UNDO
+            cmd = New cCommand
+            FillCommand(cmd, tbLabel.Text, tbComment.Text)
             If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                FillCommand(gProgram.GetCommandAtIndex(gSelectedListViewIndex), tbLabel.Text, tbComment.Text)
+                gProgram.RemoveAction(gSelectedListViewIndex)
+                gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
             Else
-                cmd = New cCommand
-                FillCommand(cmd, tbLabel.Text, tbComment.Text)
                 gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
                 FillCommand(gIntOnPosLV, "", "")
             End If

@@ -35,7 +35,7 @@ Public Class FormJumpNTimes
         Catch ex As Exception
             Me.Close()
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
-            MessageBox.Show("Unable to configure the form.", "Error in FormJumpNTimes", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Unable to configure the form.", "Error in FormJumpNTimes", MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
     End Sub
 
@@ -75,8 +75,8 @@ Public Class FormJumpNTimes
     End Function
 
     ''' <summary>
-    ''' Insert adds the step after the selected one (-1 appends); Update changes the selected step
-    ''' in place. Both take the undo copy first. An invalid field keeps the dialog open.
+    ''' Insert adds the step after the selected one (-1 appends); Update replaces the selected step
+    ''' where it stands. Both take the undo copy first. An invalid field keeps the dialog open.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim cmd As cCommand
@@ -86,15 +86,14 @@ Public Class FormJumpNTimes
 
             gProgram.CopyProgram(gUndoProgram)
             gUndoState = UNDO_STATE.UNDO
+            cmd = New cCommand
+            cmd.CreateJumpNTimesCommandFromForm(cmbDestinationLabel.Text, tbNumJumps.Text, tbLabel.Text, tbComment.Text)
             If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                cmd = gProgram.GetCommandAtIndex(gSelectedListViewIndex)
-                cmd.CreateJumpNTimesCommandFromForm(cmbDestinationLabel.Text, tbNumJumps.Text, tbLabel.Text, tbComment.Text)
+                gProgram.RemoveAction(gSelectedListViewIndex)
+                gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
             Else
-                cmd = New cCommand
-                cmd.CreateJumpNTimesCommandFromForm(cmbDestinationLabel.Text, tbNumJumps.Text, tbLabel.Text, tbComment.Text)
                 gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
-                gJumpNTimesLV.DestinationLabel = cmbDestinationLabel.Text
-                gJumpNTimesLV.NumJumps = tbNumJumps.Text
+                gJumpNTimesLV.CreateJumpNTimesCommandFromForm(cmbDestinationLabel.Text, tbNumJumps.Text, "", "")
             End If
             Me.Close()
         Catch ex As Exception

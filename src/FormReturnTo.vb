@@ -32,7 +32,7 @@ Public Class FormReturnTo
         Catch ex As Exception
             Me.Close()
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
-            MessageBox.Show("Unable to configure the form.", "Error in FormReturnTo", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Unable to configure the form.", "Error in FormReturnTo", MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
     End Sub
 
@@ -67,8 +67,8 @@ Public Class FormReturnTo
     End Function
 
     ''' <summary>
-    ''' Insert adds the step after the selected one (-1 appends); Update changes the selected step
-    ''' in place. Both take the undo copy first. An invalid field keeps the dialog open.
+    ''' Insert adds the step after the selected one (-1 appends); Update replaces the selected step
+    ''' where it stands. Both take the undo copy first. An invalid field keeps the dialog open.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim cmd As cCommand
@@ -78,14 +78,14 @@ Public Class FormReturnTo
 
             gProgram.CopyProgram(gUndoProgram)
             gUndoState = UNDO_STATE.UNDO
+            cmd = New cCommand
+            cmd.CreateReturnToCommandFromForm(cmbDestinationLabel.Text, tbLabel.Text, tbComment.Text)
             If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                cmd = gProgram.GetCommandAtIndex(gSelectedListViewIndex)
-                cmd.CreateReturnToCommandFromForm(cmbDestinationLabel.Text, tbLabel.Text, tbComment.Text)
+                gProgram.RemoveAction(gSelectedListViewIndex)
+                gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
             Else
-                cmd = New cCommand
-                cmd.CreateReturnToCommandFromForm(cmbDestinationLabel.Text, tbLabel.Text, tbComment.Text)
                 gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
-                gReturnToLV.DestinationLabel = cmbDestinationLabel.Text
+                gReturnToLV.CreateReturnToCommandFromForm(cmbDestinationLabel.Text, "", "")
             End If
             Me.Close()
         Catch ex As Exception
