@@ -534,7 +534,6 @@ Public Class cCommManager
             gProgram.ClearProgram()
 
             Dim stepRecords As New List(Of String)
-            Dim steps As New List(Of cCommand)
             For r As Integer = 2 To records.Length - 1
                 stepRecords.Add(records(r))
                 Dim row As Integer = RowOfLine(records(r))
@@ -567,20 +566,9 @@ Public Class cCommManager
                     Case Else
                         Throw New IDEA_Exception("Unknown record in the program: " & records(r), "Exception in cCommManager::RetrieveProgram(): ")
                 End Select
-                steps.Add(stepCmd)
                 gProgram.InsertActionAfter(-1, stepCmd)
             Next
-            ' Inserting re-resolves jumps from labels, which the drive does not keep: put the
-            ' addresses back, then name the labels they point at.
-            For i As Integer = 0 To steps.Count - 1
-                With gProgram.GetCommandAtIndex(i)
-                    .DestinationAddress = steps(i).DestinationAddress
-                    .Input1Address = steps(i).Input1Address
-                    .Input2Address = steps(i).Input2Address
-                    .Input3Address = steps(i).Input3Address
-                    .Input4Address = steps(i).Input4Address
-                End With
-            Next
+            ' The drive keeps addresses, not labels: name the labels they point at.
             gProgram.ResolveLabels()
             gProgramDownloaded = True
         End SyncLock

@@ -75,15 +75,16 @@ Public Class cProgram
         Return gCmdInfo(COMMAND_TYPE.PROGRAM, 2) + StepAddresses()(mSteps.Count) - StepAddresses()(0)
     End Function
 
-    ' Sets the destination address of every jump from the label it names.
+    ' Sets the destination address of every jump from the label it names. A jump that names no label (one
+    ' read from the drive before ResolveLabels) keeps its address.
     Public Sub ResolveAddresses()
         Dim addresses() As Integer = StepAddresses()
         For Each cmd As cCommand In mSteps
-            cmd.DestinationAddress = AddressOfLabel(cmd.DestinationLabel, addresses)
-            cmd.Input1Address = AddressOfLabel(cmd.Input1Label, addresses)
-            cmd.Input2Address = AddressOfLabel(cmd.Input2Label, addresses)
-            cmd.Input3Address = AddressOfLabel(cmd.Input3Label, addresses)
-            cmd.Input4Address = AddressOfLabel(cmd.Input4Label, addresses)
+            cmd.DestinationAddress = AddressOfLabel(cmd.DestinationLabel, cmd.DestinationAddress, addresses)
+            cmd.Input1Address = AddressOfLabel(cmd.Input1Label, cmd.Input1Address, addresses)
+            cmd.Input2Address = AddressOfLabel(cmd.Input2Label, cmd.Input2Address, addresses)
+            cmd.Input3Address = AddressOfLabel(cmd.Input3Label, cmd.Input3Address, addresses)
+            cmd.Input4Address = AddressOfLabel(cmd.Input4Label, cmd.Input4Address, addresses)
         Next
     End Sub
 
@@ -114,9 +115,10 @@ Public Class cProgram
         Return addresses
     End Function
 
-    Private Function AddressOfLabel(ByVal label As String, ByVal addresses() As Integer) As String
+    Private Function AddressOfLabel(ByVal label As String, ByVal address As String, ByVal addresses() As Integer) As String
+        If label = "" Then Return address
         For i As Integer = 0 To mSteps.Count - 1
-            If label <> "" And mSteps(i).Label = label Then Return addresses(i).ToString
+            If mSteps(i).Label = label Then Return addresses(i).ToString
         Next
         Return ""
     End Function
