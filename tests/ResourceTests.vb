@@ -5,10 +5,10 @@ Public Class ResourceTests
     Public Sub FormIsCreatedWithTheIconFromItsResources()
         ' Without FormChooseDrive.resx the designer's GetObject("$this.Icon") throws MissingManifestResourceException.
         Using f As New FormChooseDrive
-            Using bmp As System.Drawing.Bitmap = f.Icon.ToBitmap()
+            Using bmp As Bitmap = f.Icon.ToBitmap()
                 ' The placeholder icon: a blue square with a white centre (src/Resources/app.ico).
-                Assert.Equal(System.Drawing.Color.FromArgb(48, 96, 192).ToArgb(), bmp.GetPixel(1, 1).ToArgb())
-                Assert.Equal(System.Drawing.Color.White.ToArgb(), bmp.GetPixel(bmp.Width \ 2, bmp.Height \ 2).ToArgb())
+                Assert.Equal(Color.FromArgb(48, 96, 192).ToArgb(), bmp.GetPixel(1, 1).ToArgb())
+                Assert.Equal(Color.White.ToArgb(), bmp.GetPixel(bmp.Width \ 2, bmp.Height \ 2).ToArgb())
             End Using
         End Using
     End Sub
