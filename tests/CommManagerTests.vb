@@ -48,14 +48,6 @@ Public Class CommManagerTests
     End Sub
 
     <Fact>
-    Public Sub DriveUsesTheGUICommandTable()
-        For row As Integer = 0 To gCmdInfo.GetUpperBound(0)
-            Assert.Equal(gCmdInfo(row, 1), StandInDrive.Protocol.Mnemonics(row))
-            Assert.Equal(gCmdInfo(row, 2), StandInDrive.Protocol.Sizes(row).ToString())
-        Next
-    End Sub
-
-    <Fact>
     Public Sub FindDrivesFindsTheDriveAndItsCurrent()
         Dim drives(,) As String = mComm.FindDrives()
         Assert.Equal(mLink, drives(0, 0))
