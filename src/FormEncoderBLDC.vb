@@ -71,11 +71,12 @@ Public Class FormEncoderBLDC
                     gCommManager.ExecuteCommand(cmd.GetCommand())
                     BuildCommand(gEncoderConfigLV, "", "")
                 Case ENTRY_MODE.EDIT_ITEM
+                    Dim cmd As New cCommand
+                    BuildCommand(cmd, tbLabel.Text, tbComment.Text)
                     gProgram.CopyProgram(gUndoProgram)
                     gUndoState = UNDO_STATE.UNDO
-                    BuildCommand(gProgram.GetCommandAtIndex(gSelectedListViewIndex), tbLabel.Text, tbComment.Text)
-                    gProgramSaved = False
-                    gProgramDownloaded = False
+                    gProgram.RemoveAction(gSelectedListViewIndex)
+                    gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
                     Me.Close()
                 Case Else
                     Dim cmd As New cCommand
@@ -83,8 +84,6 @@ Public Class FormEncoderBLDC
                     gProgram.CopyProgram(gUndoProgram)
                     gUndoState = UNDO_STATE.UNDO
                     gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
-                    gProgramSaved = False
-                    gProgramDownloaded = False
                     BuildCommand(gEncoderConfigLV, "", "")
                     Me.Close()
             End Select

@@ -63,7 +63,6 @@ Partial Class FormExtend
         Me.tbLabel = New System.Windows.Forms.TextBox
         Me.lblComment = New System.Windows.Forms.Label
         Me.tbComment = New System.Windows.Forms.TextBox
-        Me.btnPlot = New System.Windows.Forms.Button
         Me.btnOK = New System.Windows.Forms.Button
         Me.btnCancel = New System.Windows.Forms.Button
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
@@ -408,21 +407,12 @@ Partial Class FormExtend
         Me.tbComment.Size = New System.Drawing.Size(150, 20)
         Me.tbComment.TabIndex = 39
         '
-        'btnPlot
-        '
-        Me.btnPlot.Location = New System.Drawing.Point(12, 384)
-        Me.btnPlot.Name = "btnPlot"
-        Me.btnPlot.Size = New System.Drawing.Size(75, 23)
-        Me.btnPlot.TabIndex = 40
-        Me.btnPlot.Text = "Plot"
-        Me.btnPlot.UseVisualStyleBackColor = True
-        '
         'btnOK
         '
         Me.btnOK.Location = New System.Drawing.Point(114, 384)
         Me.btnOK.Name = "btnOK"
         Me.btnOK.Size = New System.Drawing.Size(75, 23)
-        Me.btnOK.TabIndex = 41
+        Me.btnOK.TabIndex = 40
         Me.btnOK.Text = "Insert"
         Me.btnOK.UseVisualStyleBackColor = True
         '
@@ -431,7 +421,7 @@ Partial Class FormExtend
         Me.btnCancel.Location = New System.Drawing.Point(195, 384)
         Me.btnCancel.Name = "btnCancel"
         Me.btnCancel.Size = New System.Drawing.Size(75, 23)
-        Me.btnCancel.TabIndex = 42
+        Me.btnCancel.TabIndex = 41
         Me.btnCancel.Text = "Cancel"
         Me.btnCancel.UseVisualStyleBackColor = True
         '
@@ -480,7 +470,6 @@ Partial Class FormExtend
         Me.Controls.Add(Me.tbLabel)
         Me.Controls.Add(Me.lblComment)
         Me.Controls.Add(Me.tbComment)
-        Me.Controls.Add(Me.btnPlot)
         Me.Controls.Add(Me.btnOK)
         Me.Controls.Add(Me.btnCancel)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
@@ -534,7 +523,6 @@ Partial Class FormExtend
     Friend WithEvents tbLabel As System.Windows.Forms.TextBox
     Friend WithEvents lblComment As System.Windows.Forms.Label
     Friend WithEvents tbComment As System.Windows.Forms.TextBox
-    Friend WithEvents btnPlot As System.Windows.Forms.Button
     Friend WithEvents btnOK As System.Windows.Forms.Button
     Friend WithEvents btnCancel As System.Windows.Forms.Button
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip

@@ -121,12 +121,12 @@ Public Class FormExtend
                     gCommManager.ExecuteCommand(cmd.GetCommand())
                     BuildCommand(LastValues(), "", "")
                 Case ENTRY_MODE.EDIT_ITEM
+                    Dim cmd As New cCommand
+                    BuildCommand(cmd, tbLabel.Text, tbComment.Text)
                     gProgram.CopyProgram(gUndoProgram)
                     gUndoState = UNDO_STATE.UNDO
-                    ' The list holds references, so the selected step is rebuilt in place.
-                    BuildCommand(gProgram.GetCommandAtIndex(gSelectedListViewIndex), tbLabel.Text, tbComment.Text)
-                    gProgramSaved = False
-                    gProgramDownloaded = False
+                    gProgram.RemoveAction(gSelectedListViewIndex)
+                    gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
                     Me.Close()
                 Case Else
                     Dim cmd As New cCommand
@@ -134,8 +134,6 @@ Public Class FormExtend
                     gProgram.CopyProgram(gUndoProgram)
                     gUndoState = UNDO_STATE.UNDO
                     gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
-                    gProgramSaved = False
-                    gProgramDownloaded = False
                     BuildCommand(LastValues(), "", "")
                     Me.Close()
             End Select
@@ -145,42 +143,6 @@ Public Class FormExtend
         End Try
     End Sub
 
-    'Description: tells the plotter what type of plot is being used and opens the plot form
-    'Called by: user interaction
-    Private Sub btnPlot_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPlot.Click
-        Try
-            enterButton = BUTTON.PLOT
-            If validateForm() = True Then
-                gPlotData = New cPlotData
-                Select Case mCommandType
-                    Case COMMAND_TYPE.RETRACT
-                        gPlotData.PlotType = cPlotData.PLOT_TYPE.RETRACT
-                        gPlotData.Direction = cPlotData.MOVEMENT_DIRECTION.RETRACT
-                    Case COMMAND_TYPE.MOVETO
-                        gPlotData.PlotType = cPlotData.PLOT_TYPE.MOVE_TO
-                        gPlotData.Direction = cPlotData.MOVEMENT_DIRECTION.EXTEND
-                    Case COMMAND_TYPE.CONTINUOUS_MOVE
-                        gPlotData.PlotType = cPlotData.PLOT_TYPE.CONTINUOUS_MOVE
-                        If cmbDirection.SelectedIndex = 1 Then gPlotData.Direction = cPlotData.MOVEMENT_DIRECTION.RETRACT Else gPlotData.Direction = cPlotData.MOVEMENT_DIRECTION.EXTEND
-                    Case Else
-                        gPlotData.PlotType = cPlotData.PLOT_TYPE.EXTEND
-                        gPlotData.Direction = cPlotData.MOVEMENT_DIRECTION.EXTEND
-                End Select
-                If mCommandType <> COMMAND_TYPE.CONTINUOUS_MOVE Then gPlotData.Distance = Double.Parse(tbDistance.Text)
-                gPlotData.Speed = Double.Parse(tbSpeed.Text)
-                gPlotData.setStartSpeed = Double.Parse(StartSpeedText())
-                gPlotData.setEndSpeed = Double.Parse(EndSpeedText())
-                gPlotData.AccelRate = Double.Parse(tbAccelRate.Text)
-                gPlotData.DecelRate = Double.Parse(tbDecelRate.Text)
-                gPlotData.setStepMode = StepModeIndex()
-                gPlotData.Plot()
-            End If
-        Catch ex As Exception
-            gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
-            MessageBox.Show("An unknown error occurred.  Unable to render plot.", "Error in " & Me.Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
-        End Try
-        If EntryMode = ENTRY_MODE.EDIT_ITEM Then enterButton = BUTTON.UPDATE Else enterButton = BUTTON.INSERT_AFTER
-    End Sub
 #End Region
 
     'Description: lists the step modes in index order, named by the microsteps per full step
@@ -273,7 +235,7 @@ Public Class FormExtend
     End Sub
 
     'Description: validates form entries, marking each field that is out of range
-    'Called by: btnOK_Click, btnPlot_Click
+    'Called by: btnOK_Click
     Private Function validateForm() As Boolean
         Try
             Dim error_in_data As Boolean = False

@@ -78,11 +78,12 @@ Public Class FormImmediateStop
                     gCommManager.ExecuteCommand(cmd.GetCommand())
                     gImmediateStopLV.CreateImmediateStopCommandFromForm(tbDecelCurrent.Text, tbHoldCurrent.Text, tbDelayTime.Text, "", "")
                 Case ENTRY_MODE.EDIT_ITEM
+                    Dim cmd As New cCommand
+                    cmd.CreateImmediateStopCommandFromForm(tbDecelCurrent.Text, tbHoldCurrent.Text, tbDelayTime.Text, tbLabel.Text, tbComment.Text)
                     gProgram.CopyProgram(gUndoProgram)
                     gUndoState = UNDO_STATE.UNDO
-                    gProgram.GetCommandAtIndex(gSelectedListViewIndex).CreateImmediateStopCommandFromForm(tbDecelCurrent.Text, tbHoldCurrent.Text, tbDelayTime.Text, tbLabel.Text, tbComment.Text)
-                    gProgramSaved = False
-                    gProgramDownloaded = False
+                    gProgram.RemoveAction(gSelectedListViewIndex)
+                    gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
                     Me.Close()
                 Case Else
                     Dim cmd As New cCommand
@@ -90,8 +91,6 @@ Public Class FormImmediateStop
                     gProgram.CopyProgram(gUndoProgram)
                     gUndoState = UNDO_STATE.UNDO
                     gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
-                    gProgramSaved = False
-                    gProgramDownloaded = False
                     gImmediateStopLV.CreateImmediateStopCommandFromForm(tbDecelCurrent.Text, tbHoldCurrent.Text, tbDelayTime.Text, "", "")
                     Me.Close()
             End Select

@@ -96,11 +96,12 @@ Public Class FormProgrammableStop
                     gCommManager.ExecuteCommand(cmd.GetCommand())
                     BuildCommand(gProgrammableStopLV, "", "")
                 Case ENTRY_MODE.EDIT_ITEM
+                    Dim cmd As New cCommand
+                    BuildCommand(cmd, tbLabel.Text, tbComment.Text)
                     gProgram.CopyProgram(gUndoProgram)
                     gUndoState = UNDO_STATE.UNDO
-                    BuildCommand(gProgram.GetCommandAtIndex(gSelectedListViewIndex), tbLabel.Text, tbComment.Text)
-                    gProgramSaved = False
-                    gProgramDownloaded = False
+                    gProgram.RemoveAction(gSelectedListViewIndex)
+                    gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
                     Me.Close()
                 Case Else
                     Dim cmd As New cCommand
@@ -108,8 +109,6 @@ Public Class FormProgrammableStop
                     gProgram.CopyProgram(gUndoProgram)
                     gUndoState = UNDO_STATE.UNDO
                     gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
-                    gProgramSaved = False
-                    gProgramDownloaded = False
                     BuildCommand(gProgrammableStopLV, "", "")
                     Me.Close()
             End Select

@@ -68,11 +68,12 @@ Public Class FormSetOutputs
                     gCommManager.ExecuteCommand(cmd.GetCommand())
                     BuildCommand(gSetOutputsLV, "", "")
                 Case ENTRY_MODE.EDIT_ITEM
+                    Dim cmd As New cCommand
+                    BuildCommand(cmd, tbLabel.Text, tbComment.Text)
                     gProgram.CopyProgram(gUndoProgram)
                     gUndoState = UNDO_STATE.UNDO
-                    BuildCommand(gProgram.GetCommandAtIndex(gSelectedListViewIndex), tbLabel.Text, tbComment.Text)
-                    gProgramSaved = False
-                    gProgramDownloaded = False
+                    gProgram.RemoveAction(gSelectedListViewIndex)
+                    gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
                     Me.Close()
                 Case Else
                     Dim cmd As New cCommand
@@ -80,8 +81,6 @@ Public Class FormSetOutputs
                     gProgram.CopyProgram(gUndoProgram)
                     gUndoState = UNDO_STATE.UNDO
                     gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
-                    gProgramSaved = False
-                    gProgramDownloaded = False
                     BuildCommand(gSetOutputsLV, "", "")
                     Me.Close()
             End Select

@@ -67,11 +67,12 @@ Public Class FormSetPosition
                     gCommManager.ExecuteCommand(cmd.GetCommand())
                     gSetPositionLV.CreateSetPositionCommandFromForm(tbPosition.Text, "", "")
                 Case ENTRY_MODE.EDIT_ITEM
+                    Dim cmd As New cCommand
+                    cmd.CreateSetPositionCommandFromForm(tbPosition.Text, tbLabel.Text, tbComment.Text)
                     gProgram.CopyProgram(gUndoProgram)
                     gUndoState = UNDO_STATE.UNDO
-                    gProgram.GetCommandAtIndex(gSelectedListViewIndex).CreateSetPositionCommandFromForm(tbPosition.Text, tbLabel.Text, tbComment.Text)
-                    gProgramSaved = False
-                    gProgramDownloaded = False
+                    gProgram.RemoveAction(gSelectedListViewIndex)
+                    gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
                     Me.Close()
                 Case Else
                     Dim cmd As New cCommand
@@ -79,8 +80,6 @@ Public Class FormSetPosition
                     gProgram.CopyProgram(gUndoProgram)
                     gUndoState = UNDO_STATE.UNDO
                     gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
-                    gProgramSaved = False
-                    gProgramDownloaded = False
                     gSetPositionLV.CreateSetPositionCommandFromForm(tbPosition.Text, "", "")
                     Me.Close()
             End Select
