@@ -226,7 +226,7 @@ Partial Class FormEncoder
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
-        Me.ClientSize = New System.Drawing.Size(284, 263)
+        Me.ClientSize = New System.Drawing.Size(300, 263)
         Me.Controls.Add(Me.chkEncoderEnabled)
         Me.Controls.Add(Me.lblResolution)
         Me.Controls.Add(Me.tbResolution)

@@ -127,7 +127,7 @@ Partial Class FormEncoderBLDC
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
-        Me.ClientSize = New System.Drawing.Size(284, 159)
+        Me.ClientSize = New System.Drawing.Size(300, 159)
         Me.Controls.Add(Me.chkEncoderEnabled)
         Me.Controls.Add(Me.lblResolution)
         Me.Controls.Add(Me.tbResolution)

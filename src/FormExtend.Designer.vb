@@ -429,7 +429,7 @@ Partial Class FormExtend
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
-        Me.ClientSize = New System.Drawing.Size(284, 419)
+        Me.ClientSize = New System.Drawing.Size(300, 419)
         Me.Controls.Add(Me.lblDistance)
         Me.Controls.Add(Me.tbDistance)
         Me.Controls.Add(Me.lblDistanceUnits)

@@ -172,7 +172,7 @@ Partial Class FormImmediateStop
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
-        Me.ClientSize = New System.Drawing.Size(284, 185)
+        Me.ClientSize = New System.Drawing.Size(300, 185)
         Me.Controls.Add(Me.lblDecelCurrent)
         Me.Controls.Add(Me.tbDecelCurrent)
         Me.Controls.Add(Me.lblDecelCurrentUnits)

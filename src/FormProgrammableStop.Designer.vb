@@ -268,7 +268,7 @@ Partial Class FormProgrammableStop
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
-        Me.ClientSize = New System.Drawing.Size(284, 289)
+        Me.ClientSize = New System.Drawing.Size(300, 289)
         Me.Controls.Add(Me.lblStepMode)
         Me.Controls.Add(Me.cmbStepMode)
         Me.Controls.Add(Me.lblEndSpeed)

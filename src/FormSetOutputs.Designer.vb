@@ -172,7 +172,7 @@ Partial Class FormSetOutputs
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
-        Me.ClientSize = New System.Drawing.Size(284, 211)
+        Me.ClientSize = New System.Drawing.Size(300, 211)
         Me.Controls.Add(Me.lblOut1)
         Me.Controls.Add(Me.cmbOut1)
         Me.Controls.Add(Me.lblOut2)

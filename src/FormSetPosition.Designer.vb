@@ -116,7 +116,7 @@ Partial Class FormSetPosition
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
-        Me.ClientSize = New System.Drawing.Size(284, 133)
+        Me.ClientSize = New System.Drawing.Size(300, 133)
         Me.Controls.Add(Me.lblPosition)
         Me.Controls.Add(Me.tbPosition)
         Me.Controls.Add(Me.lblPositionUnits)
