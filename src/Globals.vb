@@ -295,6 +295,7 @@ Public Module Globals
     Public gProgramDownloaded As Boolean = False
     Public gViewString As Boolean = False
     Public gFormIcon As Icon
+    Public gPlotData As cPlotData
     Public gLog As New cLog
     Public gPartNumbers As New StringCollection
     Public gBldcMotors As New StringCollection
