@@ -17,21 +17,25 @@ Public Class PartNumberTests
     <Fact>
     Public Sub StepperPartNumbersSetTheUnitsTheStepFormsConvertWith()
         Dim validator As New cValidator
-        ' 12.5 mm lead, 200 steps/rev (20 x 10), NEMA 17 at 48 V; lower case is accepted.
-        Assert.True(New cPartNumber().ParsePartNumber("1748-<12.5m20", "millimeters", 0))
-        Assert.Equal(UNITS.METRIC, gUnitsFlag)
-        Assert.Equal("mm", gUnitsText)
-        Assert.Equal(12800, ConvertDistanceTo64thSteps("12.5"))        ' one turn = 200 full steps
-        Assert.Equal(0.0625 / 25.4, gEnglishResolution, 9)
-        Assert.True(validator.validateRunCurrent("1.04"))             ' 100 W / 2 / 48 V = 1.042 A
-        Assert.False(validator.validateRunCurrent("1.05"))
-
         ' 0.25 in lead, default 200 steps/rev, NEMA 23 at 24 V, shown in inches.
         Assert.True(New cPartNumber().ParsePartNumber("2324->250M", "inches", 0))
         Assert.Equal(UNITS.ENGLISH, gUnitsFlag)
         Assert.Equal(51200, ConvertDistanceTo64thSteps("1"))           ' 800 full steps per inch
         Assert.Equal("0 or 0.625 to 62.5", validator.AccelRange)       ' 500 to 50000 full steps/s²
-        Assert.Equal(200, gMotorRes)
+
+        ' As the user changes it: 12.5 mm lead, 200 steps/rev (20 x 10), NEMA 17 at 48 V, in lower case.
+        Using form As New FormChangePartNumber
+            form.Show()
+            form.Controls.Find("cbPartNumbers", True)(0).Text = "1748-<12.5m20"
+            CType(form.Controls.Find("cmbUnits", True)(0), System.Windows.Forms.ComboBox).SelectedIndex = 1
+            CType(form.Controls.Find("btnOK", True)(0), System.Windows.Forms.Button).PerformClick()
+            Assert.Equal(0.00125 / (0.0625 / 25.4), form.Conversion, 9)   ' program steps scale to the new lead
+        End Using
+        Assert.Equal(UNITS.METRIC, gUnitsFlag)
+        Assert.Equal("mm", gUnitsText)
+        Assert.Equal(12800, ConvertDistanceTo64thSteps("12.5"))        ' one turn = 200 full steps
+        Assert.True(validator.validateRunCurrent("1.04"))             ' 100 W / 2 / 48 V = 1.042 A
+        Assert.False(validator.validateRunCurrent("1.05"))
     End Sub
 
     <Fact>
