@@ -39,14 +39,15 @@ Public Class cPartNumber
             ' native = length per full step in the part's own unit: mm when metric, else inches
             Dim metric As Boolean, native As Double, flipped As Boolean = False, motorRes As Integer = 200
             If m.Groups(3).Success Then
-                Dim rgs As New FormRGS
-                rgs.Label2.Text = m.Groups(1).Value & m.Groups(2).Value
-                rgs.ShowDialog()
-                ' The dialog has no Cancel; closing it without a valid resolution leaves 0.
-                If rgs.resolution <= 0 Then Return False
-                metric = (rgs.units = UNITS.METRIC)
-                native = If(metric, Math.Round(rgs.resolution * 25.4, 6), rgs.resolution)
-                flipped = rgs.flipped
+                Using rgs As New FormRGS
+                    rgs.Label2.Text = m.Groups(1).Value & m.Groups(2).Value
+                    rgs.ShowDialog()
+                    ' The dialog has no Cancel; closing it without a valid resolution leaves 0.
+                    If rgs.resolution <= 0 Then Return False
+                    metric = (rgs.units = UNITS.METRIC)
+                    native = If(metric, Math.Round(rgs.resolution * 25.4, 6), rgs.resolution)
+                    flipped = rgs.flipped
+                End Using
             Else
                 Dim scale As Double
                 Select Case m.Groups(6).Value
