@@ -402,7 +402,7 @@ Public Class FormChangePartNumberBLDC
 
             'Only validate non-blank fields
             If cbPartLead.Text <> "" Then
-                If validator.validateLead(cbPartLead.Text, selUnits) = False Then
+                If validator.validateLead(cbPartLead.Text, If(selUnits = UNITS.RPS Or selUnits = UNITS.RPM, selUnits, If(ScrewUnits.SelectedIndex = 1, UNITS.METRIC, UNITS.ENGLISH))) = False Then
                     cbPartLead.BackColor = errColor
                     hasError = True
                 End If

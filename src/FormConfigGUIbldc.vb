@@ -424,7 +424,7 @@ Public Class FormConfigGUIbldc
             Me.cbPartPoleCount.BackColor = origColor
 
             If Me.cbPartLead.Text <> "" Then
-                If validator.validateLead(Me.cbPartLead.Text, unitType) = False Then
+                If validator.validateLead(Me.cbPartLead.Text, If(unitType = UNITS.RPS Or unitType = UNITS.RPM, unitType, If(ScrewUnits.SelectedIndex = 1, UNITS.METRIC, UNITS.ENGLISH))) = False Then
                     Me.cbPartLead.BackColor = errColor
                     FoundError = True
                 End If
