@@ -34,10 +34,12 @@ Partial Public Class FormMain
 
 #End Region
 
-    Private Sub DisplayTableOfContentsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DisplayTableOfContentsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DisplayTableOfContentsToolStripMenuItem1.Click
         Dim toc As New FormShowTOC()
 
         toc.ShowDialog()
+        ' programs removed in the dialog leave the Programs menu and the combobox
+        RefreshTOC()
 
     End Sub
 
