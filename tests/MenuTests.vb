@@ -242,7 +242,7 @@ Public Class MenuTests
                 pages += 1
                 stepLines += TextLines(sheet) - 1
             End Using
-        Loop While args.HasMorePages
+        Loop While args.HasMorePages And pages < 10
         Assert.True(pages > 1)
         Assert.Equal(90, stepLines)
     End Sub
