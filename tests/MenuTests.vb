@@ -196,6 +196,19 @@ Public Class MenuTests
     End Sub
 
     <Fact>
+    Public Sub PlotShowsTheSelectedMoveInTheUnitsItWasEntered()
+        Dim extend As New cCommand
+        extend.CreateIndexCommandFromForm("3", "10", 2, "0", "0", "100", "100", 0, 0, "1", "0.5", "0", "", "", COMMAND_TYPE.EXTEND, "", "")
+        gProgram.InsertActionAfter(-1, extend)
+        gSelectedListViewIndex = 0
+        Invoke(Find(Of System.Windows.Forms.Button)(mMain, "btnPlot"), "OnClick", EventArgs.Empty)
+        Dim plot As Form = Application.OpenForms.OfType(Of FormPlot)().Single()
+        plot.Close()
+        Assert.Equal(3.0, gPlotData.Distance, 6)
+        Assert.Equal(10.0, gPlotData.Speed, 6)
+    End Sub
+
+    <Fact>
     Public Sub AutosaveTickWritesWhatRecoverAutosaveReadsBack()
         Dim dataHome As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", dataHome)
