@@ -183,6 +183,7 @@ Public Class MenuTests
         mMain.AddTOCToCombobox()
         Find(Of ComboBox)(mMain, "cmbProgramToRun").SelectedIndex = 0
         ' the window is not shown, so its buttons are clicked through their Click event
+        Invoke(Find(Of System.Windows.Forms.Button)(mMain, "btnSingleStep"), "OnClick", EventArgs.Empty)
         Invoke(Find(Of System.Windows.Forms.Button)(mMain, "btnStartDebug"), "OnClick", EventArgs.Empty)
         Invoke(Find(Of System.Windows.Forms.Button)(mMain, "btnSingleStep"), "OnClick", EventArgs.Empty)
 
@@ -191,8 +192,9 @@ Public Class MenuTests
         gCommManager.SendCommand(io.GetCommand())
         Assert.Equal("1", gCommManager.ReadResponse(RESPONSE.READ_IO, "#" & vbCr, 500).Split(","c)(1))
         Dim lines() As String = Find(Of TextBox)(mMain, "tbDebug").Lines
-        Assert.Contains("outputs 0000, debugging", lines(0))
-        Assert.Contains("outputs 1000, debugging", lines(1))
+        Assert.Contains("refused by the drive (error 7)", lines(0))   ' not in debug mode yet
+        Assert.Contains("outputs 0000, debugging", lines(1))
+        Assert.Contains("outputs 1000, debugging", lines(2))
     End Sub
 
     <Fact>
