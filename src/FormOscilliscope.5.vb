@@ -38,6 +38,7 @@ Partial Public Class FormOscilliscope
         ' The series are cleared only after validation passes, so a rejected click leaves the
         ' previous trace on screen. Every run rebuilds its series from scratch below.
         Chart1.Series.Clear()
+        LogData.Clear()
 
         btnExecute.Text = "Collecting Data"
         ' The button is disabled before any command goes out, so it cannot start another run while
