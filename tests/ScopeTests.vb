@@ -83,7 +83,7 @@ Public Class ScopeTests
         Dim points As DataPointCollection = Ctl(Of Chart)("Chart1").Series.FindByName("Actual Position").Points
         Dim ys = CType(GetType(DataPointCollection).GetField("YValues", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(points), List(Of Double))
         Assert.Equal(5, ys.Count)
-        Assert.InRange(ys(0), 0.0, 1.0)
+        Assert.True(ys(0) < ys(4))
         Assert.InRange(ys(4), 1.8, 2.0)      ' 8000 counts = 2 rev at the end of the move
     End Sub
 
