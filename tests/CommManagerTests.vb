@@ -1,8 +1,3 @@
-Imports System.Diagnostics
-Imports System.IO
-Imports Xunit
-Imports IDEA_GUI
-
 ''' <summary>
 ''' cCommManager against the stand-in drive (stubs/drive) on a pseudo-terminal. Each test starts its
 ''' own drive, linked at a path under /tmp. The test process needs LD_PRELOAD of stubs/libptyshim.so
@@ -11,14 +6,11 @@ Imports IDEA_GUI
 Public Class CommManagerTests
     Implements IDisposable
 
-    Private ReadOnly mDrive As Process
-    Private ReadOnly mLink As String = "/tmp/idea-drive-" & Guid.NewGuid().ToString("N")
+    Private ReadOnly mDrive As New TestDrive
+    Private ReadOnly mLink As String = mDrive.Link
     Private ReadOnly mComm As New cCommManager
 
     Public Sub New()
-        Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Drive.exe")
-        mDrive = Process.Start(New ProcessStartInfo("mono", """" & exe & """ " & mLink) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        mDrive.StandardOutput.ReadLine()   ' the drive prints its link once it is there
         Environment.SetEnvironmentVariable("IDEA_GUI_PORTS", mLink)
         gDriveName = ""
         gCommMode = 0
@@ -28,9 +20,7 @@ Public Class CommManagerTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         mComm.CloseCommunications()
-        If Not mDrive.HasExited Then mDrive.Kill()
-        mDrive.WaitForExit()
-        File.Delete(mLink)
+        mDrive.Dispose()
     End Sub
 
     Private Function Ask(ByVal cmd As cCommand, ByVal slot As RESPONSE) As String
@@ -142,8 +132,7 @@ Public Class CommManagerTests
     <Fact>
     Public Sub WithNoDriveTOCFailsAndAbortIsQuiet()
         mComm.InitializeCommunications(mLink)
-        mDrive.Kill()
-        mDrive.WaitForExit()
+        mDrive.Stop()
         Assert.Throws(Of IndexOutOfRangeException)(Function() mComm.GetTOC())
         mComm.SendAbort()
     End Sub

@@ -1,5 +1,3 @@
-Imports System.Windows.Forms
-
 ' The flow and configuration step dialogs as FormMain opens them: NEW_ITEM inserts after
 ' gSelectedListViewIndex, EDIT_ITEM changes the selected step. Shown modeless so the test can click.
 Public Class FlowFormTests

@@ -1,5 +1,4 @@
-' FormMain's layout as FormMain.resx and FormMain_Load make it. Kept out of the build (tests/IDEAGUI.Tests.vbproj)
-' until FormMain compiles.
+' FormMain's layout as FormMain.resx and FormMain_Load make it.
 Public Class FormMainLayoutTests
 
     ' A control's bounds in the form's client coordinates (the designer fields are Friend, so by Name).

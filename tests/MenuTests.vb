@@ -1,4 +1,3 @@
-Imports System.Diagnostics
 Imports System.Drawing.Printing
 Imports System.Reflection
 
@@ -11,15 +10,12 @@ Imports System.Reflection
 Public Class MenuTests
     Implements IDisposable
 
-    Private ReadOnly mLink As String = "/tmp/idea-menus-" & Guid.NewGuid().ToString("N")
-    Private ReadOnly mDrive As Process
+    Private ReadOnly mDrive As New TestDrive
+    Private ReadOnly mLink As String = mDrive.Link
     Private ReadOnly mMain As New FormMain
     Private ReadOnly mMessages As New List(Of String)
 
     Public Sub New()
-        Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Drive.exe")
-        mDrive = Process.Start(New ProcessStartInfo("mono", """" & exe & """ " & mLink) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        mDrive.StandardOutput.ReadLine()   ' the drive prints its link once it is there
         BLDCmode = False
         gDriveName = ""
         gCommMode = 0
@@ -36,9 +32,7 @@ Public Class MenuTests
         gCommManager.CloseCommunications()
         gDriveAttached = False
         mMain.Dispose()
-        If Not mDrive.HasExited Then mDrive.Kill()
-        mDrive.WaitForExit()
-        File.Delete(mLink)
+        mDrive.Dispose()
     End Sub
 
     Private Shared Function Invoke(ByVal target As Object, ByVal method As String, ParamArray args() As Object) As Object

@@ -1,9 +1,3 @@
-Imports System.Diagnostics
-Imports System.Drawing
-Imports System.Windows.Forms
-Imports Xunit
-Imports IDEA_GUI
-
 ''' <summary>
 ''' The step dialogs that also run immediately (issue 6), opened as FormMain opens them (EntryMode,
 ''' then shown) and driven through their own fields and action button. A stepper in full-step units:
@@ -32,23 +26,19 @@ Public Class MotionFormTests
         Field(Of System.Windows.Forms.Button)(f, "btnOK").PerformClick()
     End Sub
 
-    ' Starts the stand-in drive and connects gCommManager to it; returns the drive's process.
-    Private Shared Function ConnectDrive(ByVal link As String) As Process
-        Dim exe As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Drive.exe")
-        Dim drive As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """ " & link) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        drive.StandardOutput.ReadLine()   ' the drive prints its link once it is there
+    ' Starts the stand-in drive and connects gCommManager to it.
+    Private Shared Function ConnectDrive() As TestDrive
+        Dim drive As New TestDrive
         gDriveName = ""
         gCommMode = 0
         gCommManager = New cCommManager
-        gCommManager.InitializeCommunications(link)
+        gCommManager.InitializeCommunications(drive.Link)
         Return drive
     End Function
 
-    Private Shared Sub Disconnect(ByVal drive As Process, ByVal link As String)
+    Private Shared Sub Disconnect(ByVal drive As TestDrive)
         gCommManager.CloseCommunications()
-        If Not drive.HasExited Then drive.Kill()
-        drive.WaitForExit()
-        IO.File.Delete(link)
+        drive.Dispose()
     End Sub
 
     Private Shared Function Ask(ByVal cmd As cCommand, ByVal slot As RESPONSE) As String
@@ -118,8 +108,7 @@ Public Class MotionFormTests
 
     <Fact>
     Public Sub AnExtendExecutedImmediatelyMovesTheDrive()
-        Dim link As String = "/tmp/idea-drive-" & Guid.NewGuid().ToString("N")
-        Dim drive As Process = ConnectDrive(link)
+        Dim drive As TestDrive = ConnectDrive()
         Try
             Dim ext As New FormExtend
             ext.EntryMode = ENTRY_MODE.EXECUTE_ITEM
@@ -140,14 +129,13 @@ Public Class MotionFormTests
             Assert.Equal(20 * 64L, position)
             Assert.Equal(0, gProgram.GetListSize())
         Finally
-            Disconnect(drive, link)
+            Disconnect(drive)
         End Try
     End Sub
 
     <Fact>
     Public Sub SetOutputsLevelsGiveTheOutputByteTheDriveApplies()
-        Dim link As String = "/tmp/idea-drive-" & Guid.NewGuid().ToString("N")
-        Dim drive As Process = ConnectDrive(link)
+        Dim drive As TestDrive = ConnectDrive()
         Try
             Dim so As New FormSetOutputs
             so.EntryMode = ENTRY_MODE.EXECUTE_ITEM
@@ -166,7 +154,7 @@ Public Class MotionFormTests
             Next
             so.Close()
         Finally
-            Disconnect(drive, link)
+            Disconnect(drive)
         End Try
     End Sub
 

@@ -1,4 +1,3 @@
-Imports System.Diagnostics
 Imports System.Reflection
 Imports System.Windows.Forms.DataVisualization.Charting
 
@@ -9,14 +8,11 @@ Imports System.Windows.Forms.DataVisualization.Charting
 Public Class ScopeTests
     Implements IDisposable
 
-    Private ReadOnly mDrive As Process
-    Private ReadOnly mLink As String = "/tmp/idea-scope-" & Guid.NewGuid().ToString("N")
+    Private ReadOnly mDrive As New TestDrive(5000)
+    Private ReadOnly mLink As String = mDrive.Link
     Private ReadOnly mForm As FormOscilliscope
 
     Public Sub New()
-        Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Drive.exe")
-        mDrive = Process.Start(New ProcessStartInfo("mono", """" & exe & """ " & mLink & " 5000") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        mDrive.StandardOutput.ReadLine()
         gDriveName = ""
         gCommMode = 0
         BLDCmode = True
@@ -34,9 +30,7 @@ Public Class ScopeTests
     Public Sub Dispose() Implements IDisposable.Dispose
         mForm.Close()
         gCommManager.CloseCommunications()
-        If Not mDrive.HasExited Then mDrive.Kill()
-        mDrive.WaitForExit()
-        File.Delete(mLink)
+        mDrive.Dispose()
     End Sub
 
     Private Function Ctl(Of T As Control)(ByVal name As String) As T

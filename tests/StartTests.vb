@@ -1,6 +1,3 @@
-Imports System.Diagnostics
-Imports System.Windows.Forms
-
 ''' <summary>
 ''' FormMain from its start: the start-up dialogs are answered as a user would, from a timer that runs
 ''' inside their modal loops, offline and against the stand-in drive (stubs/drive) on a pseudo-terminal.
@@ -9,8 +6,7 @@ Public Class StartTests
     Implements IDisposable
 
     Private Const PART_NUMBER As String = "1748-<12.5M20"
-    Private ReadOnly mLink As String = "/tmp/idea-start-" & Guid.NewGuid().ToString("N")
-    Private mDrive As Process
+    Private mDrive As TestDrive
     Private mMain As FormMain
     Private mAnswerer As Timer
 
@@ -25,11 +21,7 @@ Public Class StartTests
         mAnswerer.Dispose()
         mMain.Dispose()
         gCommManager.CloseCommunications()
-        If mDrive IsNot Nothing Then
-            mDrive.Kill()
-            mDrive.WaitForExit()
-            IO.File.Delete(mLink)
-        End If
+        If mDrive IsNot Nothing Then mDrive.Dispose()
     End Sub
 
     ' Answers each dialog that opens over FormMain; message boxes are closed.
@@ -86,10 +78,9 @@ Public Class StartTests
     <Fact>
     Public Sub WithTheDriveTheStartLeadsToTheRealtimeViewWithItsPrograms()
         ' The drive holds one program, a long wait, before the program starts.
-        mDrive = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Drive.exe") & """ " & mLink) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        mDrive.StandardOutput.ReadLine()
+        mDrive = New TestDrive
         Dim loader As New cCommManager
-        loader.InitializeCommunications(mLink)
+        loader.InitializeCommunications(mDrive.Link)
         Dim wait As New cCommand
         wait.CreateWaitCommandFromForm("5", "", "")
         gProgram.InsertActionAfter(-1, wait)
@@ -97,7 +88,7 @@ Public Class StartTests
         Assert.True(loader.SendProgram())
         loader.CloseCommunications()
         gProgram = New cProgram
-        Environment.SetEnvironmentVariable("IDEA_GUI_PORTS", mLink)
+        Environment.SetEnvironmentVariable("IDEA_GUI_PORTS", mDrive.Link)
 
         StartMain()
         Assert.True(gDriveAttached)
