@@ -1,6 +1,7 @@
 ''' <summary>
 ''' Adds (NEW_ITEM) or edits (EDIT_ITEM) an Abort step, which carries only a label and a
-''' comment.
+''' comment. FormFinish, FormReset, FormReturn and FormComment reuse its layout and code: they
+''' only set mCommandType (and their Name and Text).
 ''' </summary>
 Public Class FormAbort
 
@@ -8,6 +9,7 @@ Public Class FormAbort
     Dim origColor As Color                          ' enables background color to be reset after error
     Dim errColor As Color                           ' set color of background upon error
     Dim enterButton As BUTTON                       ' the button btnOK and the Enter key stand for
+    Protected mCommandType As COMMAND_TYPE = COMMAND_TYPE.ABORT
 
     Private Sub FormAbort_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.CenterToParent()
@@ -16,72 +18,55 @@ Public Class FormAbort
             origColor = tbLabel.BackColor
             errColor = Color.LightSalmon
 
+            Dim cmd As cCommand = StartEntry(EntryMode, Nothing, btnOK, btnCancel, tbLabel, tbComment, enterButton)
             If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                Dim cmd As cCommand = gProgram.GetCommandAtIndex(gSelectedListViewIndex)
                 tbLabel.Text = cmd.Label
                 tbComment.Text = cmd.Comment
-                btnOK.Text = "Update"
-                enterButton = BUTTON.UPDATE
-            Else
-                btnOK.Text = "Insert"
-                enterButton = BUTTON.INSERT_AFTER
             End If
         Catch ex As Exception
             Me.Close()
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
-            MessageBox.Show("Unable to configure the form.", "Error in FormAbort", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+            MessageBox.Show("Unable to configure the form.", "Error in " & Me.Name, MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
     End Sub
 
     Private Function validateForm() As Boolean
-        Dim validation As New cValidator
         Dim error_in_data As Boolean = False
 
         Try
             tbLabel.BackColor = origColor
             tbComment.BackColor = origColor
 
-            If Not validation.validateLabel(tbLabel.Text, enterButton) Then
-                tbLabel.BackColor = errColor
-                error_in_data = True
-            End If
-            If Not validation.validateComment(tbComment.Text) Then
-                tbComment.BackColor = errColor
-                error_in_data = True
-            End If
+            CheckLabelAndComment(tbLabel, tbComment, enterButton, errColor, error_in_data)
         Catch ex As Exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
-            MessageBox.Show("An error occurred during validation, please verify all fields and resubmit.", "Error in FormAbort", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("An error occurred during validation, please verify all fields and resubmit.", "Error in " & Me.Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
 
         Return Not error_in_data
     End Function
 
-    ''' <summary>
-    ''' Insert adds the step after the selected one (-1 appends); Update replaces the selected step
-    ''' where it stands. Both take the undo copy first. An invalid field keeps the dialog open.
-    ''' </summary>
+    ' An invalid field keeps the dialog open; SaveStep inserts or replaces the step.
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim cmd As cCommand
 
         Try
             If validateForm() = False Then Exit Sub
 
-            gProgram.CopyProgram(gUndoProgram)
-            gUndoState = UNDO_STATE.UNDO
             cmd = New cCommand
-            cmd.CreateAbortCommandFromForm(tbLabel.Text, tbComment.Text)
-            If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                gProgram.RemoveAction(gSelectedListViewIndex)
-                gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
-            Else
-                gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
-            End If
+            Select Case mCommandType
+                Case COMMAND_TYPE.FINISH : cmd.CreateFinishCommandFromForm(tbLabel.Text, tbComment.Text)
+                Case COMMAND_TYPE.RESET_CMD : cmd.CreateResetCommandFromForm(tbLabel.Text, tbComment.Text)
+                Case COMMAND_TYPE.RETURN_CMD : cmd.CreateReturnCommandFromForm(tbLabel.Text, tbComment.Text)
+                Case COMMAND_TYPE.NOOP : cmd.CreateNoOpCommandFromForm(tbLabel.Text, tbComment.Text)
+                Case Else : cmd.CreateAbortCommandFromForm(tbLabel.Text, tbComment.Text)
+            End Select
+            SaveStep(cmd, EntryMode)
             Me.Close()
         Catch ex As Exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
-            MessageBox.Show("An error occurred when attempting to save the program step.", "Error in FormAbort", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("An error occurred when attempting to save the program step.", "Error in " & Me.Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -26,29 +26,14 @@ Public Class FormEncoder
             lblDeadBandUnits.Text = gUnitsText
 
             ' The stall interrupt can jump to any labelled step of the program.
-            For i As Integer = 0 To gProgram.GetListSize() - 1
-                If gProgram.GetCommandAtIndex(i).Label <> "" Then cmbDestinationLabel.Items.Add(gProgram.GetCommandAtIndex(i).Label)
-            Next
+            FillDestinationLabels(cmbDestinationLabel, "", False)
 
-            Select Case EntryMode
-                Case ENTRY_MODE.EDIT_ITEM
-                    btnOK.Text = "Update"
-                    enterButton = BUTTON.UPDATE
-                    LoadValues(gProgram.GetCommandAtIndex(gSelectedListViewIndex))
-                Case ENTRY_MODE.EXECUTE_ITEM
-                    btnOK.Text = "Execute"
-                    btnCancel.Text = "Close"
-                    tbLabel.Enabled = False
-                    tbComment.Enabled = False
-                    LoadValues(gEncoderConfigLV)
-                    ' Outside a program there is no label to jump to.
-                    cmbPriority.SelectedIndex = PRIORITY_OFF
-                    cmbPriority.Enabled = False
-                Case Else
-                    btnOK.Text = "Insert"
-                    enterButton = BUTTON.INSERT_AFTER
-                    LoadValues(gEncoderConfigLV)
-            End Select
+            LoadValues(StartEntry(EntryMode, gEncoderConfigLV, btnOK, btnCancel, tbLabel, tbComment, enterButton))
+            If EntryMode = ENTRY_MODE.EXECUTE_ITEM Then
+                ' Outside a program there is no label to jump to.
+                cmbPriority.SelectedIndex = PRIORITY_OFF
+                cmbPriority.Enabled = False
+            End If
             UpdateEnabled()
 
             ' Setup mouse-over hints.
@@ -95,21 +80,11 @@ Public Class FormEncoder
                     BuildCommand(cmd, "", "")
                     gCommManager.ExecuteCommand(cmd.GetCommand())
                     BuildCommand(gEncoderConfigLV, "", "")
-                Case ENTRY_MODE.EDIT_ITEM
-                    Dim cmd As New cCommand
-                    BuildCommand(cmd, tbLabel.Text, tbComment.Text)
-                    gProgram.CopyProgram(gUndoProgram)
-                    gUndoState = UNDO_STATE.UNDO
-                    gProgram.RemoveAction(gSelectedListViewIndex)
-                    gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
-                    Me.Close()
                 Case Else
                     Dim cmd As New cCommand
                     BuildCommand(cmd, tbLabel.Text, tbComment.Text)
-                    gProgram.CopyProgram(gUndoProgram)
-                    gUndoState = UNDO_STATE.UNDO
-                    gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
-                    BuildCommand(gEncoderConfigLV, "", "")
+                    SaveStep(cmd, EntryMode)
+                    If EntryMode <> ENTRY_MODE.EDIT_ITEM Then BuildCommand(gEncoderConfigLV, "", "")
                     Me.Close()
             End Select
         Catch ex As Exception
@@ -164,24 +139,14 @@ Public Class FormEncoder
         cmbDestinationLabel.BackColor = origColor
 
         If chkEncoderEnabled.Checked Then
-            CheckField(validation.validateResolution(tbResolution.Text), tbResolution, error_in_data)
-            If chkDeadBand.Checked Then CheckField(validation.validateDeadBand(tbDeadBand.Text), tbDeadBand, error_in_data)
-            CheckField(validation.validateAttempts(tbStallHunts.Text, chkStall.Checked), tbStallHunts, error_in_data)
-            If chkStall.Checked And Priority() < 10 Then CheckField(validation.validateDestinationLabel(cmbDestinationLabel.Text), cmbDestinationLabel, error_in_data)
+            CheckField(validation.validateResolution(tbResolution.Text), tbResolution, errColor, error_in_data)
+            If chkDeadBand.Checked Then CheckField(validation.validateDeadBand(tbDeadBand.Text), tbDeadBand, errColor, error_in_data)
+            CheckField(validation.validateAttempts(tbStallHunts.Text, chkStall.Checked), tbStallHunts, errColor, error_in_data)
+            If chkStall.Checked And Priority() < 10 Then CheckField(validation.validateDestinationLabel(cmbDestinationLabel.Text), cmbDestinationLabel, errColor, error_in_data)
         End If
-        If tbLabel.Enabled Then
-            CheckField(validation.validateLabel(tbLabel.Text, enterButton), tbLabel, error_in_data)
-            CheckField(validation.validateComment(tbComment.Text), tbComment, error_in_data)
-        End If
+        CheckLabelAndComment(tbLabel, tbComment, enterButton, errColor, error_in_data)
 
         Return Not error_in_data
     End Function
-
-    Private Sub CheckField(ByVal valid As Boolean, ByVal field As Control, ByRef error_in_data As Boolean)
-        If Not valid Then
-            field.BackColor = errColor
-            error_in_data = True
-        End If
-    End Sub
 
 End Class

@@ -24,22 +24,7 @@ Public Class FormEncoderBLDC
             errColor = Color.LightSalmon
             Me.Icon = gFormIcon
 
-            Select Case EntryMode
-                Case ENTRY_MODE.EDIT_ITEM
-                    btnOK.Text = "Update"
-                    enterButton = BUTTON.UPDATE
-                    LoadValues(gProgram.GetCommandAtIndex(gSelectedListViewIndex))
-                Case ENTRY_MODE.EXECUTE_ITEM
-                    btnOK.Text = "Execute"
-                    btnCancel.Text = "Close"
-                    tbLabel.Enabled = False
-                    tbComment.Enabled = False
-                    LoadValues(gEncoderConfigLV)
-                Case Else
-                    btnOK.Text = "Insert"
-                    enterButton = BUTTON.INSERT_AFTER
-                    LoadValues(gEncoderConfigLV)
-            End Select
+            LoadValues(StartEntry(EntryMode, gEncoderConfigLV, btnOK, btnCancel, tbLabel, tbComment, enterButton))
 
             Me.ToolTip1.SetToolTip(tbResolution, validation.ResolutionRange)
         Catch ex As Exception
@@ -70,21 +55,11 @@ Public Class FormEncoderBLDC
                     BuildCommand(cmd, "", "")
                     gCommManager.ExecuteCommand(cmd.GetCommand())
                     BuildCommand(gEncoderConfigLV, "", "")
-                Case ENTRY_MODE.EDIT_ITEM
-                    Dim cmd As New cCommand
-                    BuildCommand(cmd, tbLabel.Text, tbComment.Text)
-                    gProgram.CopyProgram(gUndoProgram)
-                    gUndoState = UNDO_STATE.UNDO
-                    gProgram.RemoveAction(gSelectedListViewIndex)
-                    gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
-                    Me.Close()
                 Case Else
                     Dim cmd As New cCommand
                     BuildCommand(cmd, tbLabel.Text, tbComment.Text)
-                    gProgram.CopyProgram(gUndoProgram)
-                    gUndoState = UNDO_STATE.UNDO
-                    gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
-                    BuildCommand(gEncoderConfigLV, "", "")
+                    SaveStep(cmd, EntryMode)
+                    If EntryMode <> ENTRY_MODE.EDIT_ITEM Then BuildCommand(gEncoderConfigLV, "", "")
                     Me.Close()
             End Select
         Catch ex As Exception
@@ -118,16 +93,7 @@ Public Class FormEncoderBLDC
             tbResolution.BackColor = errColor
             error_in_data = True
         End If
-        If tbLabel.Enabled Then
-            If Not validation.validateLabel(tbLabel.Text, enterButton) Then
-                tbLabel.BackColor = errColor
-                error_in_data = True
-            End If
-            If Not validation.validateComment(tbComment.Text) Then
-                tbComment.BackColor = errColor
-                error_in_data = True
-            End If
-        End If
+        CheckLabelAndComment(tbLabel, tbComment, enterButton, errColor, error_in_data)
 
         Return Not error_in_data
     End Function

@@ -63,22 +63,7 @@ Public Class FormExtend
                 Label12.Text = "Decel Current"
             End If
 
-            Select Case EntryMode
-                Case ENTRY_MODE.EDIT_ITEM
-                    btnOK.Text = "Update"
-                    enterButton = BUTTON.UPDATE
-                    LoadValues(gProgram.GetCommandAtIndex(gSelectedListViewIndex))
-                Case ENTRY_MODE.EXECUTE_ITEM
-                    btnOK.Text = "Execute"
-                    btnCancel.Text = "Close"
-                    tbLabel.Enabled = False
-                    tbComment.Enabled = False
-                    LoadValues(LastValues())
-                Case Else
-                    btnOK.Text = "Insert"
-                    enterButton = BUTTON.INSERT_AFTER
-                    LoadValues(LastValues())
-            End Select
+            LoadValues(StartEntry(EntryMode, LastValues(), btnOK, btnCancel, tbLabel, tbComment, enterButton))
 
             ' Setup mouse-over hints.
             Me.ToolTip1.SetToolTip(tbDistance, validation.DistanceRange)
@@ -120,21 +105,11 @@ Public Class FormExtend
                     BuildCommand(cmd, "", "")
                     gCommManager.ExecuteCommand(cmd.GetCommand())
                     BuildCommand(LastValues(), "", "")
-                Case ENTRY_MODE.EDIT_ITEM
-                    Dim cmd As New cCommand
-                    BuildCommand(cmd, tbLabel.Text, tbComment.Text)
-                    gProgram.CopyProgram(gUndoProgram)
-                    gUndoState = UNDO_STATE.UNDO
-                    gProgram.RemoveAction(gSelectedListViewIndex)
-                    gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
-                    Me.Close()
                 Case Else
                     Dim cmd As New cCommand
                     BuildCommand(cmd, tbLabel.Text, tbComment.Text)
-                    gProgram.CopyProgram(gUndoProgram)
-                    gUndoState = UNDO_STATE.UNDO
-                    gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
-                    BuildCommand(LastValues(), "", "")
+                    SaveStep(cmd, EntryMode)
+                    If EntryMode <> ENTRY_MODE.EDIT_ITEM Then BuildCommand(LastValues(), "", "")
                     Me.Close()
             End Select
         Catch ex As Exception
@@ -247,28 +222,25 @@ Public Class FormExtend
 
             If mCommandType <> COMMAND_TYPE.CONTINUOUS_MOVE Then
                 If mCommandType = COMMAND_TYPE.MOVETO Then
-                    CheckField(validation.validatePosition(tbDistance.Text), tbDistance, error_in_data)
+                    CheckField(validation.validatePosition(tbDistance.Text), tbDistance, errColor, error_in_data)
                 Else
-                    CheckField(validation.validateDistance(tbDistance.Text), tbDistance, error_in_data)
+                    CheckField(validation.validateDistance(tbDistance.Text), tbDistance, errColor, error_in_data)
                 End If
             End If
-            CheckField(validation.validateSpeed(tbSpeed.Text, stepMode), tbSpeed, error_in_data)
-            CheckField(validation.validateAccelRate(tbAccelRate.Text), tbAccelRate, error_in_data)
-            CheckField(validation.validateDecelRate(tbDecelRate.Text), tbDecelRate, error_in_data)
-            CheckField(validation.validateRunCurrent(tbRunCurrent.Text), tbRunCurrent, error_in_data)
-            CheckField(validation.validateHoldCurrent(tbHoldCurrent.Text), tbHoldCurrent, error_in_data)
+            CheckField(validation.validateSpeed(tbSpeed.Text, stepMode), tbSpeed, errColor, error_in_data)
+            CheckField(validation.validateAccelRate(tbAccelRate.Text), tbAccelRate, errColor, error_in_data)
+            CheckField(validation.validateDecelRate(tbDecelRate.Text), tbDecelRate, errColor, error_in_data)
+            CheckField(validation.validateRunCurrent(tbRunCurrent.Text), tbRunCurrent, errColor, error_in_data)
+            CheckField(validation.validateHoldCurrent(tbHoldCurrent.Text), tbHoldCurrent, errColor, error_in_data)
             If BLDCmode Then
-                CheckField(validation.validateBLDCrampCurrent(tbAcceli.Text), tbAcceli, error_in_data)
-                CheckField(validation.validateBLDCrampCurrent(tbDeceli.Text), tbDeceli, error_in_data)
+                CheckField(validation.validateBLDCrampCurrent(tbAcceli.Text), tbAcceli, errColor, error_in_data)
+                CheckField(validation.validateBLDCrampCurrent(tbDeceli.Text), tbDeceli, errColor, error_in_data)
             Else
-                CheckField(validation.validateStartSpeed(tbStartSpeed.Text, stepMode, tbSpeed.Text), tbStartSpeed, error_in_data)
-                CheckField(validation.validateEndSpeed(tbEndSpeed.Text, stepMode, tbSpeed.Text), tbEndSpeed, error_in_data)
-                CheckField(validation.validateDelayTime(tbDelayTime.Text), tbDelayTime, error_in_data)
+                CheckField(validation.validateStartSpeed(tbStartSpeed.Text, stepMode, tbSpeed.Text), tbStartSpeed, errColor, error_in_data)
+                CheckField(validation.validateEndSpeed(tbEndSpeed.Text, stepMode, tbSpeed.Text), tbEndSpeed, errColor, error_in_data)
+                CheckField(validation.validateDelayTime(tbDelayTime.Text), tbDelayTime, errColor, error_in_data)
             End If
-            If tbLabel.Enabled Then
-                CheckField(validation.validateLabel(tbLabel.Text, enterButton), tbLabel, error_in_data)
-                CheckField(validation.validateComment(tbComment.Text), tbComment, error_in_data)
-            End If
+            CheckLabelAndComment(tbLabel, tbComment, enterButton, errColor, error_in_data)
 
             Return Not error_in_data
         Catch ex As Exception
@@ -277,12 +249,5 @@ Public Class FormExtend
             Return False
         End Try
     End Function
-
-    Private Sub CheckField(ByVal valid As Boolean, ByVal tb As TextBox, ByRef error_in_data As Boolean)
-        If Not valid Then
-            tb.BackColor = errColor
-            error_in_data = True
-        End If
-    End Sub
 
 End Class

@@ -1,6 +1,7 @@
 ''' <summary>
 ''' Adds (NEW_ITEM) or edits (EDIT_ITEM) a Go To step. The destination is picked from the labels
-''' the program holds; the step stores the label and cProgram resolves its address.
+''' the program holds; the step stores the label and cProgram resolves its address. FormGoToSub
+''' and FormReturnTo reuse its layout and code: they only set mCommandType (and their Name and Text).
 ''' </summary>
 Public Class FormGoTo
 
@@ -8,6 +9,7 @@ Public Class FormGoTo
     Dim origColor As Color                          ' enables background color to be reset after error
     Dim errColor As Color                           ' set color of background upon error
     Dim enterButton As BUTTON                       ' the button btnOK and the Enter key stand for
+    Protected mCommandType As COMMAND_TYPE = COMMAND_TYPE.GOTO_CMD
 
     Private Sub FormGoTo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.CenterToParent()
@@ -16,23 +18,17 @@ Public Class FormGoTo
             origColor = tbLabel.BackColor
             errColor = Color.LightSalmon
 
+            Dim cmd As cCommand = StartEntry(EntryMode, LastValues(), btnOK, btnCancel, tbLabel, tbComment, enterButton)
+            FillDestinationLabels(cmbDestinationLabel, cmd.DestinationLabel, EntryMode = ENTRY_MODE.EDIT_ITEM)
+            ' Label and comment start empty on Insert: the last-values command does not keep them.
             If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                Dim cmd As cCommand = gProgram.GetCommandAtIndex(gSelectedListViewIndex)
-                FillDestinationLabels(cmbDestinationLabel, cmd.DestinationLabel, True)
                 tbLabel.Text = cmd.Label
                 tbComment.Text = cmd.Comment
-                btnOK.Text = "Update"
-                enterButton = BUTTON.UPDATE
-            Else
-                ' Label and comment start empty: the last-values command does not keep them.
-                FillDestinationLabels(cmbDestinationLabel, gGoToLV.DestinationLabel, False)
-                btnOK.Text = "Insert"
-                enterButton = BUTTON.INSERT_AFTER
             End If
         Catch ex As Exception
             Me.Close()
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
-            MessageBox.Show("Unable to configure the form.", "Error in FormGoTo", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+            MessageBox.Show("Unable to configure the form.", "Error in " & Me.Name, MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
     End Sub
 
@@ -45,53 +41,51 @@ Public Class FormGoTo
             tbLabel.BackColor = origColor
             tbComment.BackColor = origColor
 
-            If Not validation.validateDestinationLabel(cmbDestinationLabel.Text) Then
-                cmbDestinationLabel.BackColor = errColor
-                error_in_data = True
-            End If
-            If Not validation.validateLabel(tbLabel.Text, enterButton) Then
-                tbLabel.BackColor = errColor
-                error_in_data = True
-            End If
-            If Not validation.validateComment(tbComment.Text) Then
-                tbComment.BackColor = errColor
-                error_in_data = True
-            End If
+            CheckField(validation.validateDestinationLabel(cmbDestinationLabel.Text), cmbDestinationLabel, errColor, error_in_data)
+            CheckLabelAndComment(tbLabel, tbComment, enterButton, errColor, error_in_data)
         Catch ex As Exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
-            MessageBox.Show("An error occurred during validation, please verify all fields and resubmit.", "Error in FormGoTo", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("An error occurred during validation, please verify all fields and resubmit.", "Error in " & Me.Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
 
         Return Not error_in_data
     End Function
 
-    ''' <summary>
-    ''' Insert adds the step after the selected one (-1 appends); Update replaces the selected step
-    ''' where it stands. Both take the undo copy first. An invalid field keeps the dialog open.
-    ''' </summary>
+    ' An invalid field keeps the dialog open; SaveStep inserts or replaces the step.
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim cmd As cCommand
 
         Try
             If validateForm() = False Then Exit Sub
 
-            gProgram.CopyProgram(gUndoProgram)
-            gUndoState = UNDO_STATE.UNDO
             cmd = New cCommand
-            cmd.CreateGoToCommandFromForm(cmbDestinationLabel.Text, tbLabel.Text, tbComment.Text)
-            If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                gProgram.RemoveAction(gSelectedListViewIndex)
-                gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
-            Else
-                gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
-                gGoToLV.CreateGoToCommandFromForm(cmbDestinationLabel.Text, "", "")
-            End If
+            BuildCommand(cmd, tbLabel.Text, tbComment.Text)
+            SaveStep(cmd, EntryMode)
+            If EntryMode <> ENTRY_MODE.EDIT_ITEM Then BuildCommand(LastValues(), "", "")
             Me.Close()
         Catch ex As Exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
-            MessageBox.Show("An error occurred when attempting to save the program step.", "Error in FormGoTo", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("An error occurred when attempting to save the program step.", "Error in " & Me.Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
+    End Sub
+
+    'Description: the last-values command of this kind of jump
+    Private Function LastValues() As cCommand
+        Select Case mCommandType
+            Case COMMAND_TYPE.GOTO_SUB : Return gGoToSubLV
+            Case COMMAND_TYPE.RETURN_TO : Return gReturnToLV
+            Case Else : Return gGoToLV
+        End Select
+    End Function
+
+    'Description: builds the jump from the form entries into the passed in command
+    Private Sub BuildCommand(ByVal cmd As cCommand, ByVal label As String, ByVal comment As String)
+        Select Case mCommandType
+            Case COMMAND_TYPE.GOTO_SUB : cmd.CreateGoToSubCommandFromForm(cmbDestinationLabel.Text, label, comment)
+            Case COMMAND_TYPE.RETURN_TO : cmd.CreateReturnToCommandFromForm(cmbDestinationLabel.Text, label, comment)
+            Case Else : cmd.CreateGoToCommandFromForm(cmbDestinationLabel.Text, label, comment)
+        End Select
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click

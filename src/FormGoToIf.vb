@@ -17,18 +17,12 @@ Public Class FormGoToIf
             origColor = tbLabel.BackColor
             errColor = Color.LightSalmon
 
+            Dim cmd As cCommand = StartEntry(EntryMode, gGoToIfLV, btnOK, btnCancel, tbLabel, tbComment, enterButton)
+            LoadValues(cmd, EntryMode = ENTRY_MODE.EDIT_ITEM)
+            ' Label and comment start empty on Insert: the last-values command does not keep them.
             If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                Dim cmd As cCommand = gProgram.GetCommandAtIndex(gSelectedListViewIndex)
-                LoadValues(cmd, True)
                 tbLabel.Text = cmd.Label
                 tbComment.Text = cmd.Comment
-                btnOK.Text = "Update"
-                enterButton = BUTTON.UPDATE
-            Else
-                ' Label and comment start empty: the last-values command does not keep them.
-                LoadValues(gGoToIfLV, False)
-                btnOK.Text = "Insert"
-                enterButton = BUTTON.INSERT_AFTER
             End If
         Catch ex As Exception
             Me.Close()
@@ -58,18 +52,8 @@ Public Class FormGoToIf
             tbLabel.BackColor = origColor
             tbComment.BackColor = origColor
 
-            If Not validation.validateDestinationLabel(cmbDestinationLabel.Text) Then
-                cmbDestinationLabel.BackColor = errColor
-                error_in_data = True
-            End If
-            If Not validation.validateLabel(tbLabel.Text, enterButton) Then
-                tbLabel.BackColor = errColor
-                error_in_data = True
-            End If
-            If Not validation.validateComment(tbComment.Text) Then
-                tbComment.BackColor = errColor
-                error_in_data = True
-            End If
+            CheckField(validation.validateDestinationLabel(cmbDestinationLabel.Text), cmbDestinationLabel, errColor, error_in_data)
+            CheckLabelAndComment(tbLabel, tbComment, enterButton, errColor, error_in_data)
         Catch ex As Exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
             MessageBox.Show("An error occurred during validation, please verify all fields and resubmit.", "Error in FormGoToIf", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -84,27 +68,17 @@ Public Class FormGoToIf
                                         cmbOut1.SelectedIndex, cmbOut2.SelectedIndex, cmbOut3.SelectedIndex, cmbOut4.SelectedIndex, pLabel, pComment)
     End Sub
 
-    ''' <summary>
-    ''' Insert adds the step after the selected one (-1 appends); Update replaces the selected step
-    ''' where it stands. Both take the undo copy first. An invalid field keeps the dialog open.
-    ''' </summary>
+    ' An invalid field keeps the dialog open; SaveStep inserts or replaces the step.
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim cmd As cCommand
 
         Try
             If validateForm() = False Then Exit Sub
 
-            gProgram.CopyProgram(gUndoProgram)
-            gUndoState = UNDO_STATE.UNDO
             cmd = New cCommand
             FillCommand(cmd, tbLabel.Text, tbComment.Text)
-            If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                gProgram.RemoveAction(gSelectedListViewIndex)
-                gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
-            Else
-                gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
-                FillCommand(gGoToIfLV, "", "")
-            End If
+            SaveStep(cmd, EntryMode)
+            If EntryMode <> ENTRY_MODE.EDIT_ITEM Then FillCommand(gGoToIfLV, "", "")
             Me.Close()
         Catch ex As Exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)

@@ -28,22 +28,7 @@ Public Class FormImmediateStop
                 lblDelayTimeUnits.Visible = False
             End If
 
-            Select Case EntryMode
-                Case ENTRY_MODE.EDIT_ITEM
-                    btnOK.Text = "Update"
-                    enterButton = BUTTON.UPDATE
-                    LoadValues(gProgram.GetCommandAtIndex(gSelectedListViewIndex))
-                Case ENTRY_MODE.EXECUTE_ITEM
-                    btnOK.Text = "Execute"
-                    btnCancel.Text = "Close"
-                    tbLabel.Enabled = False
-                    tbComment.Enabled = False
-                    LoadValues(gImmediateStopLV)
-                Case Else
-                    btnOK.Text = "Insert"
-                    enterButton = BUTTON.INSERT_AFTER
-                    LoadValues(gImmediateStopLV)
-            End Select
+            LoadValues(StartEntry(EntryMode, gImmediateStopLV, btnOK, btnCancel, tbLabel, tbComment, enterButton))
 
             ' Setup mouse-over hints.
             Me.ToolTip1.SetToolTip(tbHoldCurrent, validation.CurrentRange)
@@ -77,21 +62,11 @@ Public Class FormImmediateStop
                     cmd.CreateImmediateStopCommandFromForm(tbDecelCurrent.Text, tbHoldCurrent.Text, tbDelayTime.Text, "", "")
                     gCommManager.ExecuteCommand(cmd.GetCommand())
                     gImmediateStopLV.CreateImmediateStopCommandFromForm(tbDecelCurrent.Text, tbHoldCurrent.Text, tbDelayTime.Text, "", "")
-                Case ENTRY_MODE.EDIT_ITEM
-                    Dim cmd As New cCommand
-                    cmd.CreateImmediateStopCommandFromForm(tbDecelCurrent.Text, tbHoldCurrent.Text, tbDelayTime.Text, tbLabel.Text, tbComment.Text)
-                    gProgram.CopyProgram(gUndoProgram)
-                    gUndoState = UNDO_STATE.UNDO
-                    gProgram.RemoveAction(gSelectedListViewIndex)
-                    gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
-                    Me.Close()
                 Case Else
                     Dim cmd As New cCommand
                     cmd.CreateImmediateStopCommandFromForm(tbDecelCurrent.Text, tbHoldCurrent.Text, tbDelayTime.Text, tbLabel.Text, tbComment.Text)
-                    gProgram.CopyProgram(gUndoProgram)
-                    gUndoState = UNDO_STATE.UNDO
-                    gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
-                    gImmediateStopLV.CreateImmediateStopCommandFromForm(tbDecelCurrent.Text, tbHoldCurrent.Text, tbDelayTime.Text, "", "")
+                    SaveStep(cmd, EntryMode)
+                    If EntryMode <> ENTRY_MODE.EDIT_ITEM Then gImmediateStopLV.CreateImmediateStopCommandFromForm(tbDecelCurrent.Text, tbHoldCurrent.Text, tbDelayTime.Text, "", "")
                     Me.Close()
             End Select
         Catch ex As Exception
@@ -118,17 +93,14 @@ Public Class FormImmediateStop
                 If TypeOf c Is TextBox Then c.BackColor = origColor
             Next c
 
-            CheckField(validation.validateHoldCurrent(tbHoldCurrent.Text), tbHoldCurrent, error_in_data)
+            CheckField(validation.validateHoldCurrent(tbHoldCurrent.Text), tbHoldCurrent, errColor, error_in_data)
             If BLDCmode Then
-                CheckField(validation.validateBLDCrampCurrent(tbDecelCurrent.Text), tbDecelCurrent, error_in_data)
+                CheckField(validation.validateBLDCrampCurrent(tbDecelCurrent.Text), tbDecelCurrent, errColor, error_in_data)
             Else
-                CheckField(validation.validateRunCurrent(tbDecelCurrent.Text), tbDecelCurrent, error_in_data)
-                CheckField(validation.validateDelayTime(tbDelayTime.Text), tbDelayTime, error_in_data)
+                CheckField(validation.validateRunCurrent(tbDecelCurrent.Text), tbDecelCurrent, errColor, error_in_data)
+                CheckField(validation.validateDelayTime(tbDelayTime.Text), tbDelayTime, errColor, error_in_data)
             End If
-            If tbLabel.Enabled Then
-                CheckField(validation.validateLabel(tbLabel.Text, enterButton), tbLabel, error_in_data)
-                CheckField(validation.validateComment(tbComment.Text), tbComment, error_in_data)
-            End If
+            CheckLabelAndComment(tbLabel, tbComment, enterButton, errColor, error_in_data)
 
             Return Not error_in_data
         Catch ex As Exception
@@ -137,12 +109,5 @@ Public Class FormImmediateStop
             Return False
         End Try
     End Function
-
-    Private Sub CheckField(ByVal valid As Boolean, ByVal tb As TextBox, ByRef error_in_data As Boolean)
-        If Not valid Then
-            tb.BackColor = errColor
-            error_in_data = True
-        End If
-    End Sub
 
 End Class

@@ -26,18 +26,12 @@ Public Class FormInputConfig
             cmbDestLabels = New ComboBox() {cmbDestLabel1, cmbDestLabel2, cmbDestLabel3, cmbDestLabel4}
             cmbPriorities = New ComboBox() {cmbPriority1, cmbPriority2, cmbPriority3, cmbPriority4}
 
+            Dim cmd As cCommand = StartEntry(EntryMode, gInputConfigLV, btnOK, btnCancel, tbLabel, tbComment, enterButton)
+            LoadValues(cmd, EntryMode = ENTRY_MODE.EDIT_ITEM)
+            ' Label and comment start empty on Insert: the last-values command does not keep them.
             If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                Dim cmd As cCommand = gProgram.GetCommandAtIndex(gSelectedListViewIndex)
-                LoadValues(cmd, True)
                 tbLabel.Text = cmd.Label
                 tbComment.Text = cmd.Comment
-                btnOK.Text = "Update"
-                enterButton = BUTTON.UPDATE
-            Else
-                ' Label and comment start empty: the last-values command does not keep them.
-                LoadValues(gInputConfigLV, False)
-                btnOK.Text = "Insert"
-                enterButton = BUTTON.INSERT_AFTER
             End If
         Catch ex As Exception
             Me.Close()
@@ -86,14 +80,7 @@ Public Class FormInputConfig
                     error_in_data = True
                 End If
             Next
-            If Not validation.validateLabel(tbLabel.Text, enterButton) Then
-                tbLabel.BackColor = errColor
-                error_in_data = True
-            End If
-            If Not validation.validateComment(tbComment.Text) Then
-                tbComment.BackColor = errColor
-                error_in_data = True
-            End If
+            CheckLabelAndComment(tbLabel, tbComment, enterButton, errColor, error_in_data)
         Catch ex As Exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
             MessageBox.Show("An error occurred during validation, please verify all fields and resubmit.", "Error in FormInputConfig", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -119,27 +106,17 @@ Public Class FormInputConfig
             cmbPriority1.SelectedIndex, cmbPriority2.SelectedIndex, cmbPriority3.SelectedIndex, cmbPriority4.SelectedIndex)
     End Sub
 
-    ''' <summary>
-    ''' Insert adds the step after the selected one (-1 appends); Update replaces the selected step
-    ''' where it stands. Both take the undo copy first. An invalid field keeps the dialog open.
-    ''' </summary>
+    ' An invalid field keeps the dialog open; SaveStep inserts or replaces the step.
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim cmd As cCommand
 
         Try
             If validateForm() = False Then Exit Sub
 
-            gProgram.CopyProgram(gUndoProgram)
-            gUndoState = UNDO_STATE.UNDO
             cmd = New cCommand
             FillCommand(cmd, tbLabel.Text, tbComment.Text)
-            If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                gProgram.RemoveAction(gSelectedListViewIndex)
-                gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
-            Else
-                gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
-                FillCommand(gInputConfigLV, "", "")
-            End If
+            SaveStep(cmd, EntryMode)
+            If EntryMode <> ENTRY_MODE.EDIT_ITEM Then FillCommand(gInputConfigLV, "", "")
             Me.Close()
         Catch ex As Exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)

@@ -20,18 +20,12 @@ Public Class FormIntOnPosition
             errColor = Color.LightSalmon
             lblPositionUnits.Text = gUnitsText
 
+            Dim cmd As cCommand = StartEntry(EntryMode, gIntOnPosLV, btnOK, btnCancel, tbLabel, tbComment, enterButton)
+            LoadValues(cmd, EntryMode = ENTRY_MODE.EDIT_ITEM)
+            ' Label and comment start empty on Insert: the last-values command does not keep them.
             If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                Dim cmd As cCommand = gProgram.GetCommandAtIndex(gSelectedListViewIndex)
-                LoadValues(cmd, True)
                 tbLabel.Text = cmd.Label
                 tbComment.Text = cmd.Comment
-                btnOK.Text = "Update"
-                enterButton = BUTTON.UPDATE
-            Else
-                ' Label and comment start empty: the last-values command does not keep them.
-                LoadValues(gIntOnPosLV, False)
-                btnOK.Text = "Insert"
-                enterButton = BUTTON.INSERT_AFTER
             End If
             Me.ToolTip1.SetToolTip(tbPosition, New cValidator().PositionRange)
         Catch ex As Exception
@@ -65,23 +59,10 @@ Public Class FormIntOnPosition
             tbComment.BackColor = origColor
 
             If cmbPriority.SelectedIndex <> PRIORITY_OFF Then
-                If Not validation.validatePosition(tbPosition.Text) Then
-                    tbPosition.BackColor = errColor
-                    error_in_data = True
-                End If
-                If Not validation.validateDestinationLabel(cmbDestinationLabel.Text) Then
-                    cmbDestinationLabel.BackColor = errColor
-                    error_in_data = True
-                End If
+                CheckField(validation.validatePosition(tbPosition.Text), tbPosition, errColor, error_in_data)
+                CheckField(validation.validateDestinationLabel(cmbDestinationLabel.Text), cmbDestinationLabel, errColor, error_in_data)
             End If
-            If Not validation.validateLabel(tbLabel.Text, enterButton) Then
-                tbLabel.BackColor = errColor
-                error_in_data = True
-            End If
-            If Not validation.validateComment(tbComment.Text) Then
-                tbComment.BackColor = errColor
-                error_in_data = True
-            End If
+            CheckLabelAndComment(tbLabel, tbComment, enterButton, errColor, error_in_data)
         Catch ex As Exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
             MessageBox.Show("An error occurred during validation, please verify all fields and resubmit.", "Error in FormIntOnPosition", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -95,27 +76,17 @@ Public Class FormIntOnPosition
         cmd.CreateIntOnPositionCommandFromForm(tbPosition.Text, cmbDestinationLabel.Text, cmbPriority.SelectedIndex, pLabel, pComment)
     End Sub
 
-    ''' <summary>
-    ''' Insert adds the step after the selected one (-1 appends); Update replaces the selected step
-    ''' where it stands. Both take the undo copy first. An invalid field keeps the dialog open.
-    ''' </summary>
+    ' An invalid field keeps the dialog open; SaveStep inserts or replaces the step.
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim cmd As cCommand
 
         Try
             If validateForm() = False Then Exit Sub
 
-            gProgram.CopyProgram(gUndoProgram)
-            gUndoState = UNDO_STATE.UNDO
             cmd = New cCommand
             FillCommand(cmd, tbLabel.Text, tbComment.Text)
-            If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                gProgram.RemoveAction(gSelectedListViewIndex)
-                gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
-            Else
-                gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
-                FillCommand(gIntOnPosLV, "", "")
-            End If
+            SaveStep(cmd, EntryMode)
+            If EntryMode <> ENTRY_MODE.EDIT_ITEM Then FillCommand(gIntOnPosLV, "", "")
             Me.Close()
         Catch ex As Exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)

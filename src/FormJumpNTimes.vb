@@ -16,20 +16,13 @@ Public Class FormJumpNTimes
             origColor = tbLabel.BackColor
             errColor = Color.LightSalmon
 
+            Dim cmd As cCommand = StartEntry(EntryMode, gJumpNTimesLV, btnOK, btnCancel, tbLabel, tbComment, enterButton)
+            FillDestinationLabels(cmbDestinationLabel, cmd.DestinationLabel, EntryMode = ENTRY_MODE.EDIT_ITEM)
+            tbNumJumps.Text = cmd.NumJumps
+            ' Label and comment start empty on Insert: the last-values command does not keep them.
             If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                Dim cmd As cCommand = gProgram.GetCommandAtIndex(gSelectedListViewIndex)
-                FillDestinationLabels(cmbDestinationLabel, cmd.DestinationLabel, True)
-                tbNumJumps.Text = cmd.NumJumps
                 tbLabel.Text = cmd.Label
                 tbComment.Text = cmd.Comment
-                btnOK.Text = "Update"
-                enterButton = BUTTON.UPDATE
-            Else
-                ' Label and comment start empty: the last-values command does not keep them.
-                FillDestinationLabels(cmbDestinationLabel, gJumpNTimesLV.DestinationLabel, False)
-                tbNumJumps.Text = gJumpNTimesLV.NumJumps
-                btnOK.Text = "Insert"
-                enterButton = BUTTON.INSERT_AFTER
             End If
             Me.ToolTip1.SetToolTip(tbNumJumps, New cValidator().NumJumpsRange)
         Catch ex As Exception
@@ -49,22 +42,9 @@ Public Class FormJumpNTimes
             tbLabel.BackColor = origColor
             tbComment.BackColor = origColor
 
-            If Not validation.validateDestinationLabel(cmbDestinationLabel.Text) Then
-                cmbDestinationLabel.BackColor = errColor
-                error_in_data = True
-            End If
-            If Not validation.validateNumJumps(tbNumJumps.Text) Then
-                tbNumJumps.BackColor = errColor
-                error_in_data = True
-            End If
-            If Not validation.validateLabel(tbLabel.Text, enterButton) Then
-                tbLabel.BackColor = errColor
-                error_in_data = True
-            End If
-            If Not validation.validateComment(tbComment.Text) Then
-                tbComment.BackColor = errColor
-                error_in_data = True
-            End If
+            CheckField(validation.validateDestinationLabel(cmbDestinationLabel.Text), cmbDestinationLabel, errColor, error_in_data)
+            CheckField(validation.validateNumJumps(tbNumJumps.Text), tbNumJumps, errColor, error_in_data)
+            CheckLabelAndComment(tbLabel, tbComment, enterButton, errColor, error_in_data)
         Catch ex As Exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
             MessageBox.Show("An error occurred during validation, please verify all fields and resubmit.", "Error in FormJumpNTimes", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -74,27 +54,17 @@ Public Class FormJumpNTimes
         Return Not error_in_data
     End Function
 
-    ''' <summary>
-    ''' Insert adds the step after the selected one (-1 appends); Update replaces the selected step
-    ''' where it stands. Both take the undo copy first. An invalid field keeps the dialog open.
-    ''' </summary>
+    ' An invalid field keeps the dialog open; SaveStep inserts or replaces the step.
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim cmd As cCommand
 
         Try
             If validateForm() = False Then Exit Sub
 
-            gProgram.CopyProgram(gUndoProgram)
-            gUndoState = UNDO_STATE.UNDO
             cmd = New cCommand
             cmd.CreateJumpNTimesCommandFromForm(cmbDestinationLabel.Text, tbNumJumps.Text, tbLabel.Text, tbComment.Text)
-            If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                gProgram.RemoveAction(gSelectedListViewIndex)
-                gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
-            Else
-                gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
-                gJumpNTimesLV.CreateJumpNTimesCommandFromForm(cmbDestinationLabel.Text, tbNumJumps.Text, "", "")
-            End If
+            SaveStep(cmd, EntryMode)
+            If EntryMode <> ENTRY_MODE.EDIT_ITEM Then gJumpNTimesLV.CreateJumpNTimesCommandFromForm(cmbDestinationLabel.Text, tbNumJumps.Text, "", "")
             Me.Close()
         Catch ex As Exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)

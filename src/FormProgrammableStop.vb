@@ -44,22 +44,7 @@ Public Class FormProgrammableStop
                 lblDelayTimeUnits.Visible = False
             End If
 
-            Select Case EntryMode
-                Case ENTRY_MODE.EDIT_ITEM
-                    btnOK.Text = "Update"
-                    enterButton = BUTTON.UPDATE
-                    LoadValues(gProgram.GetCommandAtIndex(gSelectedListViewIndex))
-                Case ENTRY_MODE.EXECUTE_ITEM
-                    btnOK.Text = "Execute"
-                    btnCancel.Text = "Close"
-                    tbLabel.Enabled = False
-                    tbComment.Enabled = False
-                    LoadValues(gProgrammableStopLV)
-                Case Else
-                    btnOK.Text = "Insert"
-                    enterButton = BUTTON.INSERT_AFTER
-                    LoadValues(gProgrammableStopLV)
-            End Select
+            LoadValues(StartEntry(EntryMode, gProgrammableStopLV, btnOK, btnCancel, tbLabel, tbComment, enterButton))
 
             ' Setup mouse-over hints.
             Me.ToolTip1.SetToolTip(tbEndSpeed, validation.GetMinSpeedRange(StepModeIndex()))
@@ -95,21 +80,11 @@ Public Class FormProgrammableStop
                     BuildCommand(cmd, "", "")
                     gCommManager.ExecuteCommand(cmd.GetCommand())
                     BuildCommand(gProgrammableStopLV, "", "")
-                Case ENTRY_MODE.EDIT_ITEM
-                    Dim cmd As New cCommand
-                    BuildCommand(cmd, tbLabel.Text, tbComment.Text)
-                    gProgram.CopyProgram(gUndoProgram)
-                    gUndoState = UNDO_STATE.UNDO
-                    gProgram.RemoveAction(gSelectedListViewIndex)
-                    gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
-                    Me.Close()
                 Case Else
                     Dim cmd As New cCommand
                     BuildCommand(cmd, tbLabel.Text, tbComment.Text)
-                    gProgram.CopyProgram(gUndoProgram)
-                    gUndoState = UNDO_STATE.UNDO
-                    gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
-                    BuildCommand(gProgrammableStopLV, "", "")
+                    SaveStep(cmd, EntryMode)
+                    If EntryMode <> ENTRY_MODE.EDIT_ITEM Then BuildCommand(gProgrammableStopLV, "", "")
                     Me.Close()
             End Select
         Catch ex As Exception
@@ -158,21 +133,18 @@ Public Class FormProgrammableStop
                 If TypeOf c Is TextBox Then c.BackColor = origColor
             Next c
 
-            CheckField(validation.validateDecelRate(tbDecelRate.Text), tbDecelRate, error_in_data)
-            CheckField(validation.validateHoldCurrent(tbHoldCurrent.Text), tbHoldCurrent, error_in_data)
+            CheckField(validation.validateDecelRate(tbDecelRate.Text), tbDecelRate, errColor, error_in_data)
+            CheckField(validation.validateHoldCurrent(tbHoldCurrent.Text), tbHoldCurrent, errColor, error_in_data)
             If BLDCmode Then
-                CheckField(validation.validateBLDCrampCurrent(tbDecelCurrent.Text), tbDecelCurrent, error_in_data)
+                CheckField(validation.validateBLDCrampCurrent(tbDecelCurrent.Text), tbDecelCurrent, errColor, error_in_data)
             Else
                 ' A stop has no run speed; the end speed is held below the fixed ceiling
                 ' validateProgrammableStop uses.
-                CheckField(validation.validateEndSpeed(tbEndSpeed.Text, StepModeIndex(), "60000"), tbEndSpeed, error_in_data)
-                CheckField(validation.validateRunCurrent(tbDecelCurrent.Text), tbDecelCurrent, error_in_data)
-                CheckField(validation.validateDelayTime(tbDelayTime.Text), tbDelayTime, error_in_data)
+                CheckField(validation.validateEndSpeed(tbEndSpeed.Text, StepModeIndex(), "60000"), tbEndSpeed, errColor, error_in_data)
+                CheckField(validation.validateRunCurrent(tbDecelCurrent.Text), tbDecelCurrent, errColor, error_in_data)
+                CheckField(validation.validateDelayTime(tbDelayTime.Text), tbDelayTime, errColor, error_in_data)
             End If
-            If tbLabel.Enabled Then
-                CheckField(validation.validateLabel(tbLabel.Text, enterButton), tbLabel, error_in_data)
-                CheckField(validation.validateComment(tbComment.Text), tbComment, error_in_data)
-            End If
+            CheckLabelAndComment(tbLabel, tbComment, enterButton, errColor, error_in_data)
 
             Return Not error_in_data
         Catch ex As Exception
@@ -181,12 +153,5 @@ Public Class FormProgrammableStop
             Return False
         End Try
     End Function
-
-    Private Sub CheckField(ByVal valid As Boolean, ByVal tb As TextBox, ByRef error_in_data As Boolean)
-        If Not valid Then
-            tb.BackColor = errColor
-            error_in_data = True
-        End If
-    End Sub
 
 End Class

@@ -1,138 +1,20 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FormReturnTo
-    Inherits System.Windows.Forms.Form
-
-    'Form overrides dispose to clean up the component list.
-    <System.Diagnostics.DebuggerNonUserCode()> _
-    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        Try
-            If disposing AndAlso components IsNot Nothing Then
-                components.Dispose()
-            End If
-        Finally
-            MyBase.Dispose(disposing)
-        End Try
-    End Sub
-
-    'Required by the Windows Form Designer
-    Private components As System.ComponentModel.IContainer
+    Inherits FormGoTo
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.Label1 = New System.Windows.Forms.Label
-        Me.cmbDestinationLabel = New System.Windows.Forms.ComboBox
-        Me.Label2 = New System.Windows.Forms.Label
-        Me.tbLabel = New System.Windows.Forms.TextBox
-        Me.Label3 = New System.Windows.Forms.Label
-        Me.tbComment = New System.Windows.Forms.TextBox
-        Me.btnOK = New System.Windows.Forms.Button
-        Me.btnCancel = New System.Windows.Forms.Button
         Me.SuspendLayout()
-        '
-        'Label1
-        '
-        Me.Label1.AutoSize = True
-        Me.Label1.Location = New System.Drawing.Point(12, 15)
-        Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(60, 13)
-        Me.Label1.TabIndex = 0
-        Me.Label1.Text = "Destination"
-        '
-        'cmbDestinationLabel
-        '
-        Me.cmbDestinationLabel.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmbDestinationLabel.FormattingEnabled = True
-        Me.cmbDestinationLabel.Location = New System.Drawing.Point(110, 12)
-        Me.cmbDestinationLabel.Name = "cmbDestinationLabel"
-        Me.cmbDestinationLabel.Size = New System.Drawing.Size(100, 21)
-        Me.cmbDestinationLabel.TabIndex = 1
-        '
-        'Label2
-        '
-        Me.Label2.AutoSize = True
-        Me.Label2.Location = New System.Drawing.Point(12, 42)
-        Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(60, 13)
-        Me.Label2.TabIndex = 2
-        Me.Label2.Text = "Label"
-        '
-        'tbLabel
-        '
-        Me.tbLabel.Location = New System.Drawing.Point(110, 39)
-        Me.tbLabel.MaxLength = 10
-        Me.tbLabel.Name = "tbLabel"
-        Me.tbLabel.Size = New System.Drawing.Size(100, 20)
-        Me.tbLabel.TabIndex = 3
-        '
-        'Label3
-        '
-        Me.Label3.AutoSize = True
-        Me.Label3.Location = New System.Drawing.Point(12, 69)
-        Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(60, 13)
-        Me.Label3.TabIndex = 4
-        Me.Label3.Text = "Comment"
-        '
-        'tbComment
-        '
-        Me.tbComment.Location = New System.Drawing.Point(110, 66)
-        Me.tbComment.MaxLength = 30
-        Me.tbComment.Name = "tbComment"
-        Me.tbComment.Size = New System.Drawing.Size(200, 20)
-        Me.tbComment.TabIndex = 5
-        '
-        'btnOK
-        '
-        Me.btnOK.Location = New System.Drawing.Point(110, 99)
-        Me.btnOK.Name = "btnOK"
-        Me.btnOK.Size = New System.Drawing.Size(75, 23)
-        Me.btnOK.TabIndex = 6
-        Me.btnOK.Text = "Insert"
-        Me.btnOK.UseVisualStyleBackColor = True
-        '
-        'btnCancel
-        '
-        Me.btnCancel.Location = New System.Drawing.Point(191, 99)
-        Me.btnCancel.Name = "btnCancel"
-        Me.btnCancel.Size = New System.Drawing.Size(75, 23)
-        Me.btnCancel.TabIndex = 7
-        Me.btnCancel.Text = "Cancel"
-        Me.btnCancel.UseVisualStyleBackColor = True
         '
         'FormReturnTo
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
-        Me.ClientSize = New System.Drawing.Size(322, 134)
-        Me.Controls.Add(Me.Label1)
-        Me.Controls.Add(Me.cmbDestinationLabel)
-        Me.Controls.Add(Me.Label2)
-        Me.Controls.Add(Me.tbLabel)
-        Me.Controls.Add(Me.Label3)
-        Me.Controls.Add(Me.tbComment)
-        Me.Controls.Add(Me.btnOK)
-        Me.Controls.Add(Me.btnCancel)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.KeyPreview = True
-        Me.MaximizeBox = False
-        Me.MinimizeBox = False
         Me.Name = "FormReturnTo"
-        Me.ShowInTaskbar = False
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "Return To"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents cmbDestinationLabel As System.Windows.Forms.ComboBox
-    Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents tbLabel As System.Windows.Forms.TextBox
-    Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents tbComment As System.Windows.Forms.TextBox
-    Friend WithEvents btnOK As System.Windows.Forms.Button
-    Friend WithEvents btnCancel As System.Windows.Forms.Button
 End Class

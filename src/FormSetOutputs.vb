@@ -8,7 +8,6 @@ Public Class FormSetOutputs
 
     Dim origColor As Color                          ' enables background color to be reset after error
     Dim errColor As Color                           ' set color of background upon error
-    Dim validation As New cValidator                ' class for form validation
     Public EntryMode As ENTRY_MODE                  ' data entry mode state variable
     Dim enterButton As BUTTON                       ' the button validateLabel is told about
 
@@ -23,22 +22,7 @@ Public Class FormSetOutputs
             errColor = Color.LightSalmon
             Me.Icon = gFormIcon
 
-            Select Case EntryMode
-                Case ENTRY_MODE.EDIT_ITEM
-                    btnOK.Text = "Update"
-                    enterButton = BUTTON.UPDATE
-                    LoadValues(gProgram.GetCommandAtIndex(gSelectedListViewIndex))
-                Case ENTRY_MODE.EXECUTE_ITEM
-                    btnOK.Text = "Execute"
-                    btnCancel.Text = "Close"
-                    tbLabel.Enabled = False
-                    tbComment.Enabled = False
-                    LoadValues(gSetOutputsLV)
-                Case Else
-                    btnOK.Text = "Insert"
-                    enterButton = BUTTON.INSERT_AFTER
-                    LoadValues(gSetOutputsLV)
-            End Select
+            LoadValues(StartEntry(EntryMode, gSetOutputsLV, btnOK, btnCancel, tbLabel, tbComment, enterButton))
 
             For Each cmb As ComboBox In New ComboBox() {cmbOut1, cmbOut2, cmbOut3, cmbOut4}
                 Me.ToolTip1.SetToolTip(cmb, "X leaves the output unchanged")
@@ -67,21 +51,11 @@ Public Class FormSetOutputs
                     BuildCommand(cmd, "", "")
                     gCommManager.ExecuteCommand(cmd.GetCommand())
                     BuildCommand(gSetOutputsLV, "", "")
-                Case ENTRY_MODE.EDIT_ITEM
-                    Dim cmd As New cCommand
-                    BuildCommand(cmd, tbLabel.Text, tbComment.Text)
-                    gProgram.CopyProgram(gUndoProgram)
-                    gUndoState = UNDO_STATE.UNDO
-                    gProgram.RemoveAction(gSelectedListViewIndex)
-                    gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
-                    Me.Close()
                 Case Else
                     Dim cmd As New cCommand
                     BuildCommand(cmd, tbLabel.Text, tbComment.Text)
-                    gProgram.CopyProgram(gUndoProgram)
-                    gUndoState = UNDO_STATE.UNDO
-                    gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
-                    BuildCommand(gSetOutputsLV, "", "")
+                    SaveStep(cmd, EntryMode)
+                    If EntryMode <> ENTRY_MODE.EDIT_ITEM Then BuildCommand(gSetOutputsLV, "", "")
                     Me.Close()
             End Select
         Catch ex As Exception
@@ -110,16 +84,7 @@ Public Class FormSetOutputs
 
         tbLabel.BackColor = origColor
         tbComment.BackColor = origColor
-        If tbLabel.Enabled Then
-            If Not validation.validateLabel(tbLabel.Text, enterButton) Then
-                tbLabel.BackColor = errColor
-                error_in_data = True
-            End If
-            If Not validation.validateComment(tbComment.Text) Then
-                tbComment.BackColor = errColor
-                error_in_data = True
-            End If
-        End If
+        CheckLabelAndComment(tbLabel, tbComment, enterButton, errColor, error_in_data)
 
         Return Not error_in_data
     End Function

@@ -24,22 +24,7 @@ Public Class FormSetPosition
             Me.Icon = gFormIcon
             lblPositionUnits.Text = gUnitsText
 
-            Select Case EntryMode
-                Case ENTRY_MODE.EDIT_ITEM
-                    btnOK.Text = "Update"
-                    enterButton = BUTTON.UPDATE
-                    LoadValues(gProgram.GetCommandAtIndex(gSelectedListViewIndex))
-                Case ENTRY_MODE.EXECUTE_ITEM
-                    btnOK.Text = "Execute"
-                    btnCancel.Text = "Close"
-                    tbLabel.Enabled = False
-                    tbComment.Enabled = False
-                    LoadValues(gSetPositionLV)
-                Case Else
-                    btnOK.Text = "Insert"
-                    enterButton = BUTTON.INSERT_AFTER
-                    LoadValues(gSetPositionLV)
-            End Select
+            LoadValues(StartEntry(EntryMode, gSetPositionLV, btnOK, btnCancel, tbLabel, tbComment, enterButton))
 
             Me.ToolTip1.SetToolTip(tbPosition, validation.PositionRange)
         Catch ex As Exception
@@ -66,21 +51,11 @@ Public Class FormSetPosition
                     cmd.CreateSetPositionCommandFromForm(tbPosition.Text, "", "")
                     gCommManager.ExecuteCommand(cmd.GetCommand())
                     gSetPositionLV.CreateSetPositionCommandFromForm(tbPosition.Text, "", "")
-                Case ENTRY_MODE.EDIT_ITEM
-                    Dim cmd As New cCommand
-                    cmd.CreateSetPositionCommandFromForm(tbPosition.Text, tbLabel.Text, tbComment.Text)
-                    gProgram.CopyProgram(gUndoProgram)
-                    gUndoState = UNDO_STATE.UNDO
-                    gProgram.RemoveAction(gSelectedListViewIndex)
-                    gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
-                    Me.Close()
                 Case Else
                     Dim cmd As New cCommand
                     cmd.CreateSetPositionCommandFromForm(tbPosition.Text, tbLabel.Text, tbComment.Text)
-                    gProgram.CopyProgram(gUndoProgram)
-                    gUndoState = UNDO_STATE.UNDO
-                    gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
-                    gSetPositionLV.CreateSetPositionCommandFromForm(tbPosition.Text, "", "")
+                    SaveStep(cmd, EntryMode)
+                    If EntryMode <> ENTRY_MODE.EDIT_ITEM Then gSetPositionLV.CreateSetPositionCommandFromForm(tbPosition.Text, "", "")
                     Me.Close()
             End Select
         Catch ex As Exception
@@ -108,20 +83,8 @@ Public Class FormSetPosition
             If TypeOf c Is TextBox Then c.BackColor = origColor
         Next c
 
-        If Not validation.validatePosition(tbPosition.Text) Then
-            tbPosition.BackColor = errColor
-            error_in_data = True
-        End If
-        If tbLabel.Enabled Then
-            If Not validation.validateLabel(tbLabel.Text, enterButton) Then
-                tbLabel.BackColor = errColor
-                error_in_data = True
-            End If
-            If Not validation.validateComment(tbComment.Text) Then
-                tbComment.BackColor = errColor
-                error_in_data = True
-            End If
-        End If
+        CheckField(validation.validatePosition(tbPosition.Text), tbPosition, errColor, error_in_data)
+        CheckLabelAndComment(tbLabel, tbComment, enterButton, errColor, error_in_data)
 
         Return Not error_in_data
     End Function

@@ -16,18 +16,12 @@ Public Class FormWait
             origColor = tbLabel.BackColor
             errColor = Color.LightSalmon
 
+            Dim cmd As cCommand = StartEntry(EntryMode, gWaitLV, btnOK, btnCancel, tbLabel, tbComment, enterButton)
+            tbWaitTime.Text = cmd.DelayTime
+            ' Label and comment start empty on Insert: the last-values command does not keep them.
             If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                Dim cmd As cCommand = gProgram.GetCommandAtIndex(gSelectedListViewIndex)
-                tbWaitTime.Text = cmd.DelayTime
                 tbLabel.Text = cmd.Label
                 tbComment.Text = cmd.Comment
-                btnOK.Text = "Update"
-                enterButton = BUTTON.UPDATE
-            Else
-                ' Label and comment start empty: the last-values command does not keep them.
-                tbWaitTime.Text = gWaitLV.DelayTime
-                btnOK.Text = "Insert"
-                enterButton = BUTTON.INSERT_AFTER
             End If
             Me.ToolTip1.SetToolTip(tbWaitTime, New cValidator().WaitTimeRange)
         Catch ex As Exception
@@ -46,18 +40,8 @@ Public Class FormWait
             tbLabel.BackColor = origColor
             tbComment.BackColor = origColor
 
-            If Not validation.validateWaitTime(tbWaitTime.Text) Then
-                tbWaitTime.BackColor = errColor
-                error_in_data = True
-            End If
-            If Not validation.validateLabel(tbLabel.Text, enterButton) Then
-                tbLabel.BackColor = errColor
-                error_in_data = True
-            End If
-            If Not validation.validateComment(tbComment.Text) Then
-                tbComment.BackColor = errColor
-                error_in_data = True
-            End If
+            CheckField(validation.validateWaitTime(tbWaitTime.Text), tbWaitTime, errColor, error_in_data)
+            CheckLabelAndComment(tbLabel, tbComment, enterButton, errColor, error_in_data)
         Catch ex As Exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
             MessageBox.Show("An error occurred during validation, please verify all fields and resubmit.", "Error in FormWait", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -67,27 +51,17 @@ Public Class FormWait
         Return Not error_in_data
     End Function
 
-    ''' <summary>
-    ''' Insert adds the step after the selected one (-1 appends); Update replaces the selected step
-    ''' where it stands. Both take the undo copy first. An invalid field keeps the dialog open.
-    ''' </summary>
+    ' An invalid field keeps the dialog open; SaveStep inserts or replaces the step.
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim cmd As cCommand
 
         Try
             If validateForm() = False Then Exit Sub
 
-            gProgram.CopyProgram(gUndoProgram)
-            gUndoState = UNDO_STATE.UNDO
             cmd = New cCommand
             cmd.CreateWaitCommandFromForm(tbWaitTime.Text, tbLabel.Text, tbComment.Text)
-            If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                gProgram.RemoveAction(gSelectedListViewIndex)
-                gProgram.InsertActionBefore(gSelectedListViewIndex, cmd)
-            Else
-                gProgram.InsertActionAfter(gSelectedListViewIndex, cmd)
-                gWaitLV.CreateWaitCommandFromForm(tbWaitTime.Text, "", "")
-            End If
+            SaveStep(cmd, EntryMode)
+            If EntryMode <> ENTRY_MODE.EDIT_ITEM Then gWaitLV.CreateWaitCommandFromForm(tbWaitTime.Text, "", "")
             Me.Close()
         Catch ex As Exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
