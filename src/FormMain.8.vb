@@ -90,8 +90,7 @@ Partial Public Class FormMain
 
     ''' <summary>
     ''' Resetting the password makes the drive erase everything it holds: the password, the programs and
-    ''' the startup choice. The erase takes longer than the drive's usual reply time, so the command is sent
-    ''' without waiting for it to finish and FormErasePassword shows the wait. Polling stops meanwhile.
+    ''' the startup choice, and FormErasePassword shows it restoring its defaults. Polling stops meanwhile.
     ''' </summary>
     Private Sub ResetPasswordToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ResetPasswordToolStripMenuItem.Click
         Dim resetCommand As New cCommand

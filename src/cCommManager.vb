@@ -14,6 +14,7 @@ Public Class cCommManager
     Private Const LINE_TIMEOUT As Integer = 500
     Private Const DOWNLOAD_TIMEOUT As Integer = 1000
     Private Const PROBE_TIMEOUT As Integer = 300
+    Private Const ERASE_TIMEOUT As Integer = 3000
     Private Const PARTY_MODE As Integer = 2
 
     Private mPort As SerialPort
@@ -179,7 +180,8 @@ Public Class cCommManager
         For i As Integer = 0 To lines.Length - 2
             Dim line As String = lines(i)
             If gDriveName <> "" AndAlso line.StartsWith(gDriveName) Then line = line.Substring(gDriveName.Length)
-            payload = ReadReply(REPLY_END, timeoutMs)
+            ' the password reset erases the drive before it answers
+            payload = ReadReply(REPLY_END, If(RowOfLine(line) = COMMAND_TYPE.RESET_PASS, ERASE_TIMEOUT, timeoutMs))
             If payload = "?" Then Throw New IDEA_Exception("The drive refused " & line, where)
             Dim slot As Integer = SlotOfLine(line)
             If slot >= 0 Then

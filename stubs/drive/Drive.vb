@@ -47,6 +47,7 @@ Public Class Drive
     End Enum
     Private mMode As MotionMode = MotionMode.Idle
     Private mPos, mVel, mActualPos, mTarget, mSpeed, mAccel, mDecel As Double
+    Private Const LAG As Double = 0.05   ' s, the BLDC position loop's lag
     Private mRunI, mHoldI As Integer, mAccI As Integer, mDecI As Integer
     Private mPhaseCurrent As Integer
     Private mLastTick As Double
@@ -208,7 +209,7 @@ Public Class Drive
                 Return e.ToString()
             Case "QP"
                 Dim err As Double = If(Bldc, mPos - mActualPos, 0)
-                Return CLng(Math.Round(mPos)) & "," & CLng(Math.Round(err)) & "," & CLng(Math.Round(mVel)) & "," & If(Bldc, CLng(Math.Round(err * 20)), 0)
+                Return CLng(Math.Round(mPos)) & "," & CLng(Math.Round(err)) & "," & CLng(Math.Round(mVel)) & "," & CLng(Math.Round(mVel - ActualVelocity()))
             Case "QX" : Return If(mRunning OrElse Now < mExecUntil, "1", "0")
             Case "QB" : Return If(mDebugging, "1", "0")
             Case "QV" : Return If(Bldc, "3.23", "2.04")
@@ -220,7 +221,7 @@ Public Class Drive
             Case "QM" : Return String.Join(",", mMotor)
             Case "QG" : Return String.Join(",", mGains)
             Case "QC" : Return mProfile.ToString()
-            Case "QL" : Return If(mLogMask.Length = 8, LogSample(), Fail(2))
+            Case "QL" : Return If(mLogMask.Contains("1"), LogSample(), Fail(2))
             Case "QU"
                 If f.Length < 2 Then Return Fail(2)
                 Dim prog As List(Of String) = Nothing
@@ -526,8 +527,9 @@ Public Class Drive
         Return sb.ToString()
     End Function
 
+    ' The actual position follows the commanded one with a first-order lag, so its velocity is the gap over the lag.
     Private Function ActualVelocity() As Double
-        Return If(Bldc, mVel - (mPos - mActualPos), mVel)
+        Return If(Bldc, (mPos - mActualPos) / LAG, mVel)
     End Function
 
     ' ---------------------------------------------------------------------------------------
@@ -558,7 +560,7 @@ Public Class Drive
                     mPos += mVel * dt
                     If mVel = 0 Then mMode = MotionMode.Idle
             End Select
-            mActualPos = If(Bldc, mActualPos + (mPos - mActualPos) * Math.Min(1, dt / 0.05), mPos)
+            mActualPos = If(Bldc, mActualPos + (mPos - mActualPos) * Math.Min(1, dt / LAG), mPos)
             If mMode = MotionMode.Idle Then
                 mPhaseCurrent = mHoldI
             ElseIf Math.Abs(mVel) > oldSpeed Then
