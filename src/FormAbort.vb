@@ -19,10 +19,6 @@ Public Class FormAbort
             errColor = Color.LightSalmon
 
             Dim cmd As cCommand = StartEntry(EntryMode, Nothing, btnOK, btnCancel, tbLabel, tbComment, enterButton)
-            If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                tbLabel.Text = cmd.Label
-                tbComment.Text = cmd.Comment
-            End If
         Catch ex As Exception
             Me.Close()
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)

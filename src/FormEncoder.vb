@@ -121,10 +121,6 @@ Public Class FormEncoder
                 cmbPriority.SelectedIndex = PRIORITY_OFF
             End If
             cmbDestinationLabel.SelectedItem = command.DestinationLabel
-            If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                tbLabel.Text = command.Label
-                tbComment.Text = command.Comment
-            End If
         Catch ex As Exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
         End Try

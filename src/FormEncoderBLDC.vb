@@ -76,10 +76,6 @@ Public Class FormEncoderBLDC
         chkEncoderEnabled.Checked = command.EncoderEnabled
         tbResolution.Text = command.Resolution
         tbResolution.Enabled = chkEncoderEnabled.Checked
-        If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-            tbLabel.Text = command.Label
-            tbComment.Text = command.Comment
-        End If
     End Sub
 
     Private Function validateForm() As Boolean

@@ -199,10 +199,6 @@ Public Class FormExtend
             If command.AccelBoostIndex < cmbAccelBoost.Items.Count Then cmbAccelBoost.SelectedIndex = command.AccelBoostIndex
             If command.DecelBoostIndex < cmbDecelBoost.Items.Count Then cmbDecelBoost.SelectedIndex = command.DecelBoostIndex
             If command.DirectionIndex < cmbDirection.Items.Count Then cmbDirection.SelectedIndex = command.DirectionIndex
-            If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                tbLabel.Text = command.Label
-                tbComment.Text = command.Comment
-            End If
         Catch ex As Exception
             ' A load failure is only logged; the fields stay empty for the user to fill in.
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)

@@ -20,11 +20,6 @@ Public Class FormGoTo
 
             Dim cmd As cCommand = StartEntry(EntryMode, LastValues(), btnOK, btnCancel, tbLabel, tbComment, enterButton)
             FillDestinationLabels(cmbDestinationLabel, cmd.DestinationLabel, EntryMode = ENTRY_MODE.EDIT_ITEM)
-            ' Label and comment start empty on Insert: the last-values command does not keep them.
-            If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                tbLabel.Text = cmd.Label
-                tbComment.Text = cmd.Comment
-            End If
         Catch ex As Exception
             Me.Close()
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)

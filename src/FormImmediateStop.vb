@@ -79,10 +79,6 @@ Public Class FormImmediateStop
         tbDecelCurrent.Text = command.DecelCurrent
         tbHoldCurrent.Text = command.HoldCurrent
         tbDelayTime.Text = command.DelayTime
-        If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-            tbLabel.Text = command.Label
-            tbComment.Text = command.Comment
-        End If
     End Sub
 
     Private Function validateForm() As Boolean

@@ -28,11 +28,6 @@ Public Class FormInputConfig
 
             Dim cmd As cCommand = StartEntry(EntryMode, gInputConfigLV, btnOK, btnCancel, tbLabel, tbComment, enterButton)
             LoadValues(cmd, EntryMode = ENTRY_MODE.EDIT_ITEM)
-            ' Label and comment start empty on Insert: the last-values command does not keep them.
-            If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                tbLabel.Text = cmd.Label
-                tbComment.Text = cmd.Comment
-            End If
         Catch ex As Exception
             Me.Close()
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)

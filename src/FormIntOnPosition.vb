@@ -22,11 +22,6 @@ Public Class FormIntOnPosition
 
             Dim cmd As cCommand = StartEntry(EntryMode, gIntOnPosLV, btnOK, btnCancel, tbLabel, tbComment, enterButton)
             LoadValues(cmd, EntryMode = ENTRY_MODE.EDIT_ITEM)
-            ' Label and comment start empty on Insert: the last-values command does not keep them.
-            If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                tbLabel.Text = cmd.Label
-                tbComment.Text = cmd.Comment
-            End If
             Me.ToolTip1.SetToolTip(tbPosition, New cValidator().PositionRange)
         Catch ex As Exception
             Me.Close()

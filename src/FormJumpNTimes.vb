@@ -19,11 +19,6 @@ Public Class FormJumpNTimes
             Dim cmd As cCommand = StartEntry(EntryMode, gJumpNTimesLV, btnOK, btnCancel, tbLabel, tbComment, enterButton)
             FillDestinationLabels(cmbDestinationLabel, cmd.DestinationLabel, EntryMode = ENTRY_MODE.EDIT_ITEM)
             tbNumJumps.Text = cmd.NumJumps
-            ' Label and comment start empty on Insert: the last-values command does not keep them.
-            If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                tbLabel.Text = cmd.Label
-                tbComment.Text = cmd.Comment
-            End If
             Me.ToolTip1.SetToolTip(tbNumJumps, New cValidator().NumJumpsRange)
         Catch ex As Exception
             Me.Close()

@@ -116,10 +116,6 @@ Public Class FormProgrammableStop
             tbDelayTime.Text = command.DelayTime
             If command.StepModeIndex < cmbStepMode.Items.Count Then cmbStepMode.SelectedIndex = command.StepModeIndex
             If command.DecelBoostIndex < cmbDecelBoost.Items.Count Then cmbDecelBoost.SelectedIndex = command.DecelBoostIndex
-            If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                tbLabel.Text = command.Label
-                tbComment.Text = command.Comment
-            End If
         Catch ex As Exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
         End Try

@@ -73,10 +73,6 @@ Public Class FormSetOutputs
         cmbOut2.SelectedIndex = command.Output2Index
         cmbOut3.SelectedIndex = command.Output3Index
         cmbOut4.SelectedIndex = command.Output4Index
-        If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-            tbLabel.Text = command.Label
-            tbComment.Text = command.Comment
-        End If
     End Sub
 
     Private Function validateForm() As Boolean

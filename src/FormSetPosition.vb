@@ -67,10 +67,6 @@ Public Class FormSetPosition
     Private Sub LoadValues(ByVal command As cCommand)
         Try
             If command.Position <> "" Then tbPosition.Text = Convert64thStepsToDistance(command.Position).ToString Else tbPosition.Text = ""
-            If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                tbLabel.Text = command.Label
-                tbComment.Text = command.Comment
-            End If
         Catch ex As Exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)
         End Try

@@ -18,11 +18,6 @@ Public Class FormWait
 
             Dim cmd As cCommand = StartEntry(EntryMode, gWaitLV, btnOK, btnCancel, tbLabel, tbComment, enterButton)
             tbWaitTime.Text = cmd.DelayTime
-            ' Label and comment start empty on Insert: the last-values command does not keep them.
-            If EntryMode = ENTRY_MODE.EDIT_ITEM Then
-                tbLabel.Text = cmd.Label
-                tbComment.Text = cmd.Comment
-            End If
             Me.ToolTip1.SetToolTip(tbWaitTime, New cValidator().WaitTimeRange)
         Catch ex As Exception
             Me.Close()

@@ -7,7 +7,9 @@ Module StepDialogs
     ''' <summary>
     ''' Sets a dialog's buttons for its entry mode: Update for the selected step, Execute (sent at
     ''' once, so no label or comment) or Insert. enterButton gets the button validateLabel is told
-    ''' about. Returns the command the fields start from: the selected step, else pLastValues.
+    ''' about. Update shows the selected step's label and comment; Insert starts them empty, since the
+    ''' last-values command does not keep them. Returns the command the fields start from: the selected
+    ''' step, else pLastValues.
     ''' </summary>
     Friend Function StartEntry(ByVal pEntryMode As ENTRY_MODE, ByVal pLastValues As cCommand, ByVal btnOK As System.Windows.Forms.Button, ByVal btnCancel As System.Windows.Forms.Button, _
                                ByVal tbLabel As TextBox, ByVal tbComment As TextBox, ByRef enterButton As BUTTON) As cCommand
@@ -15,7 +17,10 @@ Module StepDialogs
             Case ENTRY_MODE.EDIT_ITEM
                 btnOK.Text = "Update"
                 enterButton = BUTTON.UPDATE
-                Return gProgram.GetCommandAtIndex(gSelectedListViewIndex)
+                Dim selected As cCommand = gProgram.GetCommandAtIndex(gSelectedListViewIndex)
+                tbLabel.Text = selected.Label
+                tbComment.Text = selected.Comment
+                Return selected
             Case ENTRY_MODE.EXECUTE_ITEM
                 btnOK.Text = "Execute"
                 btnCancel.Text = "Close"
