@@ -167,6 +167,7 @@ Partial Public Class FormMain
         pnlProgram2.Visible = False
         ProgramToolStripMenuItem.Visible = True
         RealtimeToolStripMenuItem.Visible = False
+        RealtimeToolStripMenuItem.Enabled = True
         gbIO.Enabled = True
         gbRun.Enabled = True
         DriveToolStripMenuItem.Enabled = True
@@ -176,8 +177,8 @@ Partial Public Class FormMain
     End Sub
 
     ''' <summary>
-    ''' The program editor with no drive: nothing that talks to the drive is enabled, and the view switch is
-    ''' hidden.
+    ''' The program editor with no drive: nothing that talks to the drive is enabled, and the Realtime item
+    ''' stays visible but disabled, as there is no realtime view without a drive.
     ''' </summary>
     Public Sub DisableRealtime()
         runTimer.Enabled = False
@@ -187,7 +188,8 @@ Partial Public Class FormMain
         pnlProgram.Visible = True
         pnlProgram2.Visible = True
         ProgramToolStripMenuItem.Visible = False
-        RealtimeToolStripMenuItem.Visible = False
+        RealtimeToolStripMenuItem.Visible = True
+        RealtimeToolStripMenuItem.Enabled = False
         gbIO.Enabled = False
         gbRun.Enabled = False
         DriveToolStripMenuItem.Enabled = False

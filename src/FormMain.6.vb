@@ -544,6 +544,7 @@ Partial Public Class FormMain
             End If
 
             gCommManager.RetrieveProgram(cmbProgramToRun.Text, gPassword)
+            tbProgramName.Text = gProgram.ProgramCommand.ProgramName
 
             UpdateListView()
         Catch ex As Exception

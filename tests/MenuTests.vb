@@ -161,6 +161,7 @@ Public Class MenuTests
                     Sub() Find(Of ComboBox)(mMain, "cmbProgramToRun").SelectedIndex = 0)
         Assert.True(asked)
         Assert.Equal(1, gProgram.GetListSize())
+        Assert.Equal("PROG1", Find(Of TextBox)(mMain, "tbProgramName").Text)
 
         WithDialogs(Sub(f)
                     End Sub,

@@ -70,7 +70,9 @@ Public Class StartTests
         Assert.Equal(PART_NUMBER.ToUpper, gPartNumber)
         Assert.True(mMain.pnlProgram.Visible)
         Assert.False(mMain.pnlImmediate.Visible)
-        Assert.False(mMain.RealtimeToolStripMenuItem.Visible)
+        ' offline the Realtime item stays in view, disabled, so that Exit still offers to save the program
+        Assert.True(mMain.RealtimeToolStripMenuItem.Visible)
+        Assert.False(mMain.RealtimeToolStripMenuItem.Enabled)
         Assert.False(mMain.DriveToolStripMenuItem.Enabled)
         Assert.Contains("(Program Mode)", mMain.Text)
     End Sub
