@@ -465,7 +465,8 @@ Public Class FormChangePartNumberBLDC
         Dim count As Integer = cbMotorNames.SelectedIndex
         gBldcConfig = My.Settings.BldcConfig
         Dim index As Integer = cbMotorNames.SelectedIndex
-        If (gBldcMotors.Count > 0) Then
+        ' A name typed into the box selects no saved configuration (index -1).
+        If (gBldcMotors.Count > 0) And index > -1 Then
             Dim tempStr As String = gBldcConfig.Item(index)
             Dim Values() As String = tempStr.Split(",")
             cmbUnits.SelectedIndex = Values(0)
@@ -534,11 +535,7 @@ Public Class FormChangePartNumberBLDC
 
     End Sub
 
-    ''' <summary>
-    ''' Wired to cbPartVconstant.Leave, so this and the next handler both run when that box loses
-    ''' focus.
-    ''' </summary>
-    Private Sub cbPartVoltage_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbPartVconstant.Leave
+    Private Sub cbPartVoltage_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbPartVoltage.Leave
         ValidateForm()
 
     End Sub

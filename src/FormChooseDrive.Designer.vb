@@ -64,6 +64,7 @@ Partial Class FormChooseDrive
         Me.Controls.Add(Me.cmbDrives)
         Me.Controls.Add(Me.btnOK)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
         Me.Margin = New System.Windows.Forms.Padding(2, 2, 2, 2)
         Me.Name = "FormChooseDrive"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent

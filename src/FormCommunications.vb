@@ -178,11 +178,12 @@ Public Class FormCommunications
 
                 '-- Open the communications port
                 Try
-                    ' A failure here is only reported; gDriveAttached stays True and mode setup
-                    ' below still runs.
                     Globals.gCommManager.InitializeCommunications(port)
                 Catch ex As Exception
+                    ' The dialog stays open, still offline, for another try or Cancel.
                     MsgBox("Unable to open the communications port")
+                    Globals.gDriveAttached = False
+                    Return
                 End Try
 
                 '-- clear the global response array
@@ -293,7 +294,7 @@ Public Class FormCommunications
     ''' </summary>
     Private Sub rbSimple_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbSimple.CheckedChanged
         '-- if a radio button is clicked make sure the others aint!
-        If rbSimple.Checked = True Or rbOffline.Checked = True Then
+        If rbSimple.Checked = True Then
             rbSingle.Checked = False
             rbParty.Checked = False
             rbOffline.Checked = False

@@ -73,12 +73,12 @@ Public Class FormConfigGUI
 
 
             chosenDrive = cmbDrives.Text
-            ' Column 1 is divided by 1000 before the page check, so a stored "2600000" gives 2600
-            ' and 75 pages. Any other value gives 85.
+            ' Column 1 is the drive's current in mA, divided by 1000 before the page check, so 2600
+            ' gives 2.6 and 75 pages. Any other value gives 85.
             gDriveMaxCurrent = Double.Parse(aryDrive(cmbDrives.SelectedIndex, 1)) / 1000.0
 
             Select Case gDriveMaxCurrent
-                Case 2600
+                Case 2.6
                     gPages = 75
                 Case Else
                     gPages = 85

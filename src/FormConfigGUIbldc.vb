@@ -197,10 +197,10 @@ Public Class FormConfigGUIbldc
                 gDriveMaxCurrent = 5.0
             End If
 
-            ' gPages is 75 only when gDriveMaxCurrent is exactly 2600. Every other value,
-            ' including the offline 5.0, gives 85.
+            ' gPages is 75 only for a 2600 mA drive (2.6 A). Every other value, including the
+            ' offline 5.0, gives 85.
             Select Case gDriveMaxCurrent
-                Case 2600
+                Case 2.6
                     gPages = 75
                 Case Else
                     gPages = 85
@@ -242,6 +242,7 @@ Public Class FormConfigGUIbldc
                         gCommManager.InitializeCommunications(chosenDrive)
                     Catch ex As Exception
                         MsgBox("Unable to open the communications port")
+                        Exit Sub
                 End Try
                 Dim packet As New cCommand
                 Dim drivename As String = cmbDrives.SelectedItem
@@ -521,7 +522,8 @@ Public Class FormConfigGUIbldc
                 gBldcConfig = My.Settings.BldcConfig
                 Dim mc As Integer = Me.cbMotorNames.SelectedIndex()
 
-                If gBldcMotors.Count > 0 Then
+                ' A newly typed name has no recalled configuration (index -1).
+                If gBldcMotors.Count > 0 And mc > -1 Then
                     Dim motorparam() As String
 
                     motorparam = gBldcConfig.Item(mc).Split(",")

@@ -74,8 +74,8 @@ Public Class FormFeedbackConfig
         Try
             Dim ParsOK As Boolean = True
 
-            'Check all parameters
-            If HallState < 0 Or HallState > 262143 Then
+            'Check all parameters; HallState stays 0 until a spacing is selected
+            If HallState <= 0 Or HallState > 262143 Then
                 ParsOK = False
             End If
 
@@ -185,12 +185,11 @@ Public Class FormFeedbackConfig
 
         'Get parameters from controller and display them
         Dim response As String = ""
-        ' This read and split are outside the Try below, so their exceptions are not handled here.
-        response = gCommManager.ReadFeedbackConfig
-        cell = response.Split(CChar(","))
 
 
         Try
+            response = gCommManager.ReadFeedbackConfig
+            cell = response.Split(CChar(","))
             ' Int converts the text and rounds down. 0 to 6 show green, and 7 shows red. Other
             ' values leave the display as it was. A missing or unparsable field stops polling for
             ' the rest of the dialog's life.

@@ -438,10 +438,9 @@ Partial Public Class FormMain
             autoSaveTimer.Enabled = True
 
         Catch Err As Exception
-            ' Only an exception whose message text exactly matches this string is treated as a
-            ' communications failure. Any other text, including the same error reported in another
-            ' language, goes to the Else branch and closes the form.
-            If Err.Message = "Index was outside the bounds of the array." Then
+            ' Only an index error is treated as a communications failure. Any other error goes to
+            ' the Else branch and closes the form.
+            If TypeOf Err Is IndexOutOfRangeException Then
                 MessageBox.Show("Communications failure, check Communications", "Comm Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 gExtendLV = LoadDefaults(COMMAND_TYPE.EXTEND)
                 gRetractLV = LoadDefaults(COMMAND_TYPE.RETRACT)

@@ -16,6 +16,7 @@ Partial Public Class FormMain
         Dim retString As String
         Dim key As String
         Dim checkSum As Integer = 0
+        Dim firmStream As FileStream = Nothing
 
         fileCommand = New cCommand
 
@@ -87,7 +88,7 @@ Partial Public Class FormMain
 
             ' FileMode.Open throws if the image file is missing. That is reported through the
             ' general update error below.
-            Dim firmStream As New FileStream(key, FileMode.Open, FileAccess.Read)
+            firmStream = New FileStream(key, FileMode.Open, FileAccess.Read)
             mem.Position = 0
             Dim b As Integer = firmStream.ReadByte
             Dim bArray() As Byte
@@ -135,6 +136,7 @@ Partial Public Class FormMain
             AddTOCToCombobox()
 
         Catch ex As Exception
+            If firmStream IsNot Nothing Then firmStream.Close()
             MessageBox.Show("An error occurred when attempting to update the firmware.", "Update Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         runTimer.Enabled = True
@@ -637,7 +639,7 @@ Partial Public Class FormMain
                 tmpDbl /= 1000000
             Case "n"c
                 tmpDbl /= 1000000000
-            Case "P"c
+            Case "p"c
                 tmpDbl /= 1000000000000
         End Select
 

@@ -506,8 +506,10 @@ Partial Public Class FormMain
 
                         gProgram.EncryptProgram(commandString)
 
+                        MessageBox.Show("Program has been saved press OK to open new file.", "Program Saved", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Else
+                        Exit Sub
                     End If
-                    MessageBox.Show("Program has been saved press OK to open new file.", "Program Saved", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 ElseIf commandString = DialogResult.Cancel Then
                     Exit Sub
                 End If
@@ -523,9 +525,9 @@ Partial Public Class FormMain
             'Log the current exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString(), EventLogEntryType.Warning)
             MessageBox.Show("An error occurred when attempting to save the file.", "File Save Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
-        ' This block runs even when the save block above failed with an exception.
         Try
             ' Loading a program from the drive replaces the current listing, so the earlier undo
             ' snapshot no longer applies.
@@ -715,8 +717,10 @@ Partial Public Class FormMain
 
                         gProgram.EncryptProgram(commandString)
 
+                        MessageBox.Show("Program has been saved press OK to open new file.", "Program Saved", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Else
+                        Exit Sub
                     End If
-                    MessageBox.Show("Program has been saved press OK to open new file.", "Program Saved", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                 ElseIf resp = vbCancel Then
                     Exit Sub
@@ -736,9 +740,9 @@ Partial Public Class FormMain
             'Log the current exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString(), EventLogEntryType.Warning)
             MessageBox.Show("An error occurred when attempting to save the file.", "File Save Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
-        ' This block runs even when the save block above failed with an exception.
         Try
             ' Clearing the program makes any earlier undo snapshot invalid.
             gUndoState = UNDO_STATE.NONE

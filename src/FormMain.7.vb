@@ -127,8 +127,10 @@ Partial Public Class FormMain
                         ' or Recover.
                         gProgram.ProgramCommand.CreateProgramCommand(tbProgramName.Text, 0, 0)
                         gProgram.EncryptProgram(fname)
+                        MessageBox.Show("Program has been saved press OK to open new file.", "Program Saved", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Else
+                        Exit Sub
                     End If
-                    MessageBox.Show("Program has been saved press OK to open new file.", "Program Saved", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 ElseIf answer = DialogResult.Cancel Then
                     Exit Sub
                 End If
@@ -145,9 +147,8 @@ Partial Public Class FormMain
         Catch ex As Exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString(), EventLogEntryType.Warning)
             MessageBox.Show("An error occurred when attempting to save the file.", "File Save Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
-        ' This block runs even when the save prompt above failed; that error is logged and the
-        ' program is still cleared.
         Try
             ' NONE disables both Undo and Redo, so the previous program in gUndoProgram can no
             ' longer be restored.
@@ -175,8 +176,10 @@ Partial Public Class FormMain
                         SaveFileDialog1.InitialDirectory = SaveFileDialog1.FileName
                         gProgram.ProgramCommand.CreateProgramCommand(tbProgramName.Text, 0, 0)
                         gProgram.EncryptProgram(fname)
+                        MessageBox.Show("Program has been saved press OK to open new file.", "Program Saved", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Else
+                        Exit Sub
                     End If
-                    MessageBox.Show("Program has been saved press OK to open new file.", "Program Saved", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 ElseIf answer = DialogResult.Cancel Then
                     Exit Sub
                 End If
@@ -192,10 +195,12 @@ Partial Public Class FormMain
         Catch ex As Exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString(), EventLogEntryType.Warning)
             MessageBox.Show("An error occurred when attempting to save the file.", "File Save Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
         Try
             ' The program is cleared before the dialog opens, so cancelling the dialog leaves an
-            ' empty program.
+            ' empty program. The undo snapshot belongs to the program it replaces.
+            gUndoState = UNDO_STATE.NONE
             gProgram.ClearProgram()
             OpenFileDialog1.Filter = "Text files (*.txt)|*.txt|All files|*.*"
             If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
@@ -382,9 +387,13 @@ Partial Public Class FormMain
                 Windows.Forms.Application.Restart()
             End If
         Catch io_ex As IDEA_Exception
-
+            gLog.WriteToEventLog(io_ex.Message, io_ex.StackTrace.ToString(), EventLogEntryType.Warning)
+            MessageBox.Show("An error occurred when attempting to restart.", "Restart Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         Catch ex As Exception
-
+            gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString(), EventLogEntryType.Warning)
+            MessageBox.Show("An error occurred when attempting to restart.", "Restart Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
         Try

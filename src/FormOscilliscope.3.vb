@@ -57,7 +57,7 @@ Partial Public Class FormOscilliscope
             Me.ToolTip1.SetToolTip(tbRunCurrent, validation.CurrentRange)
             Me.ToolTip1.SetToolTip(tbAcceli, validation.RampCurrentRange)
             Me.ToolTip1.SetToolTip(tbDeceli, validation.RampCurrentRange)
-            Me.ToolTip1.SetToolTip(tbSpeed, CStr(1))
+            Me.ToolTip1.SetToolTip(tbSpeed, validation.GetSpeedRange(0))
             ' Only BLDC mode hides the delay time field and shows the ramp current boxes.
             ' Otherwise their designer visibility stays as it is.
             If BLDCmode = True Then

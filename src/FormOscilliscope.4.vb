@@ -93,10 +93,9 @@ Partial Public Class FormOscilliscope
         Dim error_in_data = False
 
         Dim accelRate As String
-        ' An exact "0" is replaced by 1 only for this time estimate; the command and SaveValues
-        ' still receive the text "0". Other spellings of zero such as "0.0" are not caught by this
-        ' test.
-        If tbAccelRate.Text = "0" Then
+        ' A zero rate, however written ("0", "0.0"), is replaced by 1 only for this time
+        ' estimate; the command and SaveValues still receive the text.
+        If Val(tbAccelRate.Text) = 0 Then
             Dim s As String = tbSpeed.Text
             accelRate = "1" ' "" prevents problems with default acceleration times
         Else
@@ -105,7 +104,7 @@ Partial Public Class FormOscilliscope
 
         Dim decelRate As String
         Dim speed As String
-        If tbDecelRate.Text = "0" Then
+        If Val(tbDecelRate.Text) = 0 Then
             speed = tbSpeed.Text
             decelRate = "1" ' "" prevents problems with default deceleration times
         Else
@@ -170,10 +169,10 @@ Partial Public Class FormOscilliscope
                 run_distance = dist - accel_distance
                 vel = Math.Sqrt(startSpeed ^ 2 + 2 * accel * accel_distance)
 
-                ' A rate entered as exactly "0" means no ramp on that side, so that side's speed
-                ' is set to the peak and its ramp time becomes 0.
-                If tbAccelRate.Text = "0" Then startSpeed = vel
-                If tbDecelRate.Text = "0" Then endSpeed = vel
+                ' A zero rate means no ramp on that side, so that side's speed is set to the
+                ' peak, its ramp time becomes 0 and its share of the distance is run at the peak.
+                If Val(tbAccelRate.Text) = 0 Then startSpeed = vel : run_time = accel_distance / vel
+                If Val(tbDecelRate.Text) = 0 Then endSpeed = vel : run_time += run_distance / vel
 
                 accel_time = Math.Abs((vel - startSpeed) / accel)
                 decel_time = Math.Abs((vel - endSpeed) / decel)
@@ -337,8 +336,9 @@ Partial Public Class FormOscilliscope
             command.mAccelI = tbAcceli.Text
             command.mDecelI = tbDeceli.Text
 
-            command.YaxisPlot = ComboBox2.SelectedItem
-            command.Y2axisPlot = ComboBox3.SelectedItem
+            ' None is kept as no plot, as LoadValues reads it.
+            command.YaxisPlot = If(ComboBox2.SelectedItem = "None", "", ComboBox2.SelectedItem)
+            command.Y2axisPlot = If(ComboBox3.SelectedItem = "None", "", ComboBox3.SelectedItem)
 
         Catch ex As Exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)

@@ -348,6 +348,10 @@ Public Class FormPlot
                 End If
             End If
         Catch ex As Exception
+            Me.BackColor = bColor
+            Me.cmdClose.Visible = True
+            Me.cmdSave.Visible = True
+            Me.cmdPrint.Visible = True
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString(), EventLogEntryType.Warning)
             MessageBox.Show("An error occurred attempting to render the plot.", "Plot Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -381,9 +385,10 @@ Public Class FormPlot
             SaveFileDialog.Filter = "BMP (*.bmp)|*.bmp"
             SaveFileDialog.FilterIndex = 1
             If SaveFileDialog.ShowDialog() = DialogResult.OK Then
-                bm.Save(SaveFileDialog.FileName)
+                bm.Save(SaveFileDialog.FileName, Imaging.ImageFormat.Bmp)
                 MessageBox.Show("The plot has been saved.", "Save Plot", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
+            bm.Dispose()
         Catch ex As Exception
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString(), EventLogEntryType.Warning)
             MessageBox.Show("Unable to save the plot.", "Error Saving Plot", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -421,6 +426,9 @@ Public Class FormPlot
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString(), EventLogEntryType.Warning)
             MessageBox.Show("An error occurred attempting to render the plot.", "Plot Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return bmp
+        Finally
+            g.Dispose()
+            memoryImage.Dispose()
         End Try
     End Function
 

@@ -35,9 +35,6 @@ Public Class FormSetPassword
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Try
-            ' Padded with trailing spaces to 10 characters, e.g. "abc" becomes "abc" plus seven
-            ' spaces. This is assigned before any check below runs.
-            gPassword = Me.tbNewPassword.Text.PadRight(10)
             ' The Load handler enables this box only when a password is already set.
             If Me.tbOldPassword.Enabled Then
                 Dim ok As String = gCommManager.CheckPassword(Me.tbOldPassword.Text)
@@ -58,6 +55,15 @@ Public Class FormSetPassword
                                 MessageBoxIcon.Information)
                 Exit Sub
             End If
+            If Not cbRemovePassword.Checked And Not Me.tbNewPassword.Text Like "*[A-Za-z0-9]*" Then
+                MessageBox.Show("The new password must have a minimum of 1 alphanumeric character." + vbCrLf + "Please Try Again", _
+                                "Incorrect Password", MessageBoxButtons.OK, _
+                                MessageBoxIcon.Information)
+                Exit Sub
+            End If
+            ' Padded with trailing spaces to 10 characters, e.g. "abc" becomes "abc" plus seven
+            ' spaces. This is assigned only once the checks above have passed.
+            gPassword = Me.tbNewPassword.Text.PadRight(10)
             ' Runs before every SetPassword, including when no password was set and the old box is
             ' empty.
             gCommManager.RemovePassword(Me.tbOldPassword.Text)

@@ -57,6 +57,8 @@ Public Class FormSetStartupProgram
         Dim strReturnMessage As String = ""
 
         Try
+            ' Nothing chosen yet: the dialog stays open and the startup program is left as it is.
+            If cmbSetStartupProgram.SelectedIndex = -1 Then Exit Sub
             ' Index 0 is always the "No Startup Program" entry added first in Load, so it maps to
             ' an empty name that clears the startup program.
             If cmbSetStartupProgram.SelectedIndex = 0 Then

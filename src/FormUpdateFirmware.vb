@@ -6,6 +6,13 @@ Public Class FormUpdateFirmware
     Private [break] As Boolean = False
 
     Private Sub FormUpdateFirmware_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Closing before the last byte has gone would leave the drive with part of the image, so
+        ' the user is asked first; the transfer goes on unless they choose to stop it.
+        If pbUpdateDrive.Value < mMaximum AndAlso MessageBox.Show("The firmware has not all been sent. Stopping now leaves the drive with part of it." & vbCrLf & "Stop the update?", _
+                "Update Firmware", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.No Then
+            e.Cancel = True
+            Exit Sub
+        End If
         [break] = True
     End Sub
 

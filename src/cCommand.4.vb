@@ -631,8 +631,8 @@ Partial Public Class cCommand
             tempStr &= gCmdInfo(COMMAND_TYPE.CONTINUOUS_MOVE, 1)         'Name 
 
             ' CInt rounds to nearest with halves going to even, so a fractional speed such as 2.5
-            ' is written as 2.
-            velocity = CInt(Double.Parse(mSpeed))
+            ' is written as 2. An empty speed, which the form path keeps, is written as 0.
+            If mSpeed <> "" Then velocity = CInt(Double.Parse(mSpeed))
             ' Direction index 1 writes a negative velocity, mirroring the parse.
             If mDirectionIndex = 1 Then
                 velocity = -velocity

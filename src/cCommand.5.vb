@@ -7,7 +7,7 @@ Partial Public Class cCommand
     ''' </summary>
     Public Sub CreateProgrammableStopCommandFromProgramData(ByVal pAction() As String)
         Dim strProgrammableStopParameters() As String
-        Dim intDecelBoostIndex As Integer
+        Dim intDecelBoostIndex As Integer = 1
         Dim acceleration As Double
         Dim deceleration As Double
         Dim delay As Double
@@ -60,7 +60,7 @@ Partial Public Class cCommand
             'get the step size index
             stepMode = cUtilities.GetStepModeIndex(strProgrammableStopParameters(6))
 
-            'Check to see if deceleration boost is enabled
+            'Check to see if deceleration boost is enabled (index 0, On); equal currents mean Off (1)
             If strProgrammableStopParameters(2) <> strProgrammableStopParameters(3) Then
                 intDecelBoostIndex = 0
             End If

@@ -433,9 +433,7 @@ Public Class cValidator
 
             If Double.TryParse(pSpeed, currentSpeed) Then
                 Select Case gUnitsFlag
-                    ' RPS and RPM are not listed here, so in those units every constant speed
-                    ' falls through to False.
-                    Case UNITS.METRIC, UNITS.ENGLISH, UNITS.STEPS
+                    Case UNITS.METRIC, UNITS.ENGLISH, UNITS.STEPS, UNITS.RPS, UNITS.RPM
                         If BLDCmode = False Then
                             minSpeed = minSpeedCount * gResolution * lSPS
                             maxSpeed = maxSpeedCount * gResolution
@@ -793,12 +791,12 @@ Public Class cValidator
 
     Public Function validateNumJumps(ByVal pNumJumps As String) As Boolean
 
-        Dim minNumJumps As Integer = 0
+        Dim minNumJumps As Integer = 1
         Dim maxNumJumps As Integer = 65535
         Dim currentNumJumps As Integer
 
         Try
-            ' Whole numbers only; 0 through 65535 inclusive are accepted.
+            ' Whole numbers only; 1 through 65535 inclusive are accepted.
             If Integer.TryParse(pNumJumps, currentNumJumps) Then
                 If currentNumJumps >= minNumJumps And currentNumJumps <= maxNumJumps Then
                     Return True
@@ -1115,9 +1113,9 @@ Public Class cValidator
         Try
             If Double.TryParse(pKeConstant, currentKe) Then
                 minKe = 0
-                maxKe = 1
-                ' Both bounds are exclusive, so 0 and 1 are rejected.
-                If currentKe > minKe And currentKe < maxKe Then
+                maxKe = 1.1
+                ' 0 is rejected and 1.1 accepted, the top of KeConstantRange.
+                If currentKe > minKe And currentKe <= maxKe Then
                     Return True
                 End If
             End If
@@ -1170,14 +1168,14 @@ Public Class cValidator
 
         Try
             ' Parsed as a Double, so "4.0" counts as 4. Brushed mode accepts only 1; otherwise
-            ' only 4, 6, 8 or 10 is accepted.
+            ' only 2, 4, 6, 8 or 10 is accepted.
             If Double.TryParse(pPoleCount, currentPoleCount) Then
                 If BLDCmodeBRUSH = True Then
                     If currentPoleCount = 1 Then
                         Return True
                     End If
                 Else
-                    If currentPoleCount = 4 Or currentPoleCount = 6 Or _
+                    If currentPoleCount = 2 Or currentPoleCount = 4 Or currentPoleCount = 6 Or _
                    currentPoleCount = 8 Or currentPoleCount = 10 Then
                         Return True
                     End If

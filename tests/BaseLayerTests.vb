@@ -33,6 +33,11 @@ Public Class BaseLayerTests
         goToIf.CreateGoToIfCommandFromForm("TOP", 1, 0, 0, 0, 0, 0, 0, 2, "", "")
         goToIf.DestinationAddress = "16"
         Assert.Equal("B16,32785," & vbCr, goToIf.GetCommand())
+
+        ' A continuous move from the form with its speed left empty is written at speed 0.
+        Dim continuous As New cCommand
+        continuous.CreateContinuousMoveCommandFromForm(0, "", 1, "0.1", "0.1", "10", "10", 1, 1, "1.2", "0.5", "0.1", "", "", COMMAND_TYPE.CONTINUOUS_MOVE, "", "")
+        Assert.StartsWith(gCmdInfo(COMMAND_TYPE.CONTINUOUS_MOVE, 1) & "0,", continuous.GetCommand())
     End Sub
 
     <Fact>

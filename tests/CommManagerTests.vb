@@ -53,17 +53,20 @@ Public Class CommManagerTests
         outputs.CreateSetOutputsCommandFromForm(DRIVE_OUTPUT_VALUES.ACTIVE, 0, 0, DRIVE_OUTPUT_VALUES.INACTIVE, "", "")
         Dim jump As New cCommand
         jump.CreateGoToCommandFromForm("LOOP", "", "")
-        Download("PROG1", wait, outputs, jump)
+        Dim stopWithoutBoost As New cCommand
+        stopWithoutBoost.CreateProgrammableStopCommandFromForm(0, "0", "10", "1", "0.5", "0", 1, "", "")
+        Download("PROG1", wait, outputs, jump, stopWithoutBoost)
 
         Dim toc() As String = mComm.GetTOC()
         Assert.Equal({"PROG1     ,1,1"}, toc)
 
-        Dim sent As List(Of String) = Enumerable.Range(0, 3).Select(Function(i) gProgram.GetCommandAtIndex(i).GetCommand()).ToList()
+        Dim sent As List(Of String) = Enumerable.Range(0, 4).Select(Function(i) gProgram.GetCommandAtIndex(i).GetCommand()).ToList()
         gProgram = New cProgram
         mComm.RetrieveProgram("PROG1     ", "")
-        Assert.Equal(3, gProgram.GetListSize())
-        Assert.Equal(sent, Enumerable.Range(0, 3).Select(Function(i) gProgram.GetCommandAtIndex(i).GetCommand()).ToList())
+        Assert.Equal(4, gProgram.GetListSize())
+        Assert.Equal(sent, Enumerable.Range(0, 4).Select(Function(i) gProgram.GetCommandAtIndex(i).GetCommand()).ToList())
         Assert.Equal("LOOP", gProgram.GetCommandAtIndex(0).Label)
+        Assert.Equal(1, gProgram.GetCommandAtIndex(3).DecelBoostIndex)   ' Off
     End Sub
 
     <Fact>
@@ -115,13 +118,23 @@ Public Class CommManagerTests
         Dim finish As New cCommand
         finish.CreateFinishCommandFromForm("", "")
         Download("OLD", finish)
-        Dim image() As Byte = Enumerable.Range(0, 300).Select(Function(i) CByte(i Mod 251 + 1)).ToArray()
+        Dim image() As Byte = Enumerable.Range(0, 3000).Select(Function(i) CByte(i Mod 251 + 1)).ToArray()
         Dim update As New cCommand
         update.CreateUpdateFirmware(image.Length, image.Sum(Function(b) CInt(b)))
         mComm.SendCommand(update.GetCommand())
-        For Each b As Byte In image
-            mComm.SendByte(b)
-        Next
+        ' The bytes go through the progress window, as FormMain sends them. The user tries to close
+        ' it as it opens and answers No to stopping the update.
+        gCommManager = mComm
+        Using window As New FormUpdateFirmware(image.Length - 1, New MemoryStream(image)), user As New Timer With {.Interval = 20}
+            AddHandler window.Load, Sub() window.BeginInvoke(New Action(AddressOf window.Close))
+            AddHandler user.Tick, Sub()
+                                      For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                          If f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) IsNot Nothing Then f.DialogResult = DialogResult.No
+                                      Next
+                                  End Sub
+            user.Start()
+            window.ShowDialog()
+        End Using
         Threading.Thread.Sleep(200)
         Dim readError As New cCommand
         readError.CreateReadError()

@@ -142,6 +142,19 @@ Public Class MenuTests
     <Fact>
     Public Sub PasswordSetIsAskedForOnRetrieveAndResetErasesItWithThePrograms()
         Download("PROG1", Output(1))
+        ' an empty password, and passwords that do not match, are refused and change nothing
+        For Each entry As String() In {New String() {"", ""}, New String() {"secret", "secreT"}}
+            WithDialogs(Sub(f)
+                            Find(Of TextBox)(f, "tbNewPassword").Text = entry(0)
+                            Find(Of TextBox)(f, "tbConfirmPassword").Text = entry(1)
+                            Find(Of System.Windows.Forms.Button)(f, "btnOK").PerformClick()
+                            Find(Of System.Windows.Forms.Button)(f, "btnCancel").PerformClick()
+                        End Sub,
+                        Sub() Item("SetPasswordToolStripMenuItem").PerformClick())
+            Assert.Equal("", gPassword)
+        Next
+        Assert.Contains(mMessages, Function(m) m.StartsWith("The new password must have a minimum of 1 alphanumeric character."))
+        Assert.Equal("YES", gCommManager.CheckPassword(""))
         WithDialogs(Sub(f)
                         Find(Of TextBox)(f, "tbNewPassword").Text = "secret"
                         Find(Of TextBox)(f, "tbConfirmPassword").Text = "secret"
@@ -170,6 +183,73 @@ Public Class MenuTests
         Assert.Equal("YES", gCommManager.CheckPassword(""))
         Assert.Empty(gCommManager.GetTOC())
         Assert.Empty(Find(Of ComboBox)(mMain, "cmbProgramToRun").Items)
+    End Sub
+
+    <Fact>
+    Public Sub StartupProgramIsTheOneChosenAndStaysWhenNoneIsPicked()
+        Download("PROG1", Output(1))
+        For Each pick As Integer In {1, -1}
+            WithDialogs(Sub(f)
+                            If pick >= 0 Then Find(Of ComboBox)(f, "cmbSetStartupProgram").SelectedIndex = pick
+                            Find(Of System.Windows.Forms.Button)(f, "btnSelect").PerformClick()
+                            If f.Visible Then Find(Of System.Windows.Forms.Button)(f, "btnCancel").PerformClick()
+                        End Sub,
+                        Sub() Item("SetStartupProgramToolStripMenuItem1").PerformClick())
+            Assert.Equal("PROG1", gCommManager.GetCurrentStartupProgram().Trim())
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub OfflineIsChosenInTheCommunicationsDialogAfterSimple()
+        WithDialogs(Sub(f)
+                        Find(Of RadioButton)(f, "rbSimple").PerformClick()
+                        Find(Of RadioButton)(f, "rbOffline").PerformClick()
+                        Find(Of System.Windows.Forms.Button)(f, "btnOK").PerformClick()
+                    End Sub,
+                    Sub() Item("CommModeToolStripMenuItem").PerformClick())
+        Assert.Equal(4, gCommMode)
+        Assert.False(mMain.DriveToolStripMenuItem.Enabled)   ' the program view, offline
+    End Sub
+
+    ' Mono's file dialog: the name is typed into its empty combo box and Save clicked, or Cancel is clicked.
+    Private Shared Sub FileDialog(ByVal f As Form, ByVal file As String)
+        Dim all As Func(Of Control, IEnumerable(Of Control)) = Nothing
+        all = Function(c) c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(all(x)))
+        If file IsNot Nothing Then all(f).OfType(Of ComboBox)().First(Function(c) c.Text = "").Text = file
+        all(f).OfType(Of System.Windows.Forms.Button)().First(Function(b) b.Text.Replace("&", "") = If(file Is Nothing, "Cancel", "Save")).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub AnUnsavedProgramStaysWhenItsSaveIsCancelledOrFails()
+        Download("PROG1", Output(1))
+        mMain.AddTOCToCombobox()
+        gProgram.InsertActionAfter(-1, Output(2))
+        gProgram.InsertActionAfter(-1, Output(3))
+        ' loading from the drive: Yes to saving first, then Cancel in the save dialog
+        WithDialogs(Sub(f) FileDialog(f, Nothing), Sub() Find(Of ComboBox)(mMain, "cmbProgramToRun").SelectedIndex = 0)
+        Assert.Equal(2, gProgram.GetListSize())
+        ' New: Yes to saving first, to a file on a full disk (a link to /dev/full)
+        Dim full As String = "/tmp/idea-full-" & Guid.NewGuid().ToString("N") & ".txt"
+        Process.Start("ln", "-s /dev/full " & full).WaitForExit()
+        WithDialogs(Sub(f) FileDialog(f, full), Sub() Item("NewToolStripMenuItem").PerformClick())
+        File.Delete(full)
+        Assert.Contains("An error occurred when attempting to save the file.", mMessages)
+        Assert.Equal(2, gProgram.GetListSize())
+        Assert.DoesNotContain(mMessages, Function(m) m.StartsWith("Program has been saved"))
+    End Sub
+
+    <Fact>
+    Public Sub FeedbackConfigurationAsksForASpacingTheDriveDoesNotReport()
+        Dim unknown As New cCommand
+        unknown.CreateSetFeedbackConfigCommand(12345, 0, 0, 0)
+        gCommManager.SendCommand(unknown.GetCommand())
+        WithDialogs(Sub(f)
+                        Find(Of System.Windows.Forms.Button)(f, "btnOK").PerformClick()
+                        If f.Visible Then Find(Of System.Windows.Forms.Button)(f, "btnCancel").PerformClick()
+                    End Sub,
+                    Sub() Item("ConfigMotorFeedbackToolStripMenuItem").PerformClick())
+        Assert.Contains("Please select a configuration and direction", mMessages)
+        Assert.StartsWith("12345,", gCommManager.ReadFeedbackConfig())
     End Sub
 
     <Fact>

@@ -67,6 +67,10 @@ Public Class PartNumberTests
         Assert.Equal(1 / 24, gResolution, 12)
         Assert.Equal(30, ConvertSpeedToStepRatePerSecond("75", 0))   ' 75 rev/min = 1.25 rev/s = 30 counts/s
         Assert.Throws(Of IDEA_Exception)(Function() New cPartNumber().ParseBLDC("0", "60", "0.1", "1", "", "RPM", "0", "8"))
+        ' the tops of KeConstantRange and PoleCountRange: Ke 1.1 V/rad/s, a two-pole motor
+        Assert.True(New cPartNumber().ParseBLDC("0", "24", "1.1", "1", "", "RPM", "0", "8"))
+        Assert.True(New cPartNumber().ParseBLDC("0", "24", "0.1", "1", "", "RPM", "0", "2"))
+        Assert.Equal(6, gCPR)
     End Sub
 
     <Fact>

@@ -82,6 +82,19 @@ Public Class ScopeTests
     End Sub
 
     <Fact>
+    Public Sub AxesComeBackOnReopen()
+        ScopeIt("0.5")
+        Pump(5000, Function() Ctl(Of System.Windows.Forms.Button)("btnExecute").Enabled)
+        ' Actual Position on the first axis, None on the second, as ScopeIt left them
+        Using reopened As New FormOscilliscope
+            reopened.Show()
+            Dim second As ComboBox = CType(reopened.Controls.Find("ComboBox3", True)(0), ComboBox)
+            Assert.Equal("None", second.SelectedItem)
+            Assert.Contains("None", CType(reopened.Controls.Find("ComboBox2", True)(0), ComboBox).Items.Cast(Of String)())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EStopStopsTheMoveAndTheSampling()
         ScopeIt("20")    ' 10 s
         Pump(700)

@@ -9,10 +9,13 @@ Public Class StartTests
     Private mDrive As TestDrive
     Private mMain As FormMain
     Private mAnswerer As Timer
+    Private mExit As Boolean
+    Private ReadOnly mOpened As New List(Of Type)
 
     Public Sub New()
         BLDCmode = False
         gClosing = False
+        gDriveAttached = False
         gProgram = New cProgram
         Environment.SetEnvironmentVariable("IDEA_GUI_PORTS", "")
     End Sub
@@ -25,10 +28,11 @@ Public Class StartTests
     End Sub
 
     ' Answers each dialog that opens over FormMain; message boxes are closed.
-    Private Shared Sub Answer(ByVal dialog As Form)
+    Private Sub Answer(ByVal dialog As Form)
+        mOpened.Add(dialog.GetType())
         Select Case True
             Case TypeOf dialog Is FormDriveTypeSelect
-                CType(dialog, FormDriveTypeSelect).btnStepper.PerformClick()
+                If mExit Then CType(dialog, FormDriveTypeSelect).btnExit.PerformClick() Else CType(dialog, FormDriveTypeSelect).btnStepper.PerformClick()
             Case TypeOf dialog Is FormChangePartNumber
                 CType(dialog, FormChangePartNumber).cbPartNumbers.Text = PART_NUMBER
                 CType(dialog, FormChangePartNumber).btnOK.PerformClick()
@@ -51,7 +55,7 @@ Public Class StartTests
 
     ' Shows FormMain with a timer that answers every dialog opening over it; Mono raises Shown, and so
     ' opens the start-up dialogs, inside Show.
-    Private Sub StartMain()
+    Private Sub StartMain(Optional ByVal started As Func(Of Boolean) = Nothing)
         mMain = New FormMain
         mAnswerer = New Timer With {.Interval = 100}
         AddHandler mAnswerer.Tick, Sub()
@@ -61,7 +65,7 @@ Public Class StartTests
                                    End Sub
         mAnswerer.Start()
         mMain.Show()
-        Pump(Function() mMain.autoSaveTimer.Enabled)
+        Pump(If(started, Function() mMain.autoSaveTimer.Enabled))
     End Sub
 
     <Fact>
@@ -75,6 +79,15 @@ Public Class StartTests
         Assert.False(mMain.RealtimeToolStripMenuItem.Enabled)
         Assert.False(mMain.DriveToolStripMenuItem.Enabled)
         Assert.Contains("(Program Mode)", mMain.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ExitInTheDriveTypeDialogEndsTheStart()
+        mExit = True
+        StartMain(Function() Not mMain.Visible)
+        Assert.False(mMain.Visible)
+        Assert.Equal({GetType(FormDriveTypeSelect)}, mOpened)
+        Assert.False(mMain.autoSaveTimer.Enabled)
     End Sub
 
     <Fact>
@@ -94,6 +107,7 @@ Public Class StartTests
 
         StartMain()
         Assert.True(gDriveAttached)
+        Assert.Equal(75, gPages)          ' a 2600 mA drive
         Assert.True(mMain.pnlImmediate.Visible)
         Assert.Equal("DEMO", mMain.ProgramsToolStripMenuItem.DropDownItems(0).Text.Trim)
 
