@@ -241,7 +241,9 @@ Public Class FormConfigGUIbldc
                     Try
                         gCommManager.InitializeCommunications(chosenDrive)
                     Catch ex As Exception
+                        ' The dialog stays open for another try or Cancel; nothing is sent.
                         MsgBox("Unable to open the communications port")
+                        gDriveAttached = False
                         Exit Sub
                 End Try
                 Dim packet As New cCommand
