@@ -213,10 +213,8 @@ Public Class MenuTests
 
     ' Mono's file dialog: the name is typed into its empty combo box and Save clicked, or Cancel is clicked.
     Private Shared Sub FileDialog(ByVal f As Form, ByVal file As String)
-        Dim all As Func(Of Control, IEnumerable(Of Control)) = Nothing
-        all = Function(c) c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(all(x)))
-        If file IsNot Nothing Then all(f).OfType(Of ComboBox)().First(Function(c) c.Text = "").Text = file
-        all(f).OfType(Of System.Windows.Forms.Button)().First(Function(b) b.Text.Replace("&", "") = If(file Is Nothing, "Cancel", "Save")).PerformClick()
+        If file IsNot Nothing Then ScopeTests.AllControls(f).OfType(Of ComboBox)().First(Function(c) c.Text = "").Text = file
+        ScopeTests.AllControls(f).OfType(Of System.Windows.Forms.Button)().First(Function(b) b.Text.Replace("&", "") = If(file Is Nothing, "Cancel", "Save")).PerformClick()
     End Sub
 
     <Fact>

@@ -56,7 +56,7 @@ Public Class ScopeTests
         Assert.False(Ctl(Of System.Windows.Forms.Button)("btnExecute").Enabled)
     End Sub
 
-    Private Shared Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
+    Friend Shared Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
         Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
     End Function
 
