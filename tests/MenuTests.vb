@@ -57,7 +57,8 @@ Public Class MenuTests
 
     ''' <summary>
     ''' Runs action while answer is called once for each dialog that opens. Message boxes are answered
-    ''' Yes after their text is kept in mMessages.
+    ''' Yes after their text is kept in mMessages. The dialogs are disposed afterwards: one left to the
+    ''' finalizer with a message box it owned crashes Mono at the end of the run.
     ''' </summary>
     Private Sub WithDialogs(ByVal answer As Action(Of Form), ByVal action As Action)
         Dim seen As New HashSet(Of Form)
@@ -71,6 +72,9 @@ Public Class MenuTests
             poll.Start()
             action()
         End Using
+        For Each f As Form In seen
+            f.Dispose()
+        Next
     End Sub
 
     Private Sub Respond(ByVal f As Form, ByVal answer As Action(Of Form))
@@ -272,6 +276,10 @@ Public Class MenuTests
 
     <Fact>
     Public Sub PlotShowsTheSelectedMoveInTheUnitsItWasEntered()
+        ' inches at 0.001 in per full step, whatever part number an earlier test left
+        gUnitsFlag = UNITS.ENGLISH
+        gUnitsText = "in"
+        gResolution = 0.001
         Dim extend As New cCommand
         extend.CreateIndexCommandFromForm("3", "10", 2, "0", "0", "100", "100", 0, 0, "1", "0.5", "0", "", "", COMMAND_TYPE.EXTEND, "", "")
         gProgram.InsertActionAfter(-1, extend)
