@@ -2,7 +2,7 @@ Imports System.Drawing.Printing
 Imports System.Reflection
 
 ''' <summary>
-''' FormMain's Drive, debugging, autosave, print and Help handlers (issue 10), run through the menu items,
+''' FormMain's Drive, debugging, autosave, print and Help handlers, run through the menu items,
 ''' buttons and components as the user reaches them, against the stand-in drive (stubs/drive) on a
 ''' pseudo-terminal (the test process needs LD_PRELOAD of stubs/libptyshim.so). The dialogs they open are
 ''' answered as they appear; message boxes are Mono's own forms, whose text is read from them.

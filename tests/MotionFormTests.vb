@@ -1,5 +1,5 @@
 ''' <summary>
-''' The step dialogs that also run immediately (issue 6), opened as FormMain opens them (EntryMode,
+''' The step dialogs that also run immediately, opened as FormMain opens them (EntryMode,
 ''' then shown) and driven through their own fields and action button. A stepper in full-step units:
 ''' one step is 64 sixty-fourths. The immediate tests use the stand-in drive (stubs/drive) on a
 ''' pseudo-terminal, so the test process needs LD_PRELOAD of stubs/libptyshim.so.
