@@ -169,7 +169,7 @@ Public Class Drive
         End If
         Dim mn As String = ""
         Dim row As Integer = RowOf(line, mn)
-        If row >= 0 AndAlso (mn.Length = 1 OrElse mn = Mnemonics(40)) Then
+        If row >= 0 AndAlso (mn.Length = 1 OrElse mn = Mnemonics(COMMAND_TYPE.PART_NUM)) Then
             If Sizes(row) > 0 AndAlso mn.Length = 1 AndAlso Not FieldsOk(row, line.Substring(1)) Then
                 mDownload = Nothing
                 Return Fail(6)
@@ -325,7 +325,7 @@ Public Class Drive
     Private Function StartProgram(name As String) As Boolean
         Dim prog As List(Of String) = Nothing
         If Not mPrograms.TryGetValue(name, prog) Then Return False
-        mRecs = prog.Where(Function(r) Not r.StartsWith(Mnemonics(32)) AndAlso Not r.StartsWith(Mnemonics(40))).ToList()
+        mRecs = prog.Where(Function(r) Not r.StartsWith(Mnemonics(COMMAND_TYPE.PROGRAM)) AndAlso Not r.StartsWith(Mnemonics(COMMAND_TYPE.PART_NUM))).ToList()
         mPc = 0
         mCallStack.Clear()
         mJumpCounts.Clear()
@@ -352,7 +352,7 @@ Public Class Drive
 
     ' Record index of a byte address (sizes from the shared table; the header takes the PROGRAM row's).
     Private Function IndexOfAddress(address As Integer) As Integer
-        Dim offset As Integer = Sizes(32)
+        Dim offset As Integer = Sizes(COMMAND_TYPE.PROGRAM)
         For i As Integer = 0 To mRecs.Count - 1
             If offset >= address Then Return i
             Dim mn As String = ""
@@ -373,8 +373,8 @@ Public Class Drive
             End If
             If Now < mWaitUntil Then Exit Do
             ' labels and comments carry no action
-            Do While mPc < mRecs.Count AndAlso (mRecs(mPc).StartsWith(Mnemonics(9)) OrElse mRecs(mPc).StartsWith(Mnemonics(10)))
-                If mRunToLabel IsNot Nothing AndAlso mRecs(mPc).StartsWith(Mnemonics(9)) AndAlso mRecs(mPc).Substring(1).TrimEnd() = mRunToLabel Then
+            Do While mPc < mRecs.Count AndAlso (mRecs(mPc).StartsWith(Mnemonics(COMMAND_TYPE.LABEL)) OrElse mRecs(mPc).StartsWith(Mnemonics(COMMAND_TYPE.COMMENT)))
+                If mRunToLabel IsNot Nothing AndAlso mRecs(mPc).StartsWith(Mnemonics(COMMAND_TYPE.LABEL)) AndAlso mRecs(mPc).Substring(1).TrimEnd() = mRunToLabel Then
                     mRunToLabel = Nothing
                     mRunning = False
                     mPc += 1
