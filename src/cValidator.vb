@@ -34,9 +34,9 @@ Public Class cValidator
                     ' gResolution * gCPR). RPM units multiply by 3600, the same factor
                     ' validateDecelRate writes as 60 * 60. For example, gMaxSpeed_rps 100 with
                     ' gResolution 1 and gCPR 1 gives 1000, or 3600000 in RPM.
-                    AccelMax = CDbl(gMaxSpeed_rps * 10 * (gResolution * gCPR) * 3600)
+                    AccelMax = gMaxSpeed_rps * 10 * (gResolution * gCPR) * 3600
                 Else
-                    AccelMax = CDbl(gMaxSpeed_rps * 10 * (gResolution * gCPR))
+                    AccelMax = gMaxSpeed_rps * 10 * (gResolution * gCPR)
                 End If
 
                 ' This text says "> 0" because validateAccelRate rejects 0 in BLDC mode. In
@@ -61,9 +61,9 @@ Public Class cValidator
                 Dim DecelMax As Double
 
                 If gUnitsFlag = UNITS.RPM Then
-                    DecelMax = CDbl(gMaxSpeed_rps * 10 * (gResolution * gCPR) * 3600)
+                    DecelMax = gMaxSpeed_rps * 10 * (gResolution * gCPR) * 3600
                 Else
-                    DecelMax = CDbl(gMaxSpeed_rps * 10 * (gResolution * gCPR))
+                    DecelMax = gMaxSpeed_rps * 10 * (gResolution * gCPR)
                 End If
 
                 Return "Deceleration > 0 to " & Math.Round(DecelMax, 2).ToString
@@ -912,7 +912,7 @@ Public Class cValidator
         ' Speed, accel and decel arrive as step rates and are converted with the inverted step
         ' size before the range checks. The raw pStepMode is still passed so validateSpeed can
         ' apply its own step mode factor to the minimum.
-        If validateSpeed(ConvertStepRatePerSecondToSpeed(pSpeed.ToString, InvertStepSizeValue(pStepMode)), pStepMode) = False Then InvalidEntryFound = True
+        If validateSpeed(ConvertStepRatePerSecondToSpeed(pSpeed, InvertStepSizeValue(pStepMode)), pStepMode) = False Then InvalidEntryFound = True
         If validateRunCurrent(pRunCurrent) = False Then InvalidEntryFound = True
         If validateHoldCurrent(pHoldCurrent) = False Then InvalidEntryFound = True
         If validateDelayTime(pDelay) = False Then InvalidEntryFound = True
@@ -920,10 +920,10 @@ Public Class cValidator
         If validateDecelRate(ConvertStepRatePerSecondToRate(pDecel, InvertStepSizeValue(pStepMode))) = False Then InvalidEntryFound = True
         'above we have already validated the End speed is within correct values
         'here we validate that the end speed is within the ramp speeds
-        If validateStartSpeed(ConvertStepRatePerSecondToSpeed(cachedStartSpeed, InvertStepSizeValue(pStepMode)), pStepMode, ConvertStepRatePerSecondToSpeed(pSpeed.ToString, InvertStepSizeValue(pStepMode))) = False Then InvalidEntryFound = True
+        If validateStartSpeed(ConvertStepRatePerSecondToSpeed(cachedStartSpeed, InvertStepSizeValue(pStepMode)), pStepMode, ConvertStepRatePerSecondToSpeed(pSpeed, InvertStepSizeValue(pStepMode))) = False Then InvalidEntryFound = True
         ' Start and end speeds are compared against the converted run speed, so both sides use the
         ' same units.
-        If validateEndSpeed(ConvertStepRatePerSecondToSpeed(cachedEndSpeed, InvertStepSizeValue(pStepMode)), pStepMode, ConvertStepRatePerSecondToSpeed(pSpeed.ToString, InvertStepSizeValue(pStepMode))) = False Then InvalidEntryFound = True
+        If validateEndSpeed(ConvertStepRatePerSecondToSpeed(cachedEndSpeed, InvertStepSizeValue(pStepMode)), pStepMode, ConvertStepRatePerSecondToSpeed(pSpeed, InvertStepSizeValue(pStepMode))) = False Then InvalidEntryFound = True
 
         If InvalidEntryFound = True Then Return False Else Return True
 
@@ -944,7 +944,7 @@ Public Class cValidator
         InvalidEntryFound = False
         If validateLabel(pLabel, BUTTON.INSERT_AFTER) = False Then InvalidEntryFound = True
         If validateComment(pComment) = False Then InvalidEntryFound = True
-        If validateSpeed(ConvertStepRatePerSecondToSpeed(pSpeed.ToString, InvertStepSizeValue(pStepMode)), pStepMode) = False Then InvalidEntryFound = True
+        If validateSpeed(ConvertStepRatePerSecondToSpeed(pSpeed, InvertStepSizeValue(pStepMode)), pStepMode) = False Then InvalidEntryFound = True
         If validateRunCurrent(pRunCurrent) = False Then InvalidEntryFound = True
         If validateHoldCurrent(pHoldCurrent) = False Then InvalidEntryFound = True
         If validateDelayTime(pDelay) = False Then InvalidEntryFound = True
@@ -952,8 +952,8 @@ Public Class cValidator
         If validateDecelRate(ConvertStepRatePerSecondToRate(pDecel, InvertStepSizeValue(pStepMode))) = False Then InvalidEntryFound = True
         'above we have already validated the End speed is within correct values
         'here we validate that the end speed is within the ramp speeds
-        If validateStartSpeed(ConvertStepRatePerSecondToSpeed(cachedStartSpeed, InvertStepSizeValue(pStepMode)), pStepMode, ConvertStepRatePerSecondToSpeed(pSpeed.ToString, InvertStepSizeValue(pStepMode))) = False Then InvalidEntryFound = True
-        If validateEndSpeed(ConvertStepRatePerSecondToSpeed(cachedEndSpeed, InvertStepSizeValue(pStepMode)), pStepMode, ConvertStepRatePerSecondToSpeed(pSpeed.ToString, InvertStepSizeValue(pStepMode))) = False Then InvalidEntryFound = True
+        If validateStartSpeed(ConvertStepRatePerSecondToSpeed(cachedStartSpeed, InvertStepSizeValue(pStepMode)), pStepMode, ConvertStepRatePerSecondToSpeed(pSpeed, InvertStepSizeValue(pStepMode))) = False Then InvalidEntryFound = True
+        If validateEndSpeed(ConvertStepRatePerSecondToSpeed(cachedEndSpeed, InvertStepSizeValue(pStepMode)), pStepMode, ConvertStepRatePerSecondToSpeed(pSpeed, InvertStepSizeValue(pStepMode))) = False Then InvalidEntryFound = True
         If InvalidEntryFound = True Then Return False Else Return True
 
     End Function
@@ -974,7 +974,7 @@ Public Class cValidator
         If validateLabel(pLabel, BUTTON.INSERT_AFTER) = False Then InvalidEntryFound = True
         If validateComment(pComment) = False Then InvalidEntryFound = True
         If validatePosition(pPosition) = False Then InvalidEntryFound = True
-        If validateSpeed(ConvertStepRatePerSecondToSpeed(pSpeed.ToString, InvertStepSizeValue(pStepMode)), pStepMode) = False Then InvalidEntryFound = True
+        If validateSpeed(ConvertStepRatePerSecondToSpeed(pSpeed, InvertStepSizeValue(pStepMode)), pStepMode) = False Then InvalidEntryFound = True
         If validateRunCurrent(pRunCurrent) = False Then InvalidEntryFound = True
         If validateHoldCurrent(pHoldCurrent) = False Then InvalidEntryFound = True
         If validateDelayTime(pDelay) = False Then InvalidEntryFound = True
@@ -982,8 +982,8 @@ Public Class cValidator
         If validateDecelRate(ConvertStepRatePerSecondToRate(pDecel, InvertStepSizeValue(pStepMode))) = False Then InvalidEntryFound = True
         'above we have already validated the End speed is within correct values
         'here we validate that the end speed is within the ramp speeds
-        If validateStartSpeed(ConvertStepRatePerSecondToSpeed(cachedStartSpeed, InvertStepSizeValue(pStepMode)), pStepMode, ConvertStepRatePerSecondToSpeed(pSpeed.ToString, InvertStepSizeValue(pStepMode))) = False Then InvalidEntryFound = True
-        If validateEndSpeed(ConvertStepRatePerSecondToSpeed(cachedEndSpeed, InvertStepSizeValue(pStepMode)), pStepMode, ConvertStepRatePerSecondToSpeed(pSpeed.ToString, InvertStepSizeValue(pStepMode))) = False Then InvalidEntryFound = True
+        If validateStartSpeed(ConvertStepRatePerSecondToSpeed(cachedStartSpeed, InvertStepSizeValue(pStepMode)), pStepMode, ConvertStepRatePerSecondToSpeed(pSpeed, InvertStepSizeValue(pStepMode))) = False Then InvalidEntryFound = True
+        If validateEndSpeed(ConvertStepRatePerSecondToSpeed(cachedEndSpeed, InvertStepSizeValue(pStepMode)), pStepMode, ConvertStepRatePerSecondToSpeed(pSpeed, InvertStepSizeValue(pStepMode))) = False Then InvalidEntryFound = True
         If InvalidEntryFound = True Then Return False Else Return True
 
     End Function
