@@ -15,7 +15,6 @@ Public Class cCommManager
     Private Const DOWNLOAD_TIMEOUT As Integer = 1000
     Private Const PROBE_TIMEOUT As Integer = 300
     Private Const ERASE_TIMEOUT As Integer = 3000
-    Private Const PARTY_MODE As Integer = 2
 
     Private mPort As SerialPort
     Private ReadOnly mLock As New Object
@@ -157,7 +156,7 @@ Public Class cCommManager
     Private Shared Function SlotOfLine(ByVal line As String) As Integer
         Dim row As Integer = RowOfLine(line)
         Dim slot As RESPONSE
-        If row >= 0 AndAlso [Enum].TryParse([Enum].GetName(GetType(COMMAND_TYPE), row), slot) Then Return CInt(slot)
+        If row >= 0 AndAlso [Enum].TryParse([Enum].GetName(GetType(COMMAND_TYPE), row), slot) Then Return slot
         Return -1
     End Function
 
@@ -174,7 +173,7 @@ Public Class cCommManager
         mPort.DiscardInBuffer()
         mPending = ""
         mPort.Write(command)
-        If gCommMode = PARTY_MODE Then Return ""
+        If gCommMode = COMM_MODE.BROADCAST Then Return ""
         Dim payload As String = ""
         Dim lines() As String = command.Split(ControlChars.Cr)
         For i As Integer = 0 To lines.Length - 2
@@ -196,7 +195,7 @@ Public Class cCommManager
     Private Function Query(ByVal cmd As cCommand) As String
         Dim line As String = cmd.GetCommand()
         Dim payload As String = Transact(line, LINE_TIMEOUT)
-        If gCommMode = PARTY_MODE Then Throw New IDEA_Exception("No replies in party mode", "Exception in cCommManager::Query(): ")
+        If gCommMode = COMM_MODE.BROADCAST Then Throw New IDEA_Exception("No replies in party mode", "Exception in cCommManager::Query(): ")
         Dim slot As Integer = SlotOfLine(line)
         If slot >= 0 Then mArrived(slot) = False
         Return payload
@@ -416,21 +415,21 @@ Public Class cCommManager
 
     ''' <summary>Output 1..4 to DRIVE_OUTPUT_VALUES.ACTIVE or INACTIVE; the others are left as they are.</summary>
     Public Sub ToggleOutput(ByVal output As Integer, ByVal value As Integer)
-        Dim o(4) As Integer
-        o(output) = value
+        Dim outputs(4) As Integer
+        outputs(output) = value
         Dim cmd As New cCommand
-        cmd.CreateSetOutputsCommandFromForm(o(1), o(2), o(3), o(4), "", "")
+        cmd.CreateSetOutputsCommandFromForm(outputs(1), outputs(2), outputs(3), outputs(4), "", "")
         ExecuteCommand(cmd.GetCommand())
     End Sub
 
     ''' <summary>Simulated input 1..4 to DRIVE_INPUT_VALUES.ACTIVE or INACTIVE (simulation is switched on).</summary>
     Public Sub ToggleInput(ByVal input As Integer, ByVal value As Integer)
-        Dim i(4) As Integer
-        i(input) = value
+        Dim inputs(4) As Integer
+        inputs(input) = value
         Dim overrideCmd As New cCommand
         overrideCmd.CreateOverrideInputsCommand(1)
         Dim cmd As New cCommand
-        cmd.CreateSetInputsCommand(i(1), i(2), i(3), i(4))
+        cmd.CreateSetInputsCommand(inputs(1), inputs(2), inputs(3), inputs(4))
         SyncLock mLock
             ExecuteCommand(overrideCmd.GetCommand())
             ExecuteCommand(cmd.GetCommand())
