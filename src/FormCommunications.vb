@@ -37,10 +37,10 @@ Public Class FormCommunications
             Select Case Globals.gCommMode
                 ' Any gCommMode not listed leaves no button selected, and OK then falls to the
                 ' simple mode branch.
-                Case 0 : rbSimple.Select()
-                Case 1 : rbSingle.Select()
-                Case 2 : rbParty.Select()
-                Case 4 : rbOffline.Select()
+                Case COMM_MODE.INDI : rbSimple.Select()
+                Case COMM_MODE.ADDRESSED : rbSingle.Select()
+                Case COMM_MODE.BROADCAST : rbParty.Select()
+                Case COMM_MODE.OFFLINE : rbOffline.Select()
             End Select
 
             '-- set the single drive text box to the last used value
@@ -77,7 +77,7 @@ Public Class FormCommunications
             '-- determine & set the desired communications mode
             If rbOffline.Checked Then
                 '-- 0 = simple, 1 = single, 2 = party, 4 = no communication
-                Globals.gCommMode = 4
+                Globals.gCommMode = COMM_MODE.OFFLINE
                 ' Returns before any drive search, so no port is opened in offline mode.
                 Globals.gDriveName = ""
                 '-- Set a default of 5.5 amps for the Max current
@@ -92,7 +92,7 @@ Public Class FormCommunications
 
             ' gCommMode still holds the previous mode here, so the port search runs only when
             ' leaving offline; otherwise the open connection is reused.
-            If Globals.gCommMode = 4 Then
+            If Globals.gCommMode = COMM_MODE.OFFLINE Then
                 '-- search the ports for attached drives
                 Dim aryFoundDrives(,), aryPrimDrives(,), arySecDrives(,) As String
                 aryFoundDrives = Nothing
@@ -104,7 +104,7 @@ Public Class FormCommunications
                     If MsgBox("No Drives Found", _
                         MsgBoxStyle.RetryCancel, "No Drives Found") = MsgBoxResult.Cancel Then
                         '-- default to no communiCATION
-                        Globals.gCommMode = 4
+                        Globals.gCommMode = COMM_MODE.OFFLINE
                         Globals.gDriveName = ""
                         '-- Set a default of 5.5 amps for the Max current
                         Globals.gDriveMaxCurrent = 5.5
@@ -209,7 +209,7 @@ Public Class FormCommunications
                 End If
                 '-- set the drive to respond to a specific drive
                 If isdigit = True Then
-                    Globals.gCommMode = 1
+                    Globals.gCommMode = COMM_MODE.ADDRESSED
                     ' Zero-padded to three digits, e.g. 7 becomes "#007".
                     Globals.gDriveName = "#" & number.ToString.PadLeft(3, "0"c)
                     '-- enable realtime updating of variables
@@ -246,7 +246,7 @@ Public Class FormCommunications
             ElseIf rbParty.Checked = True Then
                 '-- set the drive to respond to any incoming command
                 '   whether intended for him or not!
-                Globals.gCommMode = 2
+                Globals.gCommMode = COMM_MODE.BROADCAST
                 Globals.gDriveName = ""
                 '-- enable realtime updating of variables
                 frmMain.EnableRealtime()
@@ -257,7 +257,7 @@ Public Class FormCommunications
             Else
                 '-- in case there is just one drive on the network but is not
                 '   ID'd, default to him
-                Globals.gCommMode = 0
+                Globals.gCommMode = COMM_MODE.INDI
                 ' Also reached when no radio button is checked.
                 Globals.gDriveName = ""
                 '-- enable realtime updating of variables

@@ -108,8 +108,8 @@ Public Class FormConfigGUI
             Next
             Select Case cbCommMode.SelectedIndex
                 Case 0  ' Single
-                    gCommMode = 0
-                    commMode = 0
+                    gCommMode = COMM_MODE.INDI
+                    commMode = COMM_MODE.INDI
                     gDriveName = ""
                 Case 1  ' Addressed
                     Dim canParse As Boolean = True
@@ -124,21 +124,21 @@ Public Class FormConfigGUI
                     End If
 
                     If canParse Then
-                        gCommMode = 1
-                        commMode = 1
+                        gCommMode = COMM_MODE.ADDRESSED
+                        commMode = COMM_MODE.ADDRESSED
                         gDriveName = "#" & i.ToString.PadLeft(3, "0"c)
                     Else
                         MessageBox.Show("Please enter a drive designation between 0 and 255", "Incorrect drive designation", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Exit Sub
                     End If
                 Case 2  ' Broadcast
-                    gCommMode = 2
-                    commMode = 2
+                    gCommMode = COMM_MODE.BROADCAST
+                    commMode = COMM_MODE.BROADCAST
                     gDriveName = ""
                 Case 3  ' Offline
                     ' Offline is stored as 4, the same value Cancel sets.
-                    gCommMode = 4
-                    commMode = 4
+                    gCommMode = COMM_MODE.OFFLINE
+                    commMode = COMM_MODE.OFFLINE
                     gDriveName = ""
             End Select
 
@@ -151,7 +151,7 @@ Public Class FormConfigGUI
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        commMode = 4
+        commMode = COMM_MODE.OFFLINE
         Me.Close()
         Me.Owner.Close()
     End Sub

@@ -121,7 +121,7 @@ Public Class FormConfigGUIbldc
         Try
             ' gCommMode 4 is offline. The drive and comm controls are hidden, and comm mode is
             ' forced to index 1 ("Offline").
-            If gCommMode = 4 Then
+            If gCommMode = COMM_MODE.OFFLINE Then
                 Me.cmbDrives.Visible = False
                 Me.cbCommMode.SelectedIndex = 1
                 Me.cbCommMode.Visible = False
@@ -190,7 +190,7 @@ Public Class FormConfigGUIbldc
             End If
             chosenDrive = Me.cmbDrives.Text
 
-            If (gCommMode <> 4) Then
+            If (gCommMode <> COMM_MODE.OFFLINE) Then
                 ' Column 1 of the drive row is divided by 1000. Offline mode uses 5.0.
                 gDriveMaxCurrent = Double.Parse(aryDrive(Me.cmbDrives.SelectedIndex, 1)) / 1000
             Else
@@ -227,16 +227,16 @@ Public Class FormConfigGUIbldc
                 Select Case cbCommMode.SelectedIndex
                     'Drive exists and parameters are uploaded from the drive
                     Case 0
-                        gCommMode = 0
-                        commMode = 0
+                        gCommMode = COMM_MODE.INDI
+                        commMode = COMM_MODE.INDI
                         gDriveName = ""
                     Case 1
-                        gCommMode = 4
-                        commMode = 4
+                        gCommMode = COMM_MODE.OFFLINE
+                        commMode = COMM_MODE.OFFLINE
                         gDriveName = ""
                 End Select
 
-                If commMode <> 4 Then
+                If commMode <> COMM_MODE.OFFLINE Then
                 gDriveAttached = True
                     Try
                         gCommManager.InitializeCommunications(chosenDrive)
@@ -307,7 +307,7 @@ Public Class FormConfigGUIbldc
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         ' Cancel also closes the owner window, so the form must be shown with an Owner set.
-        commMode = 4
+        commMode = COMM_MODE.OFFLINE
         Me.Close()
         Me.Owner.Close()
 

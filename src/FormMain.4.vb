@@ -119,7 +119,7 @@ Partial Public Class FormMain
 
 
                 'set Gcommand mode to enter programming mode for the program mode button.
-                gCommMode = 4
+                gCommMode = COMM_MODE.OFFLINE
 
                 ' In program mode with no drive found, a stepper asks for a part number, while a
                 ' BLDC or brush drive goes to the BLDC configuration dialog.
@@ -214,12 +214,12 @@ Partial Public Class FormMain
 
                     'We need to test the mode in FormDrive, and enter the appropriate program.
 
-                    If FormDrive.commMode = 4 Then
+                    If FormDrive.commMode = COMM_MODE.OFFLINE Then
                         'Set Program Mode
                         'GOTO Program Mode
                         DisableRealtime()
                         Me.Text = "Lanvidor Zalmezo IDEA Drive Interface Program (Program Mode)"
-                        gCommMode = 4
+                        gCommMode = COMM_MODE.OFFLINE
 
                         'If a drive is found, and the user wants to interact with the drive, start the reading loop
                     Else
@@ -253,7 +253,7 @@ Partial Public Class FormMain
 
                         ' commMode 2 enables realtime with updates turned off. Any other mode
                         ' apart from 4 also loads the table of contents and starts runTimer.
-                        If FormDrive.commMode = 2 Then
+                        If FormDrive.commMode = COMM_MODE.BROADCAST Then
                             EnableRealtime()
                             Disable_Updates()
                         Else
@@ -297,12 +297,12 @@ Partial Public Class FormMain
 
                     'We need to test the mode in FormDrive, and enter the appropriate program.
 
-                    If frmDriveBLDC.commMode = 4 Then
+                    If frmDriveBLDC.commMode = COMM_MODE.OFFLINE Then
                         'Set Program Mode
                         'GOTO Program Mode
                         DisableRealtime()
                         Me.Text = "Lanvidor Zalmezo BLDC IDEA Drive Interface Program (Program Mode)"
-                        gCommMode = 4
+                        gCommMode = COMM_MODE.OFFLINE
 
                         'If a drive is found, and the user wants to interact with the drive, start the reading loop
                     Else
@@ -323,7 +323,7 @@ Partial Public Class FormMain
                         EditToolStripMenuItem.Enabled = False
                         Me.Text = "Lanvidor Zalmezo BLDC IDEA Drive Interface Program (Realtime Mode)"
 
-                        If frmDriveBLDC.commMode = 2 Then
+                        If frmDriveBLDC.commMode = COMM_MODE.BROADCAST Then
                             EnableRealtime()
                             Disable_Updates()
                         Else

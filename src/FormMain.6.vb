@@ -126,9 +126,9 @@ Partial Public Class FormMain
         Try
             gCommManager.SendAbort()
 
-            ' In serial mode the abort is sent without a status check. The start button and timer
+            ' In broadcast mode the abort is sent without a status check. The start button and timer
             ' are left unchanged.
-            If gCommMode = enCommMode.SERIAL Then
+            If gCommMode = COMM_MODE.BROADCAST Then
                 Exit Sub
             End If
 

@@ -40,7 +40,7 @@ Public Class FormSetDriveName
                 cCommand.CreateSetNameCommand(intParseCheck)
                 gCommManager.SendCommand(cCommand.GetCommand)
                 'becuase PIC18 collects some info from next GUI command
-                If gCommMode = enumCommMode.rs232 Then
+                If gCommMode = COMM_MODE.ADDRESSED Then
                     ' Name is rebuilt as "#" plus three digits, so 7 becomes "#007".
                     gDriveName = "#" & intParseCheck.ToString.PadLeft(3, "0")
                 End If

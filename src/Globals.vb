@@ -172,14 +172,6 @@ Public Enum COMM_MODE
     OFFLINE = 4
 End Enum
 
-Public Enum enCommMode
-    SERIAL = COMM_MODE.BROADCAST
-End Enum
-
-Public Enum enumCommMode
-    rs232 = COMM_MODE.ADDRESSED
-End Enum
-
 Public Module Globals
 
     ' Command table, one row per COMMAND_TYPE: description, text sent to the drive, size in drive memory (bytes).

@@ -13,7 +13,7 @@ Public Class CommManagerTests
     Public Sub New()
         Environment.SetEnvironmentVariable("IDEA_GUI_PORTS", mLink)
         gDriveName = ""
-        gCommMode = 0
+        gCommMode = COMM_MODE.INDI
         gPages = 85
         gProgram = New cProgram
     End Sub

@@ -18,7 +18,7 @@ Public Class MenuTests
     Public Sub New()
         BLDCmode = False
         gDriveName = ""
-        gCommMode = 0
+        gCommMode = COMM_MODE.INDI
         gPassword = ""
         gProgram = New cProgram
         ' what FormMain's start does with a drive: Load, then the port, then the realtime view
@@ -211,7 +211,7 @@ Public Class MenuTests
                         Find(Of System.Windows.Forms.Button)(f, "btnOK").PerformClick()
                     End Sub,
                     Sub() Item("CommModeToolStripMenuItem").PerformClick())
-        Assert.Equal(4, gCommMode)
+        Assert.Equal(Of Integer)(COMM_MODE.OFFLINE, gCommMode)
         Assert.False(mMain.DriveToolStripMenuItem.Enabled)   ' the program view, offline
     End Sub
 

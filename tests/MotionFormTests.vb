@@ -30,7 +30,7 @@ Public Class MotionFormTests
     Private Shared Function ConnectDrive() As TestDrive
         Dim drive As New TestDrive
         gDriveName = ""
-        gCommMode = 0
+        gCommMode = COMM_MODE.INDI
         gCommManager = New cCommManager
         gCommManager.InitializeCommunications(drive.Link)
         Return drive

@@ -14,7 +14,7 @@ Public Class ScopeTests
 
     Public Sub New()
         gDriveName = ""
-        gCommMode = 0
+        gCommMode = COMM_MODE.INDI
         BLDCmode = True
         gUnitsFlag = UNITS.RPS
         gUnitsText = "rev"
