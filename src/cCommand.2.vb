@@ -276,7 +276,7 @@ Partial Public Class cCommand
         Dim cmdSize As Integer = 0
         Try
             'Get overhead for string
-            If mLabel.Length <> 0 Then cmdSize = cmdSize + gCmdInfo(9, 2)
+            If mLabel.Length <> 0 Then cmdSize = cmdSize + gCmdInfo(COMMAND_TYPE.LABEL, 2)
 
             'If there is a comment, add the overhead and calculate the total number of lines the comment will take
             If mComment.Length <> 0 Then
@@ -284,7 +284,7 @@ Partial Public Class cCommand
                 ' Comments are stored in 10-character lines, so a 25-character comment takes
                 ' Ceiling(2.5) = 3 lines. The Double result is narrowed to Integer on assignment.
                 lineCnt = Math.Ceiling(mComment.Length / 10)
-                cmdSize = cmdSize + (lineCnt * gCmdInfo(10, 2))
+                cmdSize = cmdSize + (lineCnt * gCmdInfo(COMMAND_TYPE.COMMENT, 2))
             End If
 
             'Now add the size of the command
@@ -312,7 +312,7 @@ Partial Public Class cCommand
             ' size C and a 15-character comment give {0, L, L+C, L+2C}.
             relativeAddresses.Add(0)
             If mLabel.Length <> 0 Then
-                address = address + gCmdInfo(9, 2)
+                address = address + gCmdInfo(COMMAND_TYPE.LABEL, 2)
                 relativeAddresses.Add(address)
             End If
 
@@ -323,7 +323,7 @@ Partial Public Class cCommand
                 Dim numLines As Integer = Math.Ceiling(mComment.Length / 10)
                 Dim i As Integer
                 For i = 0 To numLines - 1
-                    address = address + gCmdInfo(10, 2)
+                    address = address + gCmdInfo(COMMAND_TYPE.COMMENT, 2)
                     relativeAddresses.Add(address)
                 Next
             End If
@@ -599,7 +599,7 @@ Partial Public Class cCommand
     Public Sub CreateGetTOC()
         Try
             mCommandType = COMMAND_TYPE.GET_TOC
-            mDescription = gCmdInfo(0, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.GET_TOC, 0)
         Catch ex As IDEA_Exception
             Throw ex
         Catch ex As Exception
@@ -610,7 +610,7 @@ Partial Public Class cCommand
     Private Function BuildTOC() As String
         Dim cmd As String = ""
         Try
-            cmd = gCmdInfo(0, 1)
+            cmd = gCmdInfo(COMMAND_TYPE.GET_TOC, 1)
             ' Every command string sent to the drive ends with a carriage return.
             cmd = cmd & ControlChars.Cr
             Return cmd
@@ -629,7 +629,7 @@ Partial Public Class cCommand
         Try
             mFileSize = size
             mCommandType = COMMAND_TYPE.UPDATE_FIRMWARE
-            mDescription = gCmdInfo(50, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.UPDATE_FIRMWARE, 0)
             mChecksum = checksum
         Catch ex As IDEA_Exception
             Throw ex
@@ -641,7 +641,7 @@ Partial Public Class cCommand
     Private Function BuildUpdateFirmware() As String
         Dim cmd As String = ""
         Try
-            cmd = gCmdInfo(50, 1)
+            cmd = gCmdInfo(COMMAND_TYPE.UPDATE_FIRMWARE, 1)
             ' Wire format is the row 50 text, then the file size, then the checksum, each followed
             ' by a comma, then a carriage return. For example, a size of 1024 and a checksum of 57
             ' give text & "1024,57," & Cr.
@@ -659,7 +659,7 @@ Partial Public Class cCommand
     Public Sub CreateGetStartupProg()
         Try
             mCommandType = COMMAND_TYPE.GET_STARTUP
-            mDescription = gCmdInfo(1, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.GET_STARTUP, 0)
         Catch ex As IDEA_Exception
             Throw ex
         Catch ex As Exception
@@ -670,7 +670,7 @@ Partial Public Class cCommand
     Private Function BuildGetStartupProg() As String
         Dim cmd As String = ""
         Try
-            cmd = gCmdInfo(1, 1)
+            cmd = gCmdInfo(COMMAND_TYPE.GET_STARTUP, 1)
             cmd = cmd & ControlChars.Cr
             Return cmd
         Catch ex As IDEA_Exception

@@ -15,7 +15,7 @@ Partial Public Class cCommand
             mCommandType = COMMAND_TYPE.SET_STARTUP
             ' Column 0 of gCmdInfo is used as the description and column 1 as the command text
             ' that Build sends.
-            mDescription = gCmdInfo(2, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.SET_STARTUP, 0)
             mProgramName = programName
 
         Catch ex As IDEA_Exception
@@ -29,7 +29,7 @@ Partial Public Class cCommand
     Private Function BuildSetStartupProg() As String
         Dim s As String = ""
         Try
-            s = gCmdInfo(2, 1)
+            s = gCmdInfo(COMMAND_TYPE.SET_STARTUP, 1)
             ' PadRight fills to 10 with spaces but does not truncate, so a longer name is sent
             ' whole. A Nothing name fails here and is wrapped.
             s = s & mProgramName.PadRight(10, Chr(32))
@@ -45,7 +45,7 @@ Partial Public Class cCommand
     Public Sub CreateResetPassword()
         Try
             mCommandType = COMMAND_TYPE.RESET_PASS
-            mDescription = gCmdInfo(3, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.RESET_PASS, 0)
         Catch ex As IDEA_Exception
             Throw ex
         Catch ex As Exception
@@ -55,7 +55,7 @@ Partial Public Class cCommand
     Private Function BuildResetPassword() As String
         Dim s As String = ""
         Try
-            s = gCmdInfo(3, 1)
+            s = gCmdInfo(COMMAND_TYPE.RESET_PASS, 1)
             s = s & Chr(13)
             Return s
         Catch ex As IDEA_Exception
@@ -68,7 +68,7 @@ Partial Public Class cCommand
     Public Sub CreateCheckPassword(ByVal password As String)
         Try
             mCommandType = COMMAND_TYPE.CHECK_PASS
-            mDescription = gCmdInfo(4, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.CHECK_PASS, 0)
             mPassword = password
 
         Catch ex As IDEA_Exception
@@ -80,7 +80,7 @@ Partial Public Class cCommand
     Private Function BuildCheckPassword() As String
         Dim s As String = ""
         Try
-            s = gCmdInfo(4, 1)
+            s = gCmdInfo(COMMAND_TYPE.CHECK_PASS, 1)
             ' The password is padded to 10 characters in the same way and is not shortened if
             ' longer.
             s = s & mPassword.PadRight(10, Chr(32))
@@ -96,7 +96,7 @@ Partial Public Class cCommand
     Public Sub CreateSetPassword(ByVal password As String)
         Try
             mCommandType = COMMAND_TYPE.SET_PASS
-            mDescription = gCmdInfo(5, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.SET_PASS, 0)
             mPassword = password
 
         Catch ex As IDEA_Exception
@@ -108,7 +108,7 @@ Partial Public Class cCommand
     Private Function BuildSetPassword() As String
         Dim s As String = ""
         Try
-            s = gCmdInfo(5, 1)
+            s = gCmdInfo(COMMAND_TYPE.SET_PASS, 1)
             s = s & mPassword.PadRight(10, Chr(32))
             s = s & Chr(13)
             Return s
@@ -122,7 +122,7 @@ Partial Public Class cCommand
     Public Sub CreateRemovePassword(ByVal password As String)
         Try
             mCommandType = COMMAND_TYPE.REMOVE_PASS
-            mDescription = gCmdInfo(6, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.REMOVE_PASS, 0)
             mPassword = password
 
         Catch ex As IDEA_Exception
@@ -134,7 +134,7 @@ Partial Public Class cCommand
     Private Function BuildRemovePassword() As String
         Dim s As String = ""
         Try
-            s = gCmdInfo(6, 1)
+            s = gCmdInfo(COMMAND_TYPE.REMOVE_PASS, 1)
             s = s & mPassword.PadRight(10, Chr(32))
             s = s & Chr(13)
             Return s
@@ -148,7 +148,7 @@ Partial Public Class cCommand
     Public Sub CreateReadIOStatus()
         Try
             mCommandType = COMMAND_TYPE.READ_IO
-            mDescription = gCmdInfo(7, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.READ_IO, 0)
         Catch ex As IDEA_Exception
             Throw ex
         Catch ex As Exception
@@ -158,7 +158,7 @@ Partial Public Class cCommand
     Private Function BuildReadIOStatus() As String
         Dim s As String = ""
         Try
-            s = gCmdInfo(7, 1)
+            s = gCmdInfo(COMMAND_TYPE.READ_IO, 1)
             s = s & Chr(13)
             Return s
         Catch ex As IDEA_Exception
@@ -171,7 +171,7 @@ Partial Public Class cCommand
     Public Sub CreateInputConfigCommandFromForm(ByVal plabel As String, ByVal pcomment As String, ByVal pType1 As Integer, ByVal pType2 As Integer, ByVal pType3 As Integer, ByVal pType4 As Integer, ByVal pLabel1 As String, ByVal pLabel2 As String, ByVal pLabel3 As String, ByVal pLabel4 As String, ByVal pTrigger1 As Integer, ByVal pTrigger2 As Integer, ByVal pTrigger3 As Integer, ByVal pTrigger4 As Integer, ByVal pPriority1 As Integer, ByVal pPriority2 As Integer, ByVal pPriority3 As Integer, ByVal pPriority4 As Integer)
         Try
             mCommandType = COMMAND_TYPE.INPUT_CONFIG
-            mDescription = gCmdInfo(8, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.INPUT_CONFIG, 0)
             mLabel = plabel
             mComment = pcomment
             mInput1Type = pType1
@@ -230,13 +230,13 @@ Partial Public Class cCommand
                 ' Each entry is matched on its first character only, so the prefixes in
                 ' gCmdInfo(n, 1) must be one character long. An empty entry makes Substring throw,
                 ' and any other prefix is rejected.
-                If stmp.Substring(0, 1) = gCmdInfo(9, 1) Then
+                If stmp.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.LABEL, 1) Then
                     mLabel = stmp.Substring(1, stmp.Length - 1)
-                ElseIf stmp.Substring(0, 1) = gCmdInfo(10, 1) Then
+                ElseIf stmp.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.COMMENT, 1) Then
                     ' Comment lines are appended in order, rejoining the 10-character pieces that
                     ' BuildComment wrote. Existing text in mComment is kept in front of them.
                     mComment = mComment & stmp.Substring(1, stmp.Length - 1)
-                ElseIf stmp.Substring(0, 1) = gCmdInfo(8, 1) Then
+                ElseIf stmp.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.INPUT_CONFIG, 1) Then
                     pstr = stmp.Substring(0, stmp.Length)
                 Else
                     ' unknown command
@@ -308,7 +308,7 @@ Partial Public Class cCommand
             End If
 
             mCommandType = COMMAND_TYPE.INPUT_CONFIG
-            mDescription = gCmdInfo(8, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.INPUT_CONFIG, 0)
             mAbbreviation = ""
             If mInput1Type = 1 Then
                 mAbbreviation = mAbbreviation & "INT, "
@@ -343,7 +343,7 @@ Partial Public Class cCommand
         Try
             s = BuildLabel()
             s = s & BuildComment() ' text until a CR or 10 characters, whichever comes first
-            s = s & gCmdInfo(8, 1)
+            s = s & gCmdInfo(COMMAND_TYPE.INPUT_CONFIG, 1)
             If (mInput1Type = 0) Then
                 s = s & "0,"
             Else
@@ -393,7 +393,7 @@ Partial Public Class cCommand
             mLabel = pLabel
             mComment = pComment
             mCommandType = COMMAND_TYPE.ENCODER_CONFIG
-            mDescription = gCmdInfo(42, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.ENCODER_CONFIG, 0)
             mDeadBandEnabled = pDeadBandEnabled
             mStallEnabled = pStallEnabled
             mEncoderEnabled = pEncoderEnabled
@@ -436,11 +436,11 @@ Partial Public Class cCommand
 
         Try
             For Each stmp As String In pAction
-                If stmp.Substring(0, 1) = gCmdInfo(9, 1) Then
+                If stmp.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.LABEL, 1) Then
                     mLabel = stmp.Substring(1, stmp.Length - 1)
-                ElseIf stmp.Substring(0, 1) = gCmdInfo(10, 1) Then
+                ElseIf stmp.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.COMMENT, 1) Then
                     mComment = mComment & stmp.Substring(1, stmp.Length - 1)
-                ElseIf stmp.Substring(0, 1) = gCmdInfo(42, 1) Then
+                ElseIf stmp.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.ENCODER_CONFIG, 1) Then
                     pstr = stmp.Substring(0, stmp.Length)
                 Else
                     ' unknown command
@@ -497,7 +497,7 @@ Partial Public Class cCommand
             mMotorRes = ConvertStringToInt(s(5))
 
             mCommandType = COMMAND_TYPE.ENCODER_CONFIG
-            mDescription = gCmdInfo(42, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.ENCODER_CONFIG, 0)
         Catch ex As IDEA_Exception
             Throw ex
         Catch ex As Exception
@@ -528,7 +528,7 @@ Partial Public Class cCommand
             End If
             s = BuildLabel()
             s = s & BuildComment() ' text until a CR or 10 characters, whichever comes first
-            s = s & gCmdInfo(42, 1)
+            s = s & gCmdInfo(COMMAND_TYPE.ENCODER_CONFIG, 1)
             s = s & db.ToString & ","
             s = s & CStr(hr) & ","
             s = s & mDestinationAddress & ","
@@ -555,7 +555,7 @@ Partial Public Class cCommand
             ' VB string comparison treats Nothing as "", so a Nothing label produces no label
             ' line.
             If mLabel <> "" Then
-                s = gCmdInfo(9, 1)
+                s = gCmdInfo(COMMAND_TYPE.LABEL, 1)
                 s = s & mLabel.PadRight(10, Chr(32))
                 ' The drive name follows the carriage return so that the next command line begins
                 ' with it.
@@ -585,9 +585,9 @@ Partial Public Class cCommand
                     If sLeftOver.Length > 10 Then
                         stmp = sLeftOver.Substring(0, 10)
                         sLeftOver = sLeftOver.Remove(0, 10)
-                        s = s & gCmdInfo(10, 1) & stmp & Chr(13) & gDriveName
+                        s = s & gCmdInfo(COMMAND_TYPE.COMMENT, 1) & stmp & Chr(13) & gDriveName
                     Else
-                        s = s & gCmdInfo(10, 1) & sLeftOver.PadRight(10, Chr(32))
+                        s = s & gCmdInfo(COMMAND_TYPE.COMMENT, 1) & sLeftOver.PadRight(10, Chr(32))
                         s = s & Chr(13) & gDriveName
                         ' return value is the command in s
                         Exit For

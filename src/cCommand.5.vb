@@ -16,15 +16,15 @@ Partial Public Class cCommand
         Try
             For Each action As String In pAction
                 'Find out what the next part of string is
-                If action.Substring(0, 1) = Globals.gCmdInfo(9, 1) Then
+                If action.Substring(0, 1) = Globals.gCmdInfo(COMMAND_TYPE.LABEL, 1) Then
                     ' Entries are told apart by their first character alone. A later label
                     ' replaces an earlier one. Comment entries are appended, with no separator,
                     ' onto whatever mComment already held. An empty entry makes Substring throw,
                     ' and the general catch below reports it as an IDEA_Exception.
                     mLabel = action.Substring(1, action.Length - 1)
-                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(10, 1) Then
+                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(COMMAND_TYPE.COMMENT, 1) Then
                     mComment = mComment & action.Substring(1, action.Length - 1)
-                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(16, 1) Then
+                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(COMMAND_TYPE.PROGRAMMABLE_STOP, 1) Then
                     strCommand = action.Substring(0, action.Length)
                 Else
                     strCommand = action.Substring(0, action.Length)
@@ -69,7 +69,7 @@ Partial Public Class cCommand
             mCommandType = COMMAND_TYPE.PROGRAMMABLE_STOP
             ' Type and description are set only after every field has been split and converted, so
             ' a failed parse leaves them unchanged.
-            mDescription = Globals.gCmdInfo(16, 0)
+            mDescription = Globals.gCmdInfo(COMMAND_TYPE.PROGRAMMABLE_STOP, 0)
             mEndSpeed = strProgrammableStopParameters(1)
             ' Field 0 is the decel rate once its leading identifier character has been removed
             ' above.
@@ -106,7 +106,7 @@ Partial Public Class cCommand
         Try
             strRet = BuildLabel()
             strRet = strRet & BuildComment()
-            strRet = strRet & Globals.gCmdInfo(16, 1)
+            strRet = strRet & Globals.gCmdInfo(COMMAND_TYPE.PROGRAMMABLE_STOP, 1)
             ' Field order must match the indices read back in
             ' CreateProgrammableStopCommandFromProgramData. The fields are decel rate, end speed,
             ' decel current, decel boost, hold current, delay and step mode, each followed by a
@@ -161,7 +161,7 @@ Partial Public Class cCommand
 
         Try
             mCommandType = COMMAND_TYPE.IMMEDIATE_STOP
-            mDescription = Globals.gCmdInfo(17, 0)
+            mDescription = Globals.gCmdInfo(COMMAND_TYPE.IMMEDIATE_STOP, 0)
             mDelayTime = pDelay
             mDecelCurrent = pDecelCurrent
             mHoldCurrent = pHoldCurrent
@@ -191,11 +191,11 @@ Partial Public Class cCommand
             strCommand = ""
             For Each action As String In pAction
                 'Find out what the next part of string is
-                If action.Substring(0, 1) = Globals.gCmdInfo(9, 1) Then
+                If action.Substring(0, 1) = Globals.gCmdInfo(COMMAND_TYPE.LABEL, 1) Then
                     mLabel = action.Substring(1, action.Length - 1)
-                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(10, 1) Then
+                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(COMMAND_TYPE.COMMENT, 1) Then
                     mComment = mComment & action.Substring(1, action.Length - 1)
-                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(17, 1) Then
+                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(COMMAND_TYPE.IMMEDIATE_STOP, 1) Then
                     strCommand = action.Substring(0, action.Length)
                 Else
                     strCommand = action.Substring(0, action.Length)
@@ -227,7 +227,7 @@ Partial Public Class cCommand
 
             'now put object together
             mCommandType = COMMAND_TYPE.IMMEDIATE_STOP
-            mDescription = Globals.gCmdInfo(17, 0)
+            mDescription = Globals.gCmdInfo(COMMAND_TYPE.IMMEDIATE_STOP, 0)
             mDecelCurrent = decelCurrent.ToString()
             mHoldCurrent = holdCurrent.ToString()
             mDelayTime = delay.ToString()
@@ -252,7 +252,7 @@ Partial Public Class cCommand
         Try
             strRet = BuildLabel()
             strRet = strRet & BuildComment()
-            strRet = strRet & Globals.gCmdInfo(17, 1)
+            strRet = strRet & Globals.gCmdInfo(COMMAND_TYPE.IMMEDIATE_STOP, 1)
 
             'assembling decel value
             If (Not Globals.BLDCmode) Then
@@ -287,7 +287,7 @@ Partial Public Class cCommand
     Public Sub CreateGoToCommandFromForm(ByVal pJumpLabel As String, ByVal pLabel As String, ByVal pComment As String)
         Try
             mCommandType = COMMAND_TYPE.GOTO_CMD
-            mDescription = Globals.gCmdInfo(18, 0)
+            mDescription = Globals.gCmdInfo(COMMAND_TYPE.GOTO_CMD, 0)
             ' Only the label is stored here. BuildGoTo writes mDestinationAddress, which this
             ' method leaves as it was.
             mDestinationLabel = pJumpLabel
@@ -310,11 +310,11 @@ Partial Public Class cCommand
             'Find out what the next part of string is
             For Each action As String In pAction
                 'Find out what the next part of string is
-                If action.Substring(0, 1) = Globals.gCmdInfo(9, 1) Then
+                If action.Substring(0, 1) = Globals.gCmdInfo(COMMAND_TYPE.LABEL, 1) Then
                     mLabel = action.Substring(1, action.Length - 1)
-                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(10, 1) Then
+                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(COMMAND_TYPE.COMMENT, 1) Then
                     mComment = mComment & action.Substring(1, action.Length - 1)
-                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(18, 1) Then
+                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(COMMAND_TYPE.GOTO_CMD, 1) Then
                     strCommand = action.Substring(0, action.Length)
                 Else
                     strCommand = action.Substring(0, action.Length)
@@ -338,7 +338,7 @@ Partial Public Class cCommand
             mDestinationAddress = cUtilities.CheckDestinationAddress(strParameters(0))
 
             mCommandType = COMMAND_TYPE.GOTO_CMD
-            mDescription = Globals.gCmdInfo(18, 0)
+            mDescription = Globals.gCmdInfo(COMMAND_TYPE.GOTO_CMD, 0)
         Catch ex As IDEA_Exception
             Throw ex
         Catch ex As Exception
@@ -351,7 +351,7 @@ Partial Public Class cCommand
         Try
             strRet = BuildLabel()
             strRet = strRet & BuildComment()
-            strRet = strRet & Globals.gCmdInfo(18, 1)
+            strRet = strRet & Globals.gCmdInfo(COMMAND_TYPE.GOTO_CMD, 1)
             strRet = strRet & mDestinationAddress & ","
 
             'assemble and return final string
@@ -371,7 +371,7 @@ Partial Public Class cCommand
         'set structure members
         Try
             mCommandType = COMMAND_TYPE.GOTO_IF
-            mDescription = Globals.gCmdInfo(19, 0)
+            mDescription = Globals.gCmdInfo(COMMAND_TYPE.GOTO_IF, 0)
             ' BuildGoToIf writes mDestinationAddress, which this method does not set.
             mDestinationLabel = pDestinationLabel
             mInput1Index = pIn1
@@ -403,11 +403,11 @@ Partial Public Class cCommand
             'Find out what the next part of string is
             For Each action As String In pAction
                 'Find out what the next part of string is
-                If action.Substring(0, 1) = Globals.gCmdInfo(9, 1) Then
+                If action.Substring(0, 1) = Globals.gCmdInfo(COMMAND_TYPE.LABEL, 1) Then
                     mLabel = action.Substring(1, action.Length - 1)
-                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(10, 1) Then
+                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(COMMAND_TYPE.COMMENT, 1) Then
                     mComment = mComment & action.Substring(1, action.Length - 1)
-                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(19, 1) Then
+                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(COMMAND_TYPE.GOTO_IF, 1) Then
                     strCommand = action.Substring(0, action.Length)
                 Else
                     strCommand = action.Substring(0, action.Length)
@@ -512,7 +512,7 @@ Partial Public Class cCommand
             End If
 
             mCommandType = COMMAND_TYPE.GOTO_IF
-            mDescription = Globals.gCmdInfo(19, 0)
+            mDescription = Globals.gCmdInfo(COMMAND_TYPE.GOTO_IF, 0)
         Catch ex As IDEA_Exception
             Throw ex
         Catch ex As Exception
@@ -531,7 +531,7 @@ Partial Public Class cCommand
         Try
             strRet = BuildLabel()
             strRet = strRet & BuildComment()
-            strRet = strRet & Globals.gCmdInfo(19, 1)
+            strRet = strRet & Globals.gCmdInfo(COMMAND_TYPE.GOTO_IF, 1)
             strRet = strRet & mDestinationAddress & ","
 
             'first step, build the 16 bit number
@@ -603,7 +603,7 @@ Partial Public Class cCommand
     Public Sub CreateReturnCommandFromForm(ByVal pLabel As String, ByVal pComment As String)
         Try
             mCommandType = COMMAND_TYPE.RETURN_CMD
-            mDescription = Globals.gCmdInfo(20, 0)
+            mDescription = Globals.gCmdInfo(COMMAND_TYPE.RETURN_CMD, 0)
             mLabel = pLabel
             mComment = pComment
         Catch ex As IDEA_Exception
@@ -619,11 +619,11 @@ Partial Public Class cCommand
             'Find out what the next part of string is
             For Each action As String In pAction
                 'Find out what the next part of string is
-                If action.Substring(0, 1) = Globals.gCmdInfo(9, 1) Then
+                If action.Substring(0, 1) = Globals.gCmdInfo(COMMAND_TYPE.LABEL, 1) Then
                     mLabel = action.Substring(1, action.Length - 1)
-                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(10, 1) Then
+                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(COMMAND_TYPE.COMMENT, 1) Then
                     mComment = mComment & action.Substring(1, action.Length - 1)
-                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(20, 1) Then
+                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(COMMAND_TYPE.RETURN_CMD, 1) Then
                     strCommand = action.Substring(0, action.Length)
                 Else
                     strCommand = action.Substring(0, action.Length)
@@ -635,7 +635,7 @@ Partial Public Class cCommand
             ' after the identifier is dropped, and a list with no command entry at all is
             ' accepted.
             mCommandType = COMMAND_TYPE.RETURN_CMD
-            mDescription = Globals.gCmdInfo(20, 0)
+            mDescription = Globals.gCmdInfo(COMMAND_TYPE.RETURN_CMD, 0)
         Catch ex As IDEA_Exception
             Throw ex
         Catch ex As Exception
@@ -650,7 +650,7 @@ Partial Public Class cCommand
             strRet = strRet & BuildComment()
             ' Return carries no fields, so unlike the other builders it has no comma before the
             ' carriage return.
-            strRet = strRet & Globals.gCmdInfo(20, 1)
+            strRet = strRet & Globals.gCmdInfo(COMMAND_TYPE.RETURN_CMD, 1)
 
             'assemble and return final string
             strRet = strRet & vbCr
@@ -665,7 +665,7 @@ Partial Public Class cCommand
     Public Sub CreateReturnToCommandFromForm(ByVal pJumpLabel As String, ByVal pLabel As String, ByVal pComment As String)
         Try
             mCommandType = COMMAND_TYPE.RETURN_TO
-            mDescription = Globals.gCmdInfo(21, 0)
+            mDescription = Globals.gCmdInfo(COMMAND_TYPE.RETURN_TO, 0)
             ' BuildReturnTo writes mDestinationAddress, which this method does not set.
             mDestinationLabel = pJumpLabel
             mLabel = pLabel
@@ -688,11 +688,11 @@ Partial Public Class cCommand
             'Find out what the next part of string is
             For Each action As String In pAction
                 'Find out what the next part of string is
-                If action.Substring(0, 1) = Globals.gCmdInfo(9, 1) Then
+                If action.Substring(0, 1) = Globals.gCmdInfo(COMMAND_TYPE.LABEL, 1) Then
                     mLabel = action.Substring(1, action.Length - 1)
-                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(10, 1) Then
+                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(COMMAND_TYPE.COMMENT, 1) Then
                     mComment = mComment & action.Substring(1, action.Length - 1)
-                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(21, 1) Then
+                ElseIf action.Substring(0, 1) = Globals.gCmdInfo(COMMAND_TYPE.RETURN_TO, 1) Then
                     strCommand = action.Substring(0, action.Length)
                 Else
                     strCommand = action.Substring(0, action.Length)
@@ -716,7 +716,7 @@ Partial Public Class cCommand
             mDestinationAddress = cUtilities.CheckDestinationAddress(strParameters(0))
 
             mCommandType = COMMAND_TYPE.RETURN_TO
-            mDescription = Globals.gCmdInfo(21, 0)
+            mDescription = Globals.gCmdInfo(COMMAND_TYPE.RETURN_TO, 0)
         Catch ex As IDEA_Exception
             Throw ex
         Catch ex As Exception
@@ -729,7 +729,7 @@ Partial Public Class cCommand
         Try
             strRet = BuildLabel()
             strRet = strRet & BuildComment()
-            strRet = strRet & Globals.gCmdInfo(21, 1)
+            strRet = strRet & Globals.gCmdInfo(COMMAND_TYPE.RETURN_TO, 1)
             strRet = strRet & mDestinationAddress & ","
 
             'assemble and return final string
@@ -745,7 +745,7 @@ Partial Public Class cCommand
     Public Sub CreateGoToSubCommandFromForm(ByVal pJumpLabel As String, ByVal pLabel As String, ByVal pComment As String)
         Try
             mCommandType = COMMAND_TYPE.GOTO_SUB
-            mDescription = Globals.gCmdInfo(22, 0)
+            mDescription = Globals.gCmdInfo(COMMAND_TYPE.GOTO_SUB, 0)
             ' Only the label is stored here. mDestinationAddress keeps its earlier value.
             mDestinationLabel = pJumpLabel
             mLabel = pLabel

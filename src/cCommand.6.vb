@@ -28,14 +28,14 @@ Partial Public Class cCommand
                 ' an IDEA_Exception. A later label record replaces an earlier one. Comment records
                 ' are joined with no separator and appended to whatever mComment already holds. If
                 ' several command records appear, the last one is used.
-                If act.Substring(0, 1) = gCmdInfo(9, 1) Then
+                If act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.LABEL, 1) Then
                     'if it is a label record
                     mLabel = act.Substring(1, act.Length - 1)
-                ElseIf act.Substring(0, 1) = gCmdInfo(10, 1) Then
+                ElseIf act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.COMMENT, 1) Then
                     'if it is a comment record
                     'multiple comment lines will be concatenated
                     mComment += act.Substring(1, act.Length - 1)
-                ElseIf act.Substring(0, 1) = gCmdInfo(22, 1) Then
+                ElseIf act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.GOTO_SUB, 1) Then
                     'assume that it is a GOSUB record
                     'get the entire string
                     IntrCmd = act.Substring(0, act.Length)
@@ -67,7 +67,7 @@ Partial Public Class cCommand
             ' Type and description are set only after every check passes, so a failed parse leaves
             ' them unchanged, though mLabel and mComment may already have been overwritten.
             mCommandType = COMMAND_TYPE.GOTO_SUB
-            mDescription = gCmdInfo(22, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.GOTO_SUB, 0)
 
         Catch ex As IDEA_Exception
             ' IDEA_Exception passes through unwrapped so its message is not nested twice. Any
@@ -95,7 +95,7 @@ Partial Public Class cCommand
 
             ' The parser matches only the first character of a record against this code, so the
             ' code must be one character long for the line to read back.
-            ActionString = ActionString & gCmdInfo(22, 1)        'add the command letter 
+            ActionString = ActionString & gCmdInfo(COMMAND_TYPE.GOTO_SUB, 1)        'add the command letter 
 
             'add the DestinationAddress and a comma
             ActionString = ActionString & mDestinationAddress & ","
@@ -127,7 +127,7 @@ Partial Public Class cCommand
         Try
 
             mCommandType = COMMAND_TYPE.WAIT
-            mDescription = gCmdInfo(23, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.WAIT, 0)
             mDelayTime = pDelayTime
             mLabel = pLabel
             mComment = pComment
@@ -154,14 +154,14 @@ Partial Public Class cCommand
 
             'set the common properties
             For Each act As String In pAction
-                If act.Substring(0, 1) = gCmdInfo(9, 1) Then
+                If act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.LABEL, 1) Then
                     'if it is a label record
                     mLabel = act.Substring(1, act.Length - 1)
-                ElseIf act.Substring(0, 1) = gCmdInfo(10, 1) Then
+                ElseIf act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.COMMENT, 1) Then
                     'if it is a comment record
                     'multiple comment lines will be concatenated
                     mComment += act.Substring(1, act.Length - 1)
-                ElseIf act.Substring(0, 1) = gCmdInfo(23, 1) Then
+                ElseIf act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.WAIT, 1) Then
                     'assume that it is a WAIT record
                     'get the entire string
                     IntrCmd = act.Substring(0, act.Length)
@@ -192,7 +192,7 @@ Partial Public Class cCommand
 
             'set the other command properties
             mCommandType = COMMAND_TYPE.WAIT
-            mDescription = gCmdInfo(23, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.WAIT, 0)
 
         Catch ex As IDEA_Exception
             Throw ex
@@ -211,7 +211,7 @@ Partial Public Class cCommand
             ActionString = BuildLabel()
             ActionString = ActionString & BuildComment()
 
-            ActionString = ActionString & gCmdInfo(23, 1)        'add the command letter 
+            ActionString = ActionString & gCmdInfo(COMMAND_TYPE.WAIT, 1)        'add the command letter 
 
             sDelayInMillisec = ConvertDelayToMilliSec(mDelayTime)
 
@@ -239,7 +239,7 @@ Partial Public Class cCommand
     Public Sub CreateFinishCommandFromForm(ByVal pLabel As String, ByVal pComment As String)
         Try
             mCommandType = COMMAND_TYPE.FINISH
-            mDescription = gCmdInfo(24, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.FINISH, 0)
             mLabel = pLabel
             mComment = pComment
         Catch ex As IDEA_Exception
@@ -259,14 +259,14 @@ Partial Public Class cCommand
         Try
             'set the common properties
             For Each act As String In pAction
-                If act.Substring(0, 1) = gCmdInfo(9, 1) Then
+                If act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.LABEL, 1) Then
                     'if it is a label record
                     mLabel = act.Substring(1, act.Length - 1)
-                ElseIf act.Substring(0, 1) = gCmdInfo(10, 1) Then
+                ElseIf act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.COMMENT, 1) Then
                     'if it is a comment record
                     'multiple comment lines will be concatenated
                     mComment += act.Substring(1, act.Length - 1)
-                ElseIf act.Substring(0, 1) = gCmdInfo(24, 1) Then
+                ElseIf act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.FINISH, 1) Then
                     'assume that it is a STOP record
                     'get the entire string
                     IntrCmd = act.Substring(0, act.Length)
@@ -279,7 +279,7 @@ Partial Public Class cCommand
 
             'set the other command properties
             mCommandType = COMMAND_TYPE.FINISH
-            mDescription = gCmdInfo(24, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.FINISH, 0)
 
         Catch ex As IDEA_Exception
             Throw ex
@@ -299,7 +299,7 @@ Partial Public Class cCommand
             '***build the preliminaries
             ActionString = BuildLabel()
             ActionString = ActionString & BuildComment()
-            ActionString = ActionString & gCmdInfo(24, 1)        'add the command letter
+            ActionString = ActionString & gCmdInfo(COMMAND_TYPE.FINISH, 1)        'add the command letter
             ActionString = ActionString & Chr(13)           'terminate the line
 
             BuildFinish = ActionString
@@ -318,7 +318,7 @@ Partial Public Class cCommand
     Public Sub CreateNoOpCommandFromForm(ByVal pLabel As String, ByVal pComment As String)
         Try
             mCommandType = COMMAND_TYPE.NOOP
-            mDescription = gCmdInfo(46, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.NOOP, 0)
             mLabel = pLabel
             mComment = pComment
         Catch ex As IDEA_Exception
@@ -338,14 +338,14 @@ Partial Public Class cCommand
         Try
             'set the common properties
             For Each act As String In pAction
-                If act.Substring(0, 1) = gCmdInfo(9, 1) Then
+                If act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.LABEL, 1) Then
                     'if it is a label record
                     mLabel = act.Substring(1, act.Length - 1)
-                ElseIf act.Substring(0, 1) = gCmdInfo(10, 1) Then
+                ElseIf act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.COMMENT, 1) Then
                     'if it is a comment record
                     'multiple comment lines will be concatenated
                     mComment += act.Substring(1, act.Length - 1)
-                ElseIf act.Substring(0, 1) = gCmdInfo(46, 1) Then
+                ElseIf act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.NOOP, 1) Then
                     'assume that it is a NOP command
                     'get the entire string
                     IntrCmd = act.Substring(0, act.Length)
@@ -358,7 +358,7 @@ Partial Public Class cCommand
 
             'set the other command properties
             mCommandType = COMMAND_TYPE.NOOP
-            mDescription = gCmdInfo(46, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.NOOP, 0)
 
         Catch ex As IDEA_Exception
             Throw ex
@@ -374,7 +374,7 @@ Partial Public Class cCommand
             '***build the preliminaries
             ActionString = BuildLabel()
             ActionString = ActionString & BuildComment()
-            ActionString = ActionString & gCmdInfo(46, 1)        'add the command letter
+            ActionString = ActionString & gCmdInfo(COMMAND_TYPE.NOOP, 1)        'add the command letter
             ActionString = ActionString & Chr(13)           'terminate the line
 
             BuildNoOp = ActionString
@@ -394,7 +394,7 @@ Partial Public Class cCommand
         Try
 
             mCommandType = COMMAND_TYPE.ABORT
-            mDescription = gCmdInfo(25, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.ABORT, 0)
             mLabel = pLabel
             mComment = pComment
         Catch ex As IDEA_Exception
@@ -414,14 +414,14 @@ Partial Public Class cCommand
         Try
             'set the common properties
             For Each act As String In pAction
-                If act.Substring(0, 1) = gCmdInfo(9, 1) Then
+                If act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.LABEL, 1) Then
                     'if it is a label record
                     mLabel = act.Substring(1, act.Length - 1)
-                ElseIf act.Substring(0, 1) = gCmdInfo(10, 1) Then
+                ElseIf act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.COMMENT, 1) Then
                     'if it is a comment record
                     'multiple comment lines will be concatenated
                     mComment += act.Substring(1, act.Length - 1)
-                ElseIf act.Substring(0, 1) = gCmdInfo(25, 1) Then
+                ElseIf act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.ABORT, 1) Then
                     'assume that it is an Abort command
                     'get the entire string
                     IntrCmd = act.Substring(0, act.Length)
@@ -434,7 +434,7 @@ Partial Public Class cCommand
 
             'set the other command properties
             mCommandType = COMMAND_TYPE.ABORT
-            mDescription = gCmdInfo(25, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.ABORT, 0)
 
         Catch ex As IDEA_Exception
             Throw ex
@@ -450,7 +450,7 @@ Partial Public Class cCommand
             '***build the preliminaries
             ActionString = BuildLabel()
             ActionString = ActionString & BuildComment()
-            ActionString = ActionString & gCmdInfo(25, 1)        'add the command letter
+            ActionString = ActionString & gCmdInfo(COMMAND_TYPE.ABORT, 1)        'add the command letter
             ActionString = ActionString & Chr(13)           'terminate the line
 
             BuildAbort = ActionString
@@ -470,7 +470,7 @@ Partial Public Class cCommand
         Try
 
             mCommandType = COMMAND_TYPE.RESET_CMD
-            mDescription = gCmdInfo(27, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.RESET_CMD, 0)
             mLabel = pLabel
             mComment = pComment
         Catch ex As IDEA_Exception
@@ -490,14 +490,14 @@ Partial Public Class cCommand
         Try
             'set the common properties
             For Each act As String In pAction
-                If act.Substring(0, 1) = gCmdInfo(9, 1) Then
+                If act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.LABEL, 1) Then
                     'if it is a label record
                     mLabel = act.Substring(1, act.Length - 1)
-                ElseIf act.Substring(0, 1) = gCmdInfo(10, 1) Then
+                ElseIf act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.COMMENT, 1) Then
                     'if it is a comment record
                     'multiple comment lines will be concatenated
                     mComment += act.Substring(1, act.Length - 1)
-                ElseIf act.Substring(0, 1) = gCmdInfo(27, 1) Then
+                ElseIf act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.RESET_CMD, 1) Then
                     'assume that it is an Reset command
                     'get the entire string
                     IntrCmd = act.Substring(0, act.Length)
@@ -510,7 +510,7 @@ Partial Public Class cCommand
 
             'set the other command properties
             mCommandType = COMMAND_TYPE.RESET_CMD
-            mDescription = gCmdInfo(27, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.RESET_CMD, 0)
 
         Catch ex As IDEA_Exception
             Throw ex
@@ -526,7 +526,7 @@ Partial Public Class cCommand
             '***build the preliminaries
             ActionString = BuildLabel()
             ActionString = ActionString & BuildComment()
-            ActionString = ActionString & gCmdInfo(27, 1)        'add the command letter
+            ActionString = ActionString & gCmdInfo(COMMAND_TYPE.RESET_CMD, 1)        'add the command letter
             ActionString = ActionString & Chr(13)           'terminate the line
 
             BuildReset = ActionString
@@ -550,7 +550,7 @@ Partial Public Class cCommand
     Public Sub CreateSetPositionCommandFromForm(ByVal pPosition As String, ByVal pLabel As String, ByVal pComment As String)
         Try
             mCommandType = COMMAND_TYPE.SET_POSITION
-            mDescription = gCmdInfo(28, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.SET_POSITION, 0)
             If pPosition = "" Then
                 mPosition = ""
             Else
@@ -577,14 +577,14 @@ Partial Public Class cCommand
         Try
             'set the common properties
             For Each act As String In pAction
-                If act.Substring(0, 1) = gCmdInfo(9, 1) Then
+                If act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.LABEL, 1) Then
                     'if it is a label record
                     mLabel = act.Substring(1, act.Length - 1)
-                ElseIf act.Substring(0, 1) = gCmdInfo(10, 1) Then
+                ElseIf act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.COMMENT, 1) Then
                     'if it is a comment record
                     'multiple comment lines will be concatenated
                     mComment += act.Substring(1, act.Length - 1)
-                ElseIf act.Substring(0, 1) = gCmdInfo(28, 1) Then
+                ElseIf act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.SET_POSITION, 1) Then
                     'assume that it is a set position record
                     'get the entire string
                     IntrCmd = act.Substring(0, act.Length)
@@ -610,7 +610,7 @@ Partial Public Class cCommand
 
             'set the other command properties
             mCommandType = COMMAND_TYPE.SET_POSITION
-            mDescription = gCmdInfo(28, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.SET_POSITION, 0)
             ' No numeric or range check is made on the position here; whatever followed the
             ' command code is stored.
             mPosition = actionsplit(0)
@@ -630,7 +630,7 @@ Partial Public Class cCommand
             ActionString = BuildLabel()
             ActionString = ActionString & BuildComment()
 
-            ActionString = ActionString & gCmdInfo(28, 1)        'add the command letter
+            ActionString = ActionString & gCmdInfo(COMMAND_TYPE.SET_POSITION, 1)        'add the command letter
 
 
             ' An empty position gives the code followed directly by the comma.
@@ -662,7 +662,7 @@ Partial Public Class cCommand
                                                   ByVal pComment As String)
         Try
             mCommandType = COMMAND_TYPE.INT_ON_POS
-            mDescription = gCmdInfo(29, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.INT_ON_POS, 0)
             If pPosition = "" Then
                 mPosition = ""
             Else
@@ -695,14 +695,14 @@ Partial Public Class cCommand
         Try
             'set the common properties
             For Each act As String In pAction
-                If act.Substring(0, 1) = gCmdInfo(9, 1) Then
+                If act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.LABEL, 1) Then
                     'if it is a label record
                     mLabel = act.Substring(1, act.Length - 1)
-                ElseIf act.Substring(0, 1) = gCmdInfo(10, 1) Then
+                ElseIf act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.COMMENT, 1) Then
                     'if it is a comment record
                     'multiple comment lines will be concatenated
                     mComment += act.Substring(1, act.Length - 1)
-                ElseIf act.Substring(0, 1) = gCmdInfo(29, 1) Then
+                ElseIf act.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.INT_ON_POS, 1) Then
                     'assume that it is an interrupt on position record
                     'get the entire string
                     IntrCmd = act.Substring(0, act.Length)
@@ -746,7 +746,7 @@ Partial Public Class cCommand
 
             'set the other command properties
             mCommandType = COMMAND_TYPE.INT_ON_POS
-            mDescription = gCmdInfo(29, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.INT_ON_POS, 0)
 
         Catch ex As IDEA_Exception
             Throw ex
@@ -768,7 +768,7 @@ Partial Public Class cCommand
             ActionString = BuildLabel()
             ActionString = ActionString & BuildComment()
 
-            ActionString = ActionString & gCmdInfo(29, 1)        'add the command letter
+            ActionString = ActionString & gCmdInfo(COMMAND_TYPE.INT_ON_POS, 1)        'add the command letter
 
             ActionString = ActionString & mPosition & ","           'add the position
             ActionString = ActionString & mDestinationAddress & ","     'add the destination address
@@ -807,7 +807,7 @@ Partial Public Class cCommand
 
         Try
             mCommandType = COMMAND_TYPE.SET_OUTPUTS
-            mDescription = gCmdInfo(30, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.SET_OUTPUTS, 0)
             mOutput1Index = pOut1
             mOutput2Index = pOut2
             mOutput3Index = pOut3

@@ -19,13 +19,13 @@ Partial Public Class cCommand
             For Each lString As String In pAction
                 ' Only the first character is compared, so each prefix in gCmdInfo must be one
                 ' character for a match to happen at all.
-                If lString.Substring(0, 1) = gCmdInfo(9, 1) Then
+                If lString.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.LABEL, 1) Then
                     mLabel = lString.Substring(1, lString.Length - 1)
-                ElseIf lString.Substring(0, 1) = gCmdInfo(10, 1) Then
+                ElseIf lString.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.COMMENT, 1) Then
                     ' Comments are appended, not replaced, so several comment entries (or a
                     ' comment already held) join into one string.
                     mComment += lString.Substring(1, lString.Length - 1)
-                ElseIf lString.Substring(0, 1) = gCmdInfo(30, 1) Then
+                ElseIf lString.Substring(0, 1) = gCmdInfo(COMMAND_TYPE.SET_OUTPUTS, 1) Then
                     ' If more than one Set Outputs entry is present, the last one wins. If none is
                     ' present, lCmd stays empty, Split gives one part and the length check throws.
                     lCmd = lString.Substring(0, lString.Length)
@@ -145,7 +145,7 @@ Partial Public Class cCommand
                 ' Type and description are set only after parsing succeeds, so a throw above
                 ' leaves the command type as it was.
                 mCommandType = COMMAND_TYPE.SET_OUTPUTS
-                mDescription = gCmdInfo(30, 0)
+                mDescription = gCmdInfo(COMMAND_TYPE.SET_OUTPUTS, 0)
 
 
             End If
@@ -171,7 +171,7 @@ Partial Public Class cCommand
             lcommand = BuildLabel()
 
             lcommand += BuildComment()
-            lcommand += gCmdInfo(30, 1)
+            lcommand += gCmdInfo(COMMAND_TYPE.SET_OUTPUTS, 1)
 
             ' 16 sets only the enable bit (low); 17 sets enable plus level bit 0 (high). The other
             ' outputs follow the same rule: 32/34, 64/68 and 128/136. All four set high gives
@@ -222,7 +222,7 @@ Partial Public Class cCommand
                                       ByVal pIn4 As Integer)
         Try
             mCommandType = COMMAND_TYPE.SET_INPUTS
-            mDescription = gCmdInfo(47, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.SET_INPUTS, 0)
             mInput1Index = pIn1
             mInput2Index = pIn2
             mInput3Index = pIn3
@@ -242,7 +242,7 @@ Partial Public Class cCommand
         Dim lcommand As String
         Dim lSetByte As Integer = 0
         Try
-            lcommand = gCmdInfo(47, 1)
+            lcommand = gCmdInfo(COMMAND_TYPE.SET_INPUTS, 1)
 
             If mInput1Index = 2 Then
                 lSetByte += 16
@@ -282,7 +282,7 @@ Partial Public Class cCommand
     Public Sub CreateOverrideInputsCommand(ByVal override As Integer)
         Try
             mCommandType = COMMAND_TYPE.INPUT_OVERRIDE
-            mDescription = gCmdInfo(48, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.INPUT_OVERRIDE, 0)
 
             mInputOverride = override
         Catch IDEAException As IDEA_Exception
@@ -296,7 +296,7 @@ Partial Public Class cCommand
         Dim lcommand As String
 
         Try
-            lcommand = gCmdInfo(48, 1)
+            lcommand = gCmdInfo(COMMAND_TYPE.INPUT_OVERRIDE, 1)
 
             ' Written as unpadded decimal directly after the prefix.
             lcommand += mInputOverride.ToString
@@ -314,7 +314,7 @@ Partial Public Class cCommand
     Public Sub CreateGetOverrideCommand()
         Try
             mCommandType = COMMAND_TYPE.GET_OVERRIDE
-            mDescription = gCmdInfo(49, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.GET_OVERRIDE, 0)
         Catch IDEAException As IDEA_Exception
             Throw IDEAException
         Catch ex As Exception
@@ -328,7 +328,7 @@ Partial Public Class cCommand
     Private Function BuildGetOverride() As String
         Dim lcommand As String
         Try
-            lcommand = gCmdInfo(49, 1)
+            lcommand = gCmdInfo(COMMAND_TYPE.GET_OVERRIDE, 1)
 
             lcommand += vbCr
 
@@ -343,7 +343,7 @@ Partial Public Class cCommand
     Public Sub CreateRunToLabel(ByVal label As String)
         Try
             mCommandType = COMMAND_TYPE.RUN_TO_LABEL
-            mDescription = gCmdInfo(31, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.RUN_TO_LABEL, 0)
             mLabel = label
         Catch IDEAException As IDEA_Exception
             Throw IDEAException
@@ -355,7 +355,7 @@ Partial Public Class cCommand
     Private Function BuildRunToLabel() As String
         Dim lcommand As String = ""
         Try
-            lcommand = gCmdInfo(31, 1)
+            lcommand = gCmdInfo(COMMAND_TYPE.RUN_TO_LABEL, 1)
             ' PadRight sets a minimum width of 10. A longer label is sent in full, not cut short,
             ' and a Nothing label throws and comes out as an IDEA_Exception.
             lcommand += mLabel.PadRight(10, " "c)
@@ -374,7 +374,7 @@ Partial Public Class cCommand
     Public Sub CreateProgramCommand(ByVal name As String, ByVal startPage As Integer, ByVal numPages As Integer)
         Try
             mCommandType = COMMAND_TYPE.PROGRAM
-            mDescription = gCmdInfo(32, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.PROGRAM, 0)
             mProgramName = name
             mStartPage = startPage
             mNumPages = numPages
@@ -388,7 +388,7 @@ Partial Public Class cCommand
     Private Function BuildProgramCommand() As String
         Dim lcommand As String = ""
         Try
-            lcommand = gCmdInfo(32, 1)
+            lcommand = gCmdInfo(COMMAND_TYPE.PROGRAM, 1)
             ' Field order is name, start page, page count. Each is followed by a comma, including
             ' the last, so "PROG" with 2 and 3 becomes "PROG      ,2,3," plus a carriage return.
             lcommand += mProgramName.PadRight(10, " "c) & ","
@@ -410,7 +410,7 @@ Partial Public Class cCommand
     Public Sub CreateRecallProgram(ByVal password As String, ByVal progName As String)
         Try
             mCommandType = COMMAND_TYPE.RECALL_PROG
-            mDescription = gCmdInfo(33, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.RECALL_PROG, 0)
             mPassword = password
             mProgramName = progName
         Catch IDEAException As IDEA_Exception
@@ -423,7 +423,7 @@ Partial Public Class cCommand
     Private Function BuildRecallProgram() As String
         Dim lcommand As String = ""
         Try
-            lcommand = gCmdInfo(33, 1)
+            lcommand = gCmdInfo(COMMAND_TYPE.RECALL_PROG, 1)
             ' The password goes before the program name, and each field is padded to at least 10
             ' characters and ends with a comma.
             lcommand += mPassword.PadRight(10, " "c) & ","
@@ -440,7 +440,7 @@ Partial Public Class cCommand
     Public Sub CreateDeleteProgram(ByVal programName As String)
         Try
             mCommandType = COMMAND_TYPE.DELETE_PROG
-            mDescription = gCmdInfo(34, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.DELETE_PROG, 0)
             mProgramName = programName
         Catch IDEAException As IDEA_Exception
             Throw IDEAException
@@ -452,7 +452,7 @@ Partial Public Class cCommand
     Private Function BuildDeleteProgram() As String
         Dim lcommand As String = ""
         Try
-            lcommand = gCmdInfo(34, 1)
+            lcommand = gCmdInfo(COMMAND_TYPE.DELETE_PROG, 1)
             ' The name is padded to at least 10 characters and ends with a comma, the same as in
             ' the run and program commands.
             lcommand += mProgramName.PadRight(10, " "c) & ","
@@ -468,7 +468,7 @@ Partial Public Class cCommand
     Public Sub CreateRunProgram(ByVal programName As String)
         Try
             mCommandType = COMMAND_TYPE.RUN_PROG
-            mDescription = gCmdInfo(35, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.RUN_PROG, 0)
             mProgramName = programName
         Catch IDEAException As IDEA_Exception
             Throw IDEAException
@@ -480,7 +480,7 @@ Partial Public Class cCommand
     Private Function BuildRunProgram() As String
         Dim lcommand As String = ""
         Try
-            lcommand = gCmdInfo(35, 1)
+            lcommand = gCmdInfo(COMMAND_TYPE.RUN_PROG, 1)
             lcommand += mProgramName.PadRight(10, " "c) & ","
             lcommand += vbCr
             BuildRunProgram = lcommand
@@ -494,7 +494,7 @@ Partial Public Class cCommand
     Public Sub CreateSingleStep()
         Try
             mCommandType = COMMAND_TYPE.SINGLE_STEP
-            mDescription = gCmdInfo(36, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.SINGLE_STEP, 0)
         Catch IDEAException As IDEA_Exception
             Throw IDEAException
         Catch ex As Exception
@@ -505,7 +505,7 @@ Partial Public Class cCommand
     Private Function BuildSingleStep() As String
         Dim lcommand As String = ""
         Try
-            lcommand = gCmdInfo(36, 1)
+            lcommand = gCmdInfo(COMMAND_TYPE.SINGLE_STEP, 1)
             lcommand += vbCr
             BuildSingleStep = lcommand
         Catch IDEAException As IDEA_Exception
@@ -518,7 +518,7 @@ Partial Public Class cCommand
     Public Sub CreateStartDebug(ByVal progName As String, ByVal pass As String)
         Try
             mCommandType = COMMAND_TYPE.START_DEBUG
-            mDescription = gCmdInfo(37, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.START_DEBUG, 0)
             mProgramName = progName
             mPassword = pass
         Catch IDEAException As IDEA_Exception
@@ -531,7 +531,7 @@ Partial Public Class cCommand
     Private Function BuildStartDebug() As String
         Dim lcommand As String = ""
         Try
-            lcommand = gCmdInfo(37, 1)
+            lcommand = gCmdInfo(COMMAND_TYPE.START_DEBUG, 1)
             ' Same field order as the recall command: password, then program name.
             lcommand += mPassword.PadRight(10, " "c) & ","
             lcommand += mProgramName.PadRight(10, " "c) & ","
@@ -547,7 +547,7 @@ Partial Public Class cCommand
     Public Sub CreateReadError()
         Try
             mCommandType = COMMAND_TYPE.READ_ERROR
-            mDescription = gCmdInfo(38, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.READ_ERROR, 0)
         Catch IDEAException As IDEA_Exception
             Throw IDEAException
         Catch ex As Exception
@@ -558,7 +558,7 @@ Partial Public Class cCommand
     Private Function BuildReadError() As String
         Dim lcommand As String = ""
         Try
-            lcommand = gCmdInfo(38, 1)
+            lcommand = gCmdInfo(COMMAND_TYPE.READ_ERROR, 1)
             lcommand += vbCr
             BuildReadError = lcommand
         Catch IDEAException As IDEA_Exception
@@ -571,7 +571,7 @@ Partial Public Class cCommand
     Public Sub CreateReadVersion()
         Try
             mCommandType = COMMAND_TYPE.READ_VERSION
-            mDescription = gCmdInfo(43, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.READ_VERSION, 0)
         Catch IDEAException As IDEA_Exception
             Throw IDEAException
         Catch ex As Exception
@@ -582,7 +582,7 @@ Partial Public Class cCommand
     Private Function BuildReadVersion() As String
         Dim lcommand As String = ""
         Try
-            lcommand = gCmdInfo(43, 1)
+            lcommand = gCmdInfo(COMMAND_TYPE.READ_VERSION, 1)
             lcommand += vbCr
             BuildReadVersion = lcommand
         Catch IDEAException As IDEA_Exception
@@ -595,7 +595,7 @@ Partial Public Class cCommand
     Public Sub CreateReadName()
         Try
             mCommandType = COMMAND_TYPE.READ_NAME
-            mDescription = gCmdInfo(52, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.READ_NAME, 0)
         Catch IDEAException As IDEA_Exception
             Throw IDEAException
         Catch ex As Exception
@@ -606,7 +606,7 @@ Partial Public Class cCommand
     Private Function BuildReadName() As String
         Dim lcommand As String = ""
         Try
-            lcommand = gCmdInfo(52, 1)
+            lcommand = gCmdInfo(COMMAND_TYPE.READ_NAME, 1)
             lcommand += vbCr
             BuildReadName = lcommand
         Catch IDEAException As IDEA_Exception
@@ -619,7 +619,7 @@ Partial Public Class cCommand
     Public Sub CreateGetPosition()
         Try
             mCommandType = COMMAND_TYPE.GET_POS
-            mDescription = gCmdInfo(39, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.GET_POS, 0)
         Catch IDEAException As IDEA_Exception
             Throw IDEAException
         Catch ex As Exception
@@ -630,7 +630,7 @@ Partial Public Class cCommand
     Private Function BuildGetPosition() As String
         Dim lcommand As String = ""
         Try
-            lcommand = gCmdInfo(39, 1)
+            lcommand = gCmdInfo(COMMAND_TYPE.GET_POS, 1)
             lcommand += vbCr
             BuildGetPosition = lcommand
         Catch IDEAException As IDEA_Exception
@@ -646,7 +646,7 @@ Partial Public Class cCommand
     Public Sub CreatePartNumber(ByVal partNumber As String, ByVal units As String)
         Try
             mCommandType = COMMAND_TYPE.PART_NUM
-            mDescription = gCmdInfo(40, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.PART_NUM, 0)
             mPartNumber = partNumber
             mUnits = units
         Catch IDEAException As IDEA_Exception
@@ -659,7 +659,7 @@ Partial Public Class cCommand
     Private Function BuildPartNumber() As String
         Dim lcommand As String = ""
         Try
-            lcommand = gCmdInfo(40, 1)
+            lcommand = gCmdInfo(COMMAND_TYPE.PART_NUM, 1)
             ' Same padded-field rule: at least 10 characters, a longer value is sent whole, and
             ' the field ends with a comma.
             lcommand += mPartNumber.PadRight(10, " "c) & ","
@@ -675,7 +675,7 @@ Partial Public Class cCommand
     Public Sub CreateDriveExecuting()
         Try
             mCommandType = COMMAND_TYPE.DRIVE_EXEC
-            mDescription = gCmdInfo(41, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.DRIVE_EXEC, 0)
         Catch IDEAException As IDEA_Exception
             Throw IDEAException
         Catch ex As Exception
@@ -686,7 +686,7 @@ Partial Public Class cCommand
     Private Function BuildDriveExecuting() As String
         Dim lcommand As String = ""
         Try
-            lcommand = gCmdInfo(41, 1)
+            lcommand = gCmdInfo(COMMAND_TYPE.DRIVE_EXEC, 1)
             lcommand += vbCr
             BuildDriveExecuting = lcommand
         Catch IDEAException As IDEA_Exception
@@ -699,7 +699,7 @@ Partial Public Class cCommand
     Public Sub CreateReadDriveCurrent()
         Try
             mCommandType = COMMAND_TYPE.READ_DRIVE_CURRENT
-            mDescription = gCmdInfo(51, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.READ_DRIVE_CURRENT, 0)
 
         Catch IDEAException As IDEA_Exception
             Throw IDEAException
@@ -711,7 +711,7 @@ Partial Public Class cCommand
     Private Function BuildReadDriveCurrent() As String
         Dim lcommand As String = ""
         Try
-            lcommand = gCmdInfo(51, 1)
+            lcommand = gCmdInfo(COMMAND_TYPE.READ_DRIVE_CURRENT, 1)
             lcommand += vbCr
             BuildReadDriveCurrent = lcommand
         Catch IDEAException As IDEA_Exception

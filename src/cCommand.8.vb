@@ -12,7 +12,7 @@ Partial Public Class cCommand
         Try
 
             mCommandType = COMMAND_TYPE.DRIVE_DEBUGGING
-            mDescription = gCmdInfo(44, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.DRIVE_DEBUGGING, 0)
 
         Catch ex As IDEA_Exception
             Throw ex
@@ -27,7 +27,7 @@ Partial Public Class cCommand
         Dim sOut As String = ""
         Try
 
-            sOut = gCmdInfo(44, 1)
+            sOut = gCmdInfo(COMMAND_TYPE.DRIVE_DEBUGGING, 1)
             ' Every command line ends with a bare carriage return (vbCr) and no line feed.
             sOut &= vbCr
 
@@ -45,7 +45,7 @@ Partial Public Class cCommand
         Try
 
             mCommandType = COMMAND_TYPE.GET_ENCODER_CONFIG
-            mDescription = gCmdInfo(45, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.GET_ENCODER_CONFIG, 0)
 
         Catch ex As IDEA_Exception
             Throw ex
@@ -60,7 +60,7 @@ Partial Public Class cCommand
         Dim sOut As String = ""
         Try
 
-            sOut = gCmdInfo(45, 1)
+            sOut = gCmdInfo(COMMAND_TYPE.GET_ENCODER_CONFIG, 1)
             sOut &= vbCr
 
             Return sOut
@@ -81,7 +81,7 @@ Partial Public Class cCommand
         Try
 
             mCommandType = COMMAND_TYPE.SET_NAME
-            mDescription = gCmdInfo(53, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.SET_NAME, 0)
             mDesignation = name
 
         Catch ex As IDEA_Exception
@@ -97,7 +97,7 @@ Partial Public Class cCommand
         Dim sOut As String
         Try
 
-            sOut = gCmdInfo(53, 1)
+            sOut = gCmdInfo(COMMAND_TYPE.SET_NAME, 1)
             ' The value is zero-padded to at least three characters, so 7 gives "007" and 42 gives
             ' "042". Values of 1000 or more keep all their digits and are not cut down. A negative
             ' value is padded after the sign is added, so -5 gives "0-5".
@@ -118,7 +118,7 @@ Partial Public Class cCommand
         Try
 
             mCommandType = COMMAND_TYPE.SET_PROFILE
-            mDescription = gCmdInfo(54, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.SET_PROFILE, 0)
             mProfileType = selection
 
         Catch ex As IDEA_Exception
@@ -134,7 +134,7 @@ Partial Public Class cCommand
         Dim sOut As String
         Try
 
-            sOut = gCmdInfo(54, 1)
+            sOut = gCmdInfo(COMMAND_TYPE.SET_PROFILE, 1)
             sOut &= CStr(mProfileType)
             sOut &= vbCr
 
@@ -152,7 +152,7 @@ Partial Public Class cCommand
         Try
 
             mCommandType = COMMAND_TYPE.GET_PROFILE
-            mDescription = gCmdInfo(61, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.GET_PROFILE, 0)
 
         Catch ex As IDEA_Exception
             Throw ex
@@ -167,7 +167,7 @@ Partial Public Class cCommand
         Dim sOut As String = ""
         Try
 
-            sOut = gCmdInfo(61, 1)
+            sOut = gCmdInfo(COMMAND_TYPE.GET_PROFILE, 1)
             sOut = sOut
             sOut &= vbCr
             Return sOut
@@ -184,7 +184,7 @@ Partial Public Class cCommand
         Try
 
             mCommandType = COMMAND_TYPE.GET_FEEDBACKCONFIG
-            mDescription = gCmdInfo(55, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.GET_FEEDBACKCONFIG, 0)
 
         Catch ex As IDEA_Exception
             Throw ex
@@ -199,7 +199,7 @@ Partial Public Class cCommand
         Dim sOut As String = ""
         Try
 
-            sOut = gCmdInfo(55, 1)
+            sOut = gCmdInfo(COMMAND_TYPE.GET_FEEDBACKCONFIG, 1)
             sOut &= vbCr
 
             Return sOut
@@ -220,7 +220,7 @@ Partial Public Class cCommand
         Try
 
             mCommandType = COMMAND_TYPE.SET_FEEDBACKCONFIG
-            mDescription = gCmdInfo(56, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.SET_FEEDBACKCONFIG, 0)
             mHallConfig = configVal
             mHallDirection = configHallDir
             mEncDirection = configEncDir
@@ -239,7 +239,7 @@ Partial Public Class cCommand
         Dim sOut As String
         Try
 
-            sOut = gCmdInfo(56, 1)
+            sOut = gCmdInfo(COMMAND_TYPE.SET_FEEDBACKCONFIG, 1)
             ' configVal is an Integer, so this Long field always holds a value in Integer range.
             ' The example 5, 1, 0, 1 gives the command text followed by "5,1,0,1" and vbCr.
             sOut &= mHallConfig.ToString & ","
@@ -263,7 +263,7 @@ Partial Public Class cCommand
         Try
 
             mCommandType = COMMAND_TYPE.GET_MOTOR_PARAMETERS
-            mDescription = gCmdInfo(57, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.GET_MOTOR_PARAMETERS, 0)
 
         Catch ex As IDEA_Exception
             Throw ex
@@ -278,7 +278,7 @@ Partial Public Class cCommand
         Dim sOut As String = ""
         Try
 
-            sOut = gCmdInfo(57, 1)
+            sOut = gCmdInfo(COMMAND_TYPE.GET_MOTOR_PARAMETERS, 1)
             sOut &= vbCr
 
             Return sOut
@@ -299,7 +299,7 @@ Partial Public Class cCommand
         Try
 
             mCommandType = COMMAND_TYPE.SET_MOTOR_PARAMETERS
-            mDescription = gCmdInfo(58, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.SET_MOTOR_PARAMETERS, 0)
             mResistance = R
             mInductance = L
             mPoleCount = P
@@ -327,7 +327,7 @@ Partial Public Class cCommand
             strPoleCount = mPoleCount.ToString
             strVoltageConstant = mVoltageconstant.ToString
 
-            sOut = gCmdInfo(58, 1)
+            sOut = gCmdInfo(COMMAND_TYPE.SET_MOTOR_PARAMETERS, 1)
             ' The order is R, L, P, T. For example, 120, 35, 8, 14 becomes "120,35,8,14".
             sOut &= strResistance & ","
             sOut &= strInductance & ","
@@ -349,7 +349,7 @@ Partial Public Class cCommand
         Try
 
             mCommandType = COMMAND_TYPE.GET_CONTROL_GAIN
-            mDescription = gCmdInfo(59, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.GET_CONTROL_GAIN, 0)
 
         Catch ex As IDEA_Exception
             Throw ex
@@ -364,7 +364,7 @@ Partial Public Class cCommand
         Dim sOut As String = ""
         Try
 
-            sOut = gCmdInfo(59, 1)
+            sOut = gCmdInfo(COMMAND_TYPE.GET_CONTROL_GAIN, 1)
             sOut &= vbCr
 
             Return sOut
@@ -386,7 +386,7 @@ Partial Public Class cCommand
         Try
 
             mCommandType = COMMAND_TYPE.SET_CONTROL_GAIN
-            mDescription = gCmdInfo(60, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.SET_CONTROL_GAIN, 0)
             mGain = Kps & "," & Kis & "," & Kds & "," & Kpp & "," & Kip & "," & Kdp & "," & Kpff
 
         Catch ex As IDEA_Exception
@@ -406,7 +406,7 @@ Partial Public Class cCommand
             ' The gain list was fully formatted by CreateSetControlGain and is sent exactly as
             ' stored.
             strGain = mGain
-            sOut = gCmdInfo(60, 1)
+            sOut = gCmdInfo(COMMAND_TYPE.SET_CONTROL_GAIN, 1)
             sOut &= strGain
             sOut &= vbCr
 
@@ -427,7 +427,7 @@ Partial Public Class cCommand
         Try
 
             mCommandType = COMMAND_TYPE.ENABLE_DATA_LOGGING
-            mDescription = gCmdInfo(62, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.ENABLE_DATA_LOGGING, 0)
             mlogSelect = logSelection
 
         Catch ex As IDEA_Exception
@@ -446,7 +446,7 @@ Partial Public Class cCommand
             ' BuildComment. That output comes before the command text from row 62.
             Dim sOut As String = BuildLabel()
             sOut &= BuildComment()
-            sOut &= gCmdInfo(62, 1)
+            sOut &= gCmdInfo(COMMAND_TYPE.ENABLE_DATA_LOGGING, 1)
             ' If mlogSelect is Nothing, the & operator treats it as an empty string. The line is
             ' then just the prefix followed by vbCr.
             sOut &= mlogSelect
@@ -467,7 +467,7 @@ Partial Public Class cCommand
         Try
 
             mCommandType = COMMAND_TYPE.GET_DATA_LOG
-            mDescription = gCmdInfo(63, 0)
+            mDescription = gCmdInfo(COMMAND_TYPE.GET_DATA_LOG, 0)
 
         Catch ex As IDEA_Exception
             Throw ex
@@ -482,7 +482,7 @@ Partial Public Class cCommand
         Dim sOut As String = ""
         Try
 
-            sOut = gCmdInfo(63, 1)
+            sOut = gCmdInfo(COMMAND_TYPE.GET_DATA_LOG, 1)
             sOut &= vbCr
 
             Return sOut
