@@ -244,9 +244,7 @@ Partial Public Class cCommand
                     Throw New IDEA_Exception("Invalid Index Command - " & pstr & "  ", "Exception in cCommand::" & System.Reflection.MethodBase.GetCurrentMethod.Name & "():")
                 End If
             Next
-            Dim delim(0) As Char
-            delim(0) = ","c
-            s = pstr.Split(delim)
+            s = pstr.Split(","c)
             ' BuildInputConfig writes 12 values, each followed by a comma, so splitting yields 13
             ' fields with an empty last one. Any other count, including a missing config line
             ' (pstr is still ""), is rejected.
@@ -448,9 +446,7 @@ Partial Public Class cCommand
                     Throw New IDEA_Exception("Invalid Index Command - " & pstr & "  ", "Exception in cCommand::" & System.Reflection.MethodBase.GetCurrentMethod.Name & "():")
                 End If
             Next
-            Dim delim(0) As Char
-            delim(0) = ","c
-            s = pstr.Split(delim)
+            s = pstr.Split(","c)
             ' BuildEncoderConfig writes 6 values, each followed by a comma, so a valid line splits
             ' into 7 fields with an empty last one.
             If s.Length <> 7 Then
@@ -613,7 +609,7 @@ Partial Public Class cCommand
             mCommandType = pCommand
             ' The enum value is used as the gCmdInfo row, so each COMMAND_TYPE value must match
             ' its row index.
-            mDescription = gCmdInfo(CInt(pCommand), 0)
+            mDescription = gCmdInfo(pCommand, 0)
             ' An empty distance or speed stays empty instead of being converted.
             If pDistance = "" Then
                 mDistance = ""
@@ -634,8 +630,8 @@ Partial Public Class cCommand
             mStepModeIndex = pStepModeIndex
             ' Rates and start/end speeds are always converted, even when empty, so their
             ' conversion routines must accept the form's raw text.
-            mAccelRate = ConvertRateToStepRatePerSecond(pAccelRate, CStr(pStepModeIndex)).ToString
-            mDecelRate = ConvertRateToStepRatePerSecond(pDecelRate, CStr(pStepModeIndex)).ToString
+            mAccelRate = ConvertRateToStepRatePerSecond(pAccelRate, pStepModeIndex).ToString
+            mDecelRate = ConvertRateToStepRatePerSecond(pDecelRate, pStepModeIndex).ToString
             mStartSpeed = ConvertSpeedToStepRatePerSecond(pStartSpeed, pStepModeIndex).ToString
             mEndSpeed = ConvertSpeedToStepRatePerSecond(pEndSpeed, pStepModeIndex).ToString
             mAccelBoostIndex = pAccelBoostIndex

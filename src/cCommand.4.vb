@@ -135,7 +135,7 @@ Partial Public Class cCommand
         Dim tempStr As String = ""
         Dim distance As Long
         Dim delayTime As Integer
-        Dim backoffStepModeValue As Integer
+        Dim stepModeValue As Integer
 
         Try
 
@@ -185,8 +185,8 @@ Partial Public Class cCommand
 
             ' The step mode field is the InvertStepSizeValue result; parsing turns it back into an
             ' index with GetStepModeIndex.
-            backoffStepModeValue = cUtilities.InvertStepSizeValue(mStepModeIndex)
-            tempStr &= backoffStepModeValue.ToString & ","
+            stepModeValue = cUtilities.InvertStepSizeValue(mStepModeIndex)
+            tempStr &= stepModeValue.ToString & ","
 
             ' Each command ends with a carriage return after its last comma.
             tempStr &= vbCr
@@ -241,13 +241,13 @@ Partial Public Class cCommand
     ByVal pAccel As String, _
     ByVal pDecel As String)
 
-        Dim tempInt As Integer
+        Dim div As Integer
 
         Try
             'Pos. units will be expressed in full unit steps, so work ahead to calculate which step based on the level.
             'the actual driver calculates it from the 64th step so need to work backwards because we don't want to use
             'decimal places
-            tempInt = cUtilities.InvertStepSizeValue(pStepModeIndex)
+            div = cUtilities.InvertStepSizeValue(pStepModeIndex)
             mCommandType = pCommand
             mDescription = gCmdInfo(pCommand, 0)
 
@@ -258,11 +258,11 @@ Partial Public Class cCommand
             Else
                 If BLDCmode = False Then
                     ' Snaps the position down to a whole step at the chosen step mode. With
-                    ' tempInt 8 the grid is 64 / 8 = 8, so 1003 sixty-fourth steps becomes
+                    ' div 8 the grid is 64 / 8 = 8, so 1003 sixty-fourth steps becomes
                     ' Math.Floor(1003 / 8) * 8 = 1000. A value of -1003 becomes -1008, because
                     ' Math.Floor rounds toward negative. The division is floating point, so the
                     ' stored text is a Double's.
-                    mPosition = (Math.Floor(cUtilities.ConvertDistanceTo64thSteps(pPosition) / (64 / tempInt)) * (64 / tempInt)).ToString()
+                    mPosition = (Math.Floor(cUtilities.ConvertDistanceTo64thSteps(pPosition) / (64 / div)) * (64 / div)).ToString()
                 Else
                     ' BLDC mode takes the converted position with no snapping.
                     mPosition = cUtilities.ConvertDistanceTo64thSteps(pPosition).ToString

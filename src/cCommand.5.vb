@@ -8,8 +8,8 @@ Partial Public Class cCommand
     Public Sub CreateProgrammableStopCommandFromProgramData(ByVal pAction() As String)
         Dim strProgrammableStopParameters() As String
         Dim intDecelBoostIndex As Integer = 1
-        Dim acceleration As Double
-        Dim deceleration As Double
+        Dim holdCurrent As Double
+        Dim decelCurrent As Double
         Dim delay As Double
         Dim stepMode As Integer
         Dim strCommand As String = ""
@@ -49,10 +49,10 @@ Partial Public Class cCommand
             strProgrammableStopParameters(0) = strProgrammableStopParameters(0).Substring(1, strProgrammableStopParameters(0).Length - 1)
 
             'convert decel current from milliamps to % FS
-            deceleration = cUtilities.ConvertMilliampsToRunHoldCurrent(strProgrammableStopParameters(2))
+            decelCurrent = cUtilities.ConvertMilliampsToRunHoldCurrent(strProgrammableStopParameters(2))
 
             'convert hold current from milliamps to % FS
-            acceleration = cUtilities.ConvertMilliampsToRunHoldCurrent(strProgrammableStopParameters(4))
+            holdCurrent = cUtilities.ConvertMilliampsToRunHoldCurrent(strProgrammableStopParameters(4))
 
             'convert delay to seconds
             delay = cUtilities.ConvertMilliSecToDelay(strProgrammableStopParameters(5))
@@ -75,11 +75,9 @@ Partial Public Class cCommand
             ' above.
             mDecelRate = strProgrammableStopParameters(0)
             ' Currents are kept as % FS text. The builder converts them back to milliamps.
-            mDecelCurrent = deceleration.ToString()
+            mDecelCurrent = decelCurrent.ToString()
             mDecelBoostIndex = intDecelBoostIndex
-            ' acceleration holds the hold current converted from field 4, not an acceleration
-            ' value.
-            mHoldCurrent = acceleration.ToString()
+            mHoldCurrent = holdCurrent.ToString()
             mDelayTime = delay.ToString()
             mStepModeIndex = stepMode
 

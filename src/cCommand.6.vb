@@ -147,7 +147,7 @@ Partial Public Class cCommand
     Public Sub CreateWaitCommandFromProgramData(ByVal pAction() As String)
 
         Dim actionsplit() As String
-        Dim mValue As Double    ' holder for converted value
+        Dim delay As Double    ' holder for converted value
         Dim IntrCmd As String = ""
 
         Try
@@ -186,9 +186,9 @@ Partial Public Class cCommand
             actionsplit(0) = actionsplit(0).Substring(1, actionsplit(0).Length - 1)
 
             'convert the delay into delay index
-            mValue = ConvertMilliSecToDelay(actionsplit(0))
+            delay = ConvertMilliSecToDelay(actionsplit(0))
             ' mDelayTime holds the converted delay, not the millisecond text that was read.
-            mDelayTime = mValue.ToString()
+            mDelayTime = delay.ToString()
 
             'set the other command properties
             mCommandType = COMMAND_TYPE.WAIT

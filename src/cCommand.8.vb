@@ -168,7 +168,6 @@ Partial Public Class cCommand
         Try
 
             sOut = gCmdInfo(COMMAND_TYPE.GET_PROFILE, 1)
-            sOut = sOut
             sOut &= vbCr
             Return sOut
         Catch ex As IDEA_Exception
@@ -400,14 +399,12 @@ Partial Public Class cCommand
 
     Private Function BuildSetControlGain() As String
         Dim sOut As String = ""
-        Dim strGain As String = ""
         Try
 
             ' The gain list was fully formatted by CreateSetControlGain and is sent exactly as
             ' stored.
-            strGain = mGain
             sOut = gCmdInfo(COMMAND_TYPE.SET_CONTROL_GAIN, 1)
-            sOut &= strGain
+            sOut &= mGain
             sOut &= vbCr
 
             Return sOut
