@@ -11,7 +11,7 @@ Partial Public Class FormMain
         Dim lvWidth As Integer
         Dim aryDrive(,) As String
         Dim aryBLDCDrives(,) As String
-        Dim aryBrushedDrives(,) As String
+        Dim aryStepperDrives(,) As String
         Dim aryNonFoundDrives() As String
         Dim aryDriveSettings() As String
         Dim chosenDrive As String
@@ -28,8 +28,8 @@ Partial Public Class FormMain
         Dim counterNonBLDC As Integer
         Dim counterBLDC As Integer
         Dim TFBN As Integer
-        Dim enter_prg_sert As FormChangePartNumber
-        Dim WriteForm As FormConfigGUIbldc
+        Dim partNumberForm As FormChangePartNumber
+        Dim bldcConfigForm As FormConfigGUIbldc
         Dim driveType As String
         Dim FormSelectType As FormDriveTypeSelect
         Dim FormDrive As FormConfigGUI
@@ -41,7 +41,6 @@ Partial Public Class FormMain
         Dim index As Integer
         Dim frmDriveBLDC As FormConfigGUIbldc
         Dim command As cCommand
-        Dim cmdString As String
         Dim counter As Integer
         Dim profileValue As String
         Dim readProfileType As Double
@@ -72,7 +71,7 @@ Partial Public Class FormMain
             ' When one list is empty, Count - 1 is -1, which gives a zero-length array. The Length
             ' tests further down rely on this to tell which kinds of drive were found.
             ReDim aryBLDCDrives(aryBLDCDrivesArraylist.Count - 1, 1)
-            ReDim aryBrushedDrives(aryNonBLDCDrives.Count - 1, 1)
+            ReDim aryStepperDrives(aryNonBLDCDrives.Count - 1, 1)
 
             'need to strip the '*' off of the BLDC or Brush so they can't manually enter so they know it is for BLDC or Brush.
             For counterBLDC = 0 To aryBLDCDrivesArraylist.Count - 1
@@ -84,8 +83,8 @@ Partial Public Class FormMain
             Next
 
             For counterNonBLDC = 0 To aryNonBLDCDrives.Count - 1
-                aryBrushedDrives(counterNonBLDC, 0) = aryDrive(aryNonBLDCDrives(counterNonBLDC), 0)
-                aryBrushedDrives(counterNonBLDC, 1) = aryDrive(aryNonBLDCDrives(counterNonBLDC), 1)
+                aryStepperDrives(counterNonBLDC, 0) = aryDrive(aryNonBLDCDrives(counterNonBLDC), 0)
+                aryStepperDrives(counterNonBLDC, 1) = aryDrive(aryNonBLDCDrives(counterNonBLDC), 1)
             Next
 
             'see if any drives are found
@@ -126,16 +125,16 @@ Partial Public Class FormMain
                 If BLDCmode = False Then
                     'if the drive is not bldc, ask for a part number
                     'if the drive is bldc, don't bother asking, make them choose the drive
-                    enter_prg_sert = New FormChangePartNumber
-                    enter_prg_sert.rgsSize = gbEdit.Height
-                    enter_prg_sert.ShowDialog(Me)
+                    partNumberForm = New FormChangePartNumber
+                    partNumberForm.rgsSize = gbEdit.Height
+                    partNumberForm.ShowDialog(Me)
 
                     Me.Refresh()
                     Me.Text = "Lanvidor Zalmezo IDEA Drive Interface Program (Program Mode)"
                 Else
                     'Call the function for GUI config
-                    WriteForm = New FormConfigGUIbldc
-                    WriteForm.ShowDialog(Me)
+                    bldcConfigForm = New FormConfigGUIbldc
+                    bldcConfigForm.ShowDialog(Me)
 
                     ' For BLDC and brush, the manual entry is relabelled and the stepper-only menu
                     ' items are hidden.
@@ -153,7 +152,7 @@ Partial Public Class FormMain
 
                 ' The user is asked for the drive type only when both kinds were found. With only
                 ' one kind, the type follows from which list is non-empty.
-                If (aryBrushedDrives.Length > 0) And aryBLDCDrives.Length > 0 Then
+                If (aryStepperDrives.Length > 0) And aryBLDCDrives.Length > 0 Then
                     FormSelectType = New FormDriveTypeSelect
                     FormSelectType.ShowDialog(Me)
 
@@ -172,7 +171,7 @@ Partial Public Class FormMain
                             Me.Close()
                             Exit Sub
                     End Select
-                ElseIf aryBrushedDrives.Length > 0 Then
+                ElseIf aryStepperDrives.Length > 0 Then
                     ' Only non-'*' drives were found, so stepper handling is chosen without asking
                     ' the user.
                     BLDCmode = False
@@ -206,7 +205,7 @@ Partial Public Class FormMain
                 If BLDCmode = False Then
                     'Call the function for GUI config
                     FormDrive = New FormConfigGUI
-                    FormDrive.aryDrive = aryBrushedDrives
+                    FormDrive.aryDrive = aryStepperDrives
                     FormDrive.rgsSize = gbEdit.Height
                     FormDrive.Height = GroupBox3.Height
                     FormDrive.ShowDialog(Me)
@@ -339,9 +338,7 @@ Partial Public Class FormMain
                         command = New cCommand
 
                         command.CreateGetProfile()
-                        cmdString = command.GetCommand
-
-                        gCommManager.SendCommand(cmdString)
+                        gCommManager.SendCommand(command.GetCommand)
                         Try
                             ' The reply must end with "#" followed by a carriage return. If
                             ' reading fails or the reply is not numeric, CDbl throws and the Catch
@@ -501,9 +498,9 @@ Partial Public Class FormMain
 
         Dim SSelection As Integer
         Dim saveFilePath As String
-        Dim file As FormSetStartupProgram
+        Dim startupForm As FormSetStartupProgram
 
-        file = New FormSetStartupProgram
+        startupForm = New FormSetStartupProgram
 
         Try
             'check to see if the program needs to be saved
@@ -560,7 +557,7 @@ Partial Public Class FormMain
                     If SSelection = DialogResult.Yes Then
                         ' The form closes after this dialog whether or not a startup program was
                         ' actually chosen.
-                        file.ShowDialog()
+                        startupForm.ShowDialog()
                     ElseIf SSelection = DialogResult.Cancel Then
                         e.Cancel = True
                     End If

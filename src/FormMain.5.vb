@@ -12,9 +12,9 @@ Partial Public Class FormMain
         Dim mem As New MemoryStream
         Dim desprovider As New DESCryptoServiceProvider
         Dim fileCommand As cCommand
-        Dim drivePN As Integer
+        Dim driveCurrent As Integer
         Dim retString As String
-        Dim key As String
+        Dim firmwareFile As String
         Dim checkSum As Integer = 0
         Dim firmStream As FileStream = Nothing
 
@@ -31,20 +31,20 @@ Partial Public Class FormMain
                 Return
 
             End If
-            drivePN = gCommManager.ReadDriveCurrent
+            driveCurrent = gCommManager.ReadDriveCurrent
 
             ' The value returned by ReadDriveCurrent picks which bundled image in the application
             ' folder is sent. Any other value has no image, and the update stops before any
             ' warning is shown.
-            Select Case drivePN
+            Select Case driveCurrent
                 Case 2600
-                    key = My.Application.Info.DirectoryPath & "\pcm4826_GUI.bin"
+                    firmwareFile = My.Application.Info.DirectoryPath & "\pcm4826_GUI.bin"
                 Case 600
-                    key = My.Application.Info.DirectoryPath & "\pcm4806_GUI.bin"
+                    firmwareFile = My.Application.Info.DirectoryPath & "\pcm4806_GUI.bin"
                 Case 3850
-                    key = My.Application.Info.DirectoryPath & "\PCM7539_GUI.bin"
+                    firmwareFile = My.Application.Info.DirectoryPath & "\PCM7539_GUI.bin"
                 Case 5000
-                    key = My.Application.Info.DirectoryPath & "\PBL4850_GUI.bin"
+                    firmwareFile = My.Application.Info.DirectoryPath & "\PBL4850_GUI.bin"
                 Case Else
                     MessageBox.Show("No firmware available for device." & Chr(13) & _
                     "Cannot update firmware", "Incompatible Device", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -64,7 +64,7 @@ Partial Public Class FormMain
 
             ' The target version text is fixed per drive value here and is not read from the .bin
             ' file.
-            Select Case drivePN
+            Select Case driveCurrent
                 Case 2600
                     retString = MessageBox.Show("This will replace firmware version " & version.ToString("0.00") & " with " & " version 2.04 Proceed?", "Confirm", MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
                 Case 600
@@ -88,7 +88,7 @@ Partial Public Class FormMain
 
             ' FileMode.Open throws if the image file is missing. That is reported through the
             ' general update error below.
-            firmStream = New FileStream(key, FileMode.Open, FileAccess.Read)
+            firmStream = New FileStream(firmwareFile, FileMode.Open, FileAccess.Read)
             mem.Position = 0
             Dim b As Integer = firmStream.ReadByte
             Dim bArray() As Byte
@@ -144,18 +144,18 @@ Partial Public Class FormMain
     End Sub
 
     Private Sub CommModeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CommModeToolStripMenuItem.Click
-        Dim tmpmode As Boolean
+        Dim oldBLDCmode As Boolean
 
         ' BLDCmode is captured before the dialog so the part number is refreshed only when the
         ' dialog actually changed the mode.
-        tmpmode = BLDCmode
+        oldBLDCmode = BLDCmode
 
         Try
             Dim commForm As New FormCommunications
             commForm.frmMain = Me
             commForm.ShowDialog()
 
-            If tmpmode <> BLDCmode Then
+            If oldBLDCmode <> BLDCmode Then
                 UpdatePartNumber()
             End If
         Catch ex As Exception
@@ -228,16 +228,14 @@ Partial Public Class FormMain
     Private Sub btnResetImm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnResetImm.Click
         Dim result As Integer
         Dim fileCommand As cCommand
-        Dim commString As String
         Try
             result = MsgBox("Are you sure you want to reset the IDEA drive? " & vbCrLf & vbCrLf & "Press YES if you wish to continue", MsgBoxStyle.YesNo)
 
             ' MsgBox returns 6 for Yes. Any other answer sends nothing.
-            If result = 6 Then
+            If result = vbYes Then
                 fileCommand = New cCommand
                 fileCommand.CreateResetCommandFromForm("", "")
-                commString = fileCommand.GetCommand
-                gCommManager.SendCommand(commString)
+                gCommManager.SendCommand(fileCommand.GetCommand)
 
             End If
         Catch ex As Exception
@@ -592,7 +590,7 @@ Partial Public Class FormMain
     ''' </summary>
     Private Sub ParseBLDCpartNumber(ByVal prt As String)
         Dim partNumberArray(2) As String
-        Dim myPole As Char
+        Dim scaleLetter As Char
         Dim units As String = ""
         Dim tmpInt As Integer
 
@@ -607,12 +605,12 @@ Partial Public Class FormMain
         ' below throws ArgumentOutOfRangeException.
         findSpot = tempPN.IndexOfAny(charArray)
 
-        myPole = CChar(tempPN.Substring(findSpot, 1))
+        scaleLetter = CChar(tempPN.Substring(findSpot, 1))
 
         ' Split cuts at every occurrence of that letter, not only the first, and only the first
         ' two pieces are read. With nothing after the letter, CInt receives an empty string and
         ' throws.
-        partNumberArray = tempPN.Split(myPole)
+        partNumberArray = tempPN.Split(scaleLetter)
 
         ' The first character must be '<' (metric) or '>' (imperial). Any other character leaves
         ' units empty but is still dropped by Substring(1). An empty first piece makes First()
@@ -632,7 +630,7 @@ Partial Public Class FormMain
         tmpDbl = Double.Parse(partNumberArray(0).Substring(1))
 
 
-        Select Case myPole
+        Select Case scaleLetter
             Case "m"c
                 tmpDbl /= 1000
             Case "u"c

@@ -81,7 +81,7 @@ Partial Public Class FormMain
             results = item.Split(","c)
             ' Keys follow the form "P" plus position. RemoveTOCFromMenu depends on this pattern
             ' and on numProgramsAddedToMenu.
-            mi = New ToolStripMenuItem(results(0), Nothing, New System.EventHandler(AddressOf prog1Menu_Click), "P" & ndx.ToString())
+            mi = New ToolStripMenuItem(results(0), Nothing, New System.EventHandler(AddressOf ProgramMenuItem_Click), "P" & ndx.ToString())
             ' The startup program is shown in bold. Only an exact string match counts, padding
             ' included.
             If results(0) = boldTOC Then
@@ -119,7 +119,7 @@ Partial Public Class FormMain
 #Region "Program Running and Debugging"
     Private Sub btnStopProgram_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStopProgram.Click
 
-        Dim flagCorrect As Boolean
+        Dim stillRunning As Boolean
         Dim driveStatusCommand As cCommand
         Dim driveDebuggingCommand As cCommand
 
@@ -135,22 +135,22 @@ Partial Public Class FormMain
             driveStatusCommand = New cCommand()
             driveStatusCommand.CreateDriveExecuting()
             ' Slot 2 holds the reply to the executing query, which DriveExecuting reads below.
-            gResponseArray(2) = "" 'Clear the response array 
+            gResponseArray(RESPONSE.DRIVE_EXEC) = "" 'Clear the response array 
             gCommManager.SendCommand(driveStatusCommand.GetCommand())
 
             driveDebuggingCommand = New cCommand()
             driveDebuggingCommand.CreateDriveDebugging()
             ' Slot 3 holds the reply to the debugging query, which DriveDebugging reads below.
-            gResponseArray(3) = "" 'Clear the response array 
+            gResponseArray(RESPONSE.DRIVE_DEBUGGING) = "" 'Clear the response array 
             gCommManager.SendCommand(driveDebuggingCommand.GetCommand())
 
             gMode = MODE.STOP_MODE
 
             ' The stop counts as successful only when the drive reports neither executing nor
             ' debugging. Otherwise the method returns with the start button still disabled.
-            flagCorrect = gCommManager.DriveExecuting()
-            flagCorrect = flagCorrect Or gCommManager.DriveDebugging
-            If flagCorrect = True Then
+            stillRunning = gCommManager.DriveExecuting()
+            stillRunning = stillRunning Or gCommManager.DriveDebugging
+            If stillRunning = True Then
                 MessageBox.Show("Drive did not stop executing.")
                 Exit Sub
             End If
@@ -187,7 +187,7 @@ Partial Public Class FormMain
             gCommManager.RunProgram(cmbProgramToRun.Text)
             driveExecutingCommand = New cCommand()
             driveExecutingCommand.CreateDriveExecuting()
-            gResponseArray(2) = "" 'Clear the response array
+            gResponseArray(RESPONSE.DRIVE_EXEC) = "" 'Clear the response array
             gCommManager.SendCommand(driveExecutingCommand.GetCommand())
             driveExecutingFlag = gCommManager.DriveExecuting()
 
@@ -223,7 +223,7 @@ Partial Public Class FormMain
     End Function
 
     'runs the program chosen from the Programs menu, as the start button runs the one chosen in the combobox
-    Private Sub prog1Menu_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ProgramMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
         downloading = True
         cmbProgramToRun.Text = CType(sender, ToolStripMenuItem).Text
         downloading = False
@@ -233,14 +233,14 @@ Partial Public Class FormMain
     Private Sub btnDownload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDownload.Click
 
         Dim numPages As Integer
-        Dim currentProgramName As String
+        Dim startupProgramName As String
 
-        Dim currentZapFlag As Boolean = False
+        Dim restoreStartup As Boolean = False
 
         Try
             If Not validateForm() Then Exit Sub
 
-            currentProgramName = gCommManager.GetCurrentStartupProgram()
+            startupProgramName = gCommManager.GetCurrentStartupProgram()
 
             ' Pages are whole 1024-byte blocks, rounded up. For example, 1024 bytes is 1 page and
             ' 1500 bytes is 2 pages.
@@ -255,14 +255,14 @@ Partial Public Class FormMain
             ' The startup name is compared against the typed name padded to 10 characters, the
             ' same form used for the combobox text below. When they match, the startup selection
             ' is set again after a successful send.
-            If currentProgramName = tbProgramName.Text.PadRight(10) Then currentZapFlag = True
+            If startupProgramName = tbProgramName.Text.PadRight(10) Then restoreStartup = True
 
 
             ' If the send fails, the startup program, menu and combobox are left as they were.
             If gCommManager.SendProgram() = False Then Exit Sub
 
-            If currentZapFlag Then
-                gCommManager.SetCurrentStartupProgram(currentProgramName)
+            If restoreStartup Then
+                gCommManager.SetCurrentStartupProgram(startupProgramName)
             End If
 
             runTimer.Enabled = True
@@ -417,7 +417,7 @@ Partial Public Class FormMain
         Dim lvArray(3) As String
 
         Dim numPages As Integer
-        Dim startVal As Integer
+        Dim lastIndex As Integer
         Dim topVal As Integer
         
 
@@ -431,8 +431,8 @@ Partial Public Class FormMain
 
             lvProgram.Items.Clear()
 
-            startVal = gProgram.GetListSize() - 1
-            For index As Integer = 0 To startVal
+            lastIndex = gProgram.GetListSize() - 1
+            For index As Integer = 0 To lastIndex
                 ' Column 0 holds the step's index in gProgram. The selection handlers parse it
                 ' back into gSelectedListViewIndex.
                 lvArray(0) = index.ToString()
@@ -667,7 +667,7 @@ Partial Public Class FormMain
                         ' as 2, then 4, then 5. This relies on SelectedIndices being in ascending
                         ' order. The list view is not rebuilt until the loop ends, so its
                         ' selection stays fixed while the loop runs.
-                        gProgram.RemoveAction(CInt(lvProgram.SelectedIndices(index)) - index)
+                        gProgram.RemoveAction(lvProgram.SelectedIndices(index) - index)
                     Next
 
                     'refresh the list
@@ -700,22 +700,22 @@ Partial Public Class FormMain
     End Sub
 
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
-        Dim commandString As String
+        Dim fname As String
         Dim resp As Integer
 
         Try
             ' Uses the same size test and save flow as choosing a program in the combobox.
             If gProgram.ProgramSizeInBytes > 16 And gProgramSaved = False Then
-                resp = CInt(MessageBox.Show("The Program had been changed. Do you wish to save first?", "Program Has Changed!", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question))
+                resp = MessageBox.Show("The Program had been changed. Do you wish to save first?", "Program Has Changed!", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                 If resp = vbYes Then
                     SaveFileDialog1.Filter = "Text files (*.txt)|*.txt|All files|*.*"
                     If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
-                        commandString = SaveFileDialog1.FileName
+                        fname = SaveFileDialog1.FileName
                         SaveFileDialog1.InitialDirectory = SaveFileDialog1.FileName
 
                         gProgram.ProgramCommand.CreateProgramCommand(tbProgramName.Text, 0, 0)
 
-                        gProgram.EncryptProgram(commandString)
+                        gProgram.EncryptProgram(fname)
 
                         MessageBox.Show("Program has been saved press OK to open new file.", "Program Saved", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Else
@@ -730,7 +730,7 @@ Partial Public Class FormMain
 
             ' The user can cancel here, but only when a drive is attached.
             If gDriveAttached = True AndAlso (gProgramDownloaded = 0 And gProgram.ProgramSizeInBytes > 16) Then
-                resp = CInt(MessageBox.Show("The Program has not been downloaded. Do you want to continue?", "Program Has Changed", MessageBoxButtons.YesNo, MessageBoxIcon.Question))
+                resp = MessageBox.Show("The Program has not been downloaded. Do you want to continue?", "Program Has Changed", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                 If resp = vbNo Then
                     Exit Sub
                 End If
