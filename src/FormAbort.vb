@@ -18,7 +18,7 @@ Public Class FormAbort
             origColor = tbLabel.BackColor
             errColor = Color.LightSalmon
 
-            Dim cmd As cCommand = StartEntry(EntryMode, Nothing, btnOK, btnCancel, tbLabel, tbComment, enterButton)
+            StartEntry(EntryMode, Nothing, btnOK, btnCancel, tbLabel, tbComment, enterButton)
         Catch ex As Exception
             Me.Close()
             gLog.WriteToEventLog(ex.Message, ex.StackTrace.ToString, EventLogEntryType.Warning)

@@ -7,14 +7,14 @@ Public Class FormChangePartNumber
         Try
             Dim aPartNumbers As New Specialized.StringCollection 'used to store the part numbers
 
-            Dim standardValue As Double
+            Dim previousResolution As Double
             Dim i As Integer
 
             Dim unitsFlag As UNITS
 
 
             'Get current resolution and units
-            standardValue = gEnglishResolution
+            previousResolution = gEnglishResolution
             unitsFlag = gUnitsFlag
 
             'make sure required fields are filled-in
@@ -49,7 +49,7 @@ Public Class FormChangePartNumber
                 Conversion = 1.0
             Else
                 'Set the case conversion when Current mode is Metric OR Inches
-                Conversion = standardValue / gEnglishResolution
+                Conversion = previousResolution / gEnglishResolution
 
             End If
 

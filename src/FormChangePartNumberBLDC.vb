@@ -83,11 +83,10 @@ Public Class FormChangePartNumberBLDC
 
             'Collect the values from this combo box selection
             If (gBldcMotors.Count > 0) Then
-                Dim tempStr As String = gBldcConfig.Item(index)
                 ' Field order is fixed by SaveSettingsData: unit index, lead, screw unit index,
                 ' voltage, Ke, resistance, inductance, pole count, encoder CPR. A comma inside any
                 ' text field shifts every later field.
-                Dim Values() As String = tempStr.Split(",")
+                Dim Values() As String = gBldcConfig.Item(index).Split(",")
                 ' Relies on implicit string-to-Integer conversion. A malformed entry throws into
                 ' the empty Catch, leaving only the fields filled so far.
                 cmbUnits.SelectedIndex = Values(0)
@@ -137,21 +136,19 @@ Public Class FormChangePartNumberBLDC
         Try
             'Retrieve the motor parameters and configuration parameters from the controller
 
-            Dim gvMotorData As String = ""
             Dim retMotorData() As String
             If (gCommMode = COMM_MODE.INDI) Then
-                Dim gvData As String = gCommManager.GetEncoderConfiguration
+                Dim encoderConfig As String = gCommManager.GetEncoderConfiguration
 
                 ' Field 2 of the encoder configuration reply is the resolution. A parse failure
                 ' drops to the Catch, which falls back to cmd.Resolution.
-                data = gvData.Split(",")
+                data = encoderConfig.Split(",")
                 cmd.Resolution = Integer.Parse(data(2))
                 cPartCount.Text = Integer.Parse(data(2))
 
                 'retrieve the rest of the motor parameters that stored in NVRAM
                 cmd.CreateGetMotorParameters()
-                gvMotorData = cmd.GetCommand
-                gCommManager.ExecuteCommand(gvMotorData)
+                gCommManager.ExecuteCommand(cmd.GetCommand)
                 Dim ret As String = gCommManager.ReadResponse(RESPONSE.GET_MOTOR_PARAMETERS, "#" & vbCr, 500)
                 retMotorData = ret.Split(",")
                 ' The controller holds these values in thousandths, so 2500 read back shows as
@@ -243,7 +240,7 @@ Public Class FormChangePartNumberBLDC
 
                 ' Save MotorParameters 
                 Dim cmd As New cCommand
-                Dim pn As String
+                Dim commandString As String
                 Dim cPartResistance As Integer
                 Dim cPartInductance As Integer
                 Dim cPartPoleCount As Integer
@@ -260,8 +257,8 @@ Public Class FormChangePartNumberBLDC
                                         cPartInductance, _
                                         cPartPoleCount, _
                                         cPartVconstant)
-                pn = cmd.GetCommand
-                gCommManager.ExecuteCommand(pn)
+                commandString = cmd.GetCommand
+                gCommManager.ExecuteCommand(commandString)
                 ' now save the encoder resolution
 
 
@@ -272,15 +269,15 @@ Public Class FormChangePartNumberBLDC
                 cmd.DeadBandEnabled = False
                 cmd.CreateEncoderConfigCommandFromForm("", "", "0", "0", cmd.DeadBandEnabled, cmd.StallEnabled, cmd.EncoderEnabled,
                                                        cPartCount.Text, 0, 10, "0")
-                pn = cmd.GetCommand
+                commandString = cmd.GetCommand
                 ' remove last ","
-                pn = pn.Substring(0, pn.Length - 1)
-                Dim definedAr() As String = pn.Split(",")
+                commandString = commandString.Substring(0, commandString.Length - 1)
+                Dim fields() As String = commandString.Split(",")
                 ' Rebuilds the command from its first six fields with field 2 forced to 0. For
                 ' example "a,b,c,d,e,f,g" becomes "a,b,0,d,e,f".
-                pn = definedAr(0) & "," & definedAr(1) & ",0," & definedAr(3) & "," & definedAr(4) & "," &
-                                        definedAr(5)
-                gCommManager.ExecuteCommand(pn)
+                commandString = fields(0) & "," & fields(1) & ",0," & fields(3) & "," & fields(4) & "," &
+                                        fields(5)
+                gCommManager.ExecuteCommand(commandString)
 
             End If
 
@@ -467,8 +464,7 @@ Public Class FormChangePartNumberBLDC
         Dim index As Integer = cbMotorNames.SelectedIndex
         ' A name typed into the box selects no saved configuration (index -1).
         If (gBldcMotors.Count > 0) And index > -1 Then
-            Dim tempStr As String = gBldcConfig.Item(index)
-            Dim Values() As String = tempStr.Split(",")
+            Dim Values() As String = gBldcConfig.Item(index).Split(",")
             cmbUnits.SelectedIndex = Values(0)
             cbPartLead.Text = Values(1)
             ScrewUnits.SelectedIndex = Values(2)
@@ -500,8 +496,7 @@ Public Class FormChangePartNumberBLDC
                 Dim index As Integer = cbMotorNames.SelectedIndex
                 'Collect the values from this combo box selection
                 If (gBldcMotors.Count > 0) AndAlso index >= 0 Then
-                    Dim tempStr As String = gBldcConfig.Item(index)
-                    Dim Values() As String = tempStr.Split(",")
+                    Dim Values() As String = gBldcConfig.Item(index).Split(",")
                     cbPartLead.Text = Values(1)
                     ScrewUnits.SelectedIndex = Values(2)
                 End If

@@ -25,7 +25,7 @@ Public Class FormChooseDrive
 
     End Sub
 
-    Private Sub FormConfigGUI_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
+    Private Sub FormChooseDrive_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
 
         ' allow the Enter key to be used in addition to clicking on the btnOK control
         If e.KeyChar = vbCr Then     ' <enter>

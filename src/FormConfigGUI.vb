@@ -113,10 +113,10 @@ Public Class FormConfigGUI
                     gDriveName = ""
                 Case 1  ' Addressed
                     Dim canParse As Boolean = True
-                    Dim i As Integer
+                    Dim number As Integer
                     ' Only 0 to 255 is accepted. For example, 7 becomes "#007".
-                    If Integer.TryParse(tbAddress.Text, i) Then
-                        If i < 0 Or i > 255 Then
+                    If Integer.TryParse(tbAddress.Text, number) Then
+                        If number < 0 Or number > 255 Then
                             canParse = False
                         End If
                     Else
@@ -126,7 +126,7 @@ Public Class FormConfigGUI
                     If canParse Then
                         gCommMode = COMM_MODE.ADDRESSED
                         commMode = COMM_MODE.ADDRESSED
-                        gDriveName = "#" & i.ToString.PadLeft(3, "0"c)
+                        gDriveName = "#" & number.ToString.PadLeft(3, "0"c)
                     Else
                         MessageBox.Show("Please enter a drive designation between 0 and 255", "Incorrect drive designation", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Exit Sub

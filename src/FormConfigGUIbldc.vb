@@ -30,7 +30,7 @@ Public Class FormConfigGUIbldc
 
     Private Sub FormConfigBUIbldc_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         ' KeyPreview is on, so Enter in any field runs OK.
-        If CStr(e.KeyChar) = vbCr Then
+        If e.KeyChar = vbCr Then
             btnOK_Click(sender, e)
             e.Handled = True
         End If

@@ -35,7 +35,7 @@ Partial Public Class FormOscilliscope
 
             ' The speed and rate conversions below depend on this inverted step mode. SaveValues
             ' always stores StepModeIndex as 0.
-            Dim stepMode As String = InvertStepSizeValue(command.StepModeIndex).ToString
+            Dim stepMode As Integer = InvertStepSizeValue(command.StepModeIndex)
 
             ' Each Text assignment raises TextChanged and so runs DataChanged while loading.
             If command.Distance <> "" Then tbDistance.Text = Convert64thStepsToDistance(command.Distance).ToString Else tbDistance.Text = ""

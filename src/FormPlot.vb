@@ -400,13 +400,13 @@ Public Class FormPlot
         Dim g As Graphics = Me.CreateGraphics()
         ' The bitmap takes its resolution from the form's Graphics and covers only the client
         ' area, so the title bar and border are left out.
-        Dim s As New Bitmap(Me.ClientSize.Width, Me.ClientSize.Height, g)
-        Dim memoryImage As Graphics = Graphics.FromImage(s)
+        Dim formImage As New Bitmap(Me.ClientSize.Width, Me.ClientSize.Height, g)
+        Dim memoryGraphics As Graphics = Graphics.FromImage(formImage)
 
         'Gets the device contexts of the bitmap and the form.
-        Dim dc1 As IntPtr = memoryImage.GetHdc
+        Dim dc1 As IntPtr = memoryGraphics.GetHdc
         ' GetHdc locks each Graphics until ReleaseHdc is called, so nothing may draw through g or
-        ' memoryImage in between.
+        ' memoryGraphics in between.
         Dim dc2 As IntPtr = g.GetHdc
         ' BitBlt copies screen pixels, so any window covering the form at that moment ends up in
         ' the image.
@@ -416,9 +416,9 @@ Public Class FormPlot
 
             'Releases the hDC device context handle.
             g.ReleaseHdc(dc2)
-            memoryImage.ReleaseHdc(dc1)
+            memoryGraphics.ReleaseHdc(dc1)
 
-            Return s
+            Return formImage
         Catch ex As Exception
             ' On failure a blank bitmap of the same size is returned, so the caller still gets an
             ' image to save.
@@ -428,7 +428,7 @@ Public Class FormPlot
             Return bmp
         Finally
             g.Dispose()
-            memoryImage.Dispose()
+            memoryGraphics.Dispose()
         End Try
     End Function
 

@@ -24,7 +24,7 @@ Public Class FormSetDriveName
 
             Dim intParseCheck As Integer = 0
             Dim validValue As Boolean = True
-            Dim cCommand As cCommand = New cCommand
+            Dim cmd As cCommand = New cCommand
 
             If Integer.TryParse(tbNew.Text, intParseCheck) Then
                 ' Empty, non-numeric or Integer-overflowing text fails TryParse; anything outside
@@ -37,8 +37,8 @@ Public Class FormSetDriveName
             End If
 
             If validValue Then
-                cCommand.CreateSetNameCommand(intParseCheck)
-                gCommManager.SendCommand(cCommand.GetCommand)
+                cmd.CreateSetNameCommand(intParseCheck)
+                gCommManager.SendCommand(cmd.GetCommand)
                 'becuase PIC18 collects some info from next GUI command
                 If gCommMode = COMM_MODE.ADDRESSED Then
                     ' Name is rebuilt as "#" plus three digits, so 7 becomes "#007".

@@ -3,7 +3,7 @@ Public Class FormSetPassword
     Private Sub FormSetPassword_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         ' KeyPreview lets Enter reach the form, and Handled stops the focused control from also
         ' processing it.
-        If CStr(e.KeyChar) = vbCr Then
+        If e.KeyChar = vbCr Then
             btnOK_Click(sender, e)
             e.Handled = True
         End If

@@ -3,7 +3,7 @@ Imports System.IO
 Public Class FormUpdateFirmware
     Private mMaximum As Integer
     Private mstream As MemoryStream
-    Private [break] As Boolean = False
+    Private break As Boolean = False
 
     Private Sub FormUpdateFirmware_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing before the last byte has gone would leave the drive with part of the image, so
@@ -13,7 +13,7 @@ Public Class FormUpdateFirmware
             e.Cancel = True
             Exit Sub
         End If
-        [break] = True
+        break = True
     End Sub
 
     Private Sub FormUpdateFirmware_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -46,7 +46,7 @@ Public Class FormUpdateFirmware
             ' Reaching the maximum closes the form, which sets the break flag and ends the loop.
             If pbUpdateDrive.Value = mMaximum Then Me.Close()
             pbUpdateDrive.PerformStep()
-            If [break] Then Exit For
+            If break Then Exit For
             Application.DoEvents()
         Next
     End Sub
